@@ -69,7 +69,6 @@ Partial Public Class fPrg_WELVANOR
     Private vIT As List(Of String)
     Private sNotConnected As String
     Private sNodeTagToCopy As String
-    Private EditCellColumn As Integer
     ''' <summary>
     ''' This field is public and starts as Nothing. Any caller may overwrite it, and nothing here
     ''' checks the value.
@@ -94,6 +93,35 @@ Partial Public Class fPrg_WELVANOR
     ''' SpeechSynthesizer is IDisposable and holds audio output. SpeakAsync returns before speaking
     ''' ends, and SpeakCompleted marks the end.
     ''' </summary>
-    Friend WithEvents sps As Speech.Synthesis.SpeechSynthesizer
+    Friend WithEvents sps As New Speech.Synthesis.SpeechSynthesizer
+
+    ' Filled with the programming editor and the panel link.
+    Public Sub StartComm(address As String, byWeb As Boolean, s As String)
+    End Sub
+
+    Private Sub LoadData(id As Long, ix As Integer, cn As OleDbConnection, g As mClasses.cGRD, buf As List(Of Byte))
+    End Sub
+
+    Private Sub EditData(row As Integer, col As Integer)
+    End Sub
+
+    Private Sub RefreshNode2(n As TreeNode, cn As OleDbConnection, buf As List(Of Byte))
+    End Sub
+
+    Private Sub TRW2_SetMenu1()
+    End Sub
+
+    Private Sub CmdMenuHandler()
+    End Sub
+
+    Private Sub SendCommandSingleParameter(cmdix As Integer, text As String)
+    End Sub
+
+    Private Sub RefreshItem(it As ListViewItem, iml As ImageList, stato As Object, pnl As Byte, cn As OleDbConnection)
+    End Sub
+
+    Private Function GetColor(s As String) As Color
+        Return Color.Empty
+    End Function
 
 End Class

@@ -45,6 +45,7 @@ Module mDefine
         obRpt = 35
         obFile
         obMdm
+        obGuest = 33
         mwStyle = 70
     End Enum
 

@@ -1,0 +1,4 @@
+Public Class fPnlList_WELVANOR
+    Inherits Form
+    Public txtCaller As TextBox
+End Class

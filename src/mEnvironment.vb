@@ -1,0 +1,250 @@
+Imports System.Data.OleDb
+
+Module mEnvironment
+
+    Public Structure tCfg
+        Dim DirExe As String
+        Dim DirSys As String
+        Dim DirBck As String
+        Dim DirData As String
+        Dim DirDataPanel As String
+        Dim DirImg As String
+        Dim DirImgSmall As String
+        Dim DirCfg As String
+        Dim PathDbSys As String
+        Dim PathDbMain As String
+        Dim SoftwareName As String
+        Dim SoftwareLanguage As Integer
+        Dim SoftwareVersionID As Integer
+        Dim TestMode As Boolean
+    End Structure
+
+    ''' <summary>
+    ''' LVL 2 has every right; 0 and -1 refuse the login.
+    ''' </summary>
+    Public Structure tOper
+        Dim ID As Long
+        Dim UID As String
+        Dim PWD As String
+        Dim LVL As Integer
+        Dim IMG As String
+    End Structure
+
+    ''' <summary>
+    ''' The GetObj indices of the objects that the test commands name.
+    ''' </summary>
+    Public Enum tObjIx
+        tObjUser = 3
+        tObjKeyb = 9
+        tObjPrx = 12
+        tObjOutput = 15
+    End Enum
+
+    ''' <summary>
+    ''' Query and table types of GetSQL and GetTbl. Rubrica to Impianto match AnagType obOper to
+    ''' obPnl; the event lists stay inside Allarmi..Ripristini and SysPP..SysGS.
+    ''' </summary>
+    Public Enum eTblType
+        LingueVoci = 1
+        MultiCentrali = 2
+        EolGroup = 4
+        Oggetto = 10
+        Mappa = 12
+        Stato = 13
+        Comando = 16
+        Object_Style = 17
+        Centrale = 20
+        Oggetto_Centrale = 21
+        TblCentrale = 22
+        TblCalcCentrale = 23
+        Rubrica = 30
+        RubricaByID = 31
+        AccessTable = 32
+        Impianto = 33
+        Attivit = 34
+        Rapportino = 35
+        Modem = 37
+        MultiCentraliAllarmi = 41
+        MultiCentraliTecnici = 42
+        MultiCentraliONOFF = 43
+        MultiCentraliAutotest = 44
+        MultiCentraliVari = 45
+        MultiCentraliCodici = 46
+        MultiCentraliZonaMancante = 47
+        MultiCentraliRipristini = 48
+        MultiCentraliSysPP = 49
+        MultiCentraliSysPB = 50
+        MultiCentraliSysTL = 51
+        MultiCentraliSysGS = 52
+    End Enum
+
+    Public Enum eLivelli
+        GUEST = 0
+        [OPERATOR] = 1
+        ADMIN = 2
+    End Enum
+
+    Public Structure tColor
+        Dim id As Long
+        Dim col As Color
+    End Structure
+
+    Public myCfg As tCfg
+    Public myCpy As String = ""
+    Public cnMain As OleDbConnection
+    Public myOper As tOper
+
+    ' Object codes by the index that the events, the lists and the commands use.
+    Private ReadOnly aObj As New Dictionary(Of Integer, String) From {
+        {1, "ZO"}, {2, "GR"}, {3, "US"}, {5, "EX"}, {7, "RD"}, {9, "KB"}, {12, "PX"}, {15, "OU"},
+        {16, "PN"}, {17, "TM"}, {24, "SR"}, {50, "MS"}, {52, "VC"}, {53, "VM"}, {55, "TN"}, {61, "VF"}}
+
+    Public Function GetObj(ByVal ix As Integer) As String
+        Return If(aObj.ContainsKey(ix), aObj(ix), "?" & ix.ToString)
+    End Function
+
+    Public Function GetObjID(ByVal obj As String) As Integer
+        For Each kv In aObj
+            If kv.Value = obj Then Return kv.Key
+        Next
+        Return 0
+    End Function
+
+    Public Function GetTXT(ByVal ID As Long, ByVal cn As OleDbConnection) As String
+        Return GetFieldValue("SELECT txt FROM txt WHERE id=" & ID.ToString, "txt", cn)
+    End Function
+
+    ''' <summary>
+    ''' Column sField of the first row of sSQL, or "" when there is no row, the value is null or
+    ''' the query fails.
+    ''' </summary>
+    Public Function GetFieldValue(ByVal sSQL As String, ByVal sField As String, ByVal cn As OleDbConnection) As String
+        Try
+            Dim cmd As New OleDbCommand(sSQL, cn)
+            Dim rd As OleDbDataReader = cmd.ExecuteReader
+            GetFieldValue = ""
+            If rd.Read AndAlso Not IsDBNull(rd(sField)) Then GetFieldValue = rd(sField).ToString
+            rd.Close()
+            cmd.Dispose()
+        Catch
+            Return ""
+        End Try
+    End Function
+
+    ''' <summary>
+    ''' MAX(sField)+1 over "FROM sFrom"; 0 when the query fails.
+    ''' </summary>
+    Public Function GetNextField(ByVal sField As String, ByVal sFrom As String, ByVal cn As OleDbConnection) As Integer
+        Try
+            Dim cmd As New OleDbCommand("SELECT MAX(" & sField & ") AS m FROM " & sFrom, cn)
+            Dim v As Object = cmd.ExecuteScalar
+            Return If(IsDBNull(v) OrElse v Is Nothing, 0, CInt(v)) + 1
+        Catch
+            Return 0
+        End Try
+    End Function
+
+    ''' <summary>
+    ''' The text after sKey ("id:", "-test:" ...) up to the next space, or "".
+    ''' </summary>
+    Public Function GetParameter(ByVal s As String, ByVal sKey As String) As String
+        If s Is Nothing Then Return ""
+        Dim i As Integer = s.IndexOf(sKey, StringComparison.OrdinalIgnoreCase)
+        If i < 0 Then Return ""
+        Dim v As String = s.Substring(i + sKey.Length)
+        Dim j As Integer = v.IndexOf(" "c)
+        Return If(j < 0, v, v.Substring(0, j))
+    End Function
+
+    Public Function GetKeyWords(ByVal s As String, ByRef k() As String, ByVal sep As String) As Integer
+        k = If(s, "").Split({If(sep = "", "|", sep)}, StringSplitOptions.None)
+        Return k.Length
+    End Function
+
+    Public Function GetSoftwareName(ByVal cpy As String) As String
+        Return "DrataRex"
+    End Function
+
+    Public Function GetSoftwareRelease(ByVal cpy As String, ByVal s As String) As String
+        Return GetType(mEnvironment).Assembly.GetName.Version.ToString(3)
+    End Function
+
+    Public Function GetCommandLine() As String
+        Return Command()
+    End Function
+
+    Public Function GetDirExe() As String
+        Return IO.Path.GetDirectoryName(GetType(mEnvironment).Assembly.Location)
+    End Function
+
+    Public Sub CheckSetupProgramDirectories(ByVal cpy As String, ByRef cfg As tCfg)
+        cfg.DirDataPanel = IO.Path.Combine(cfg.DirData, "pnl")
+        For Each d In {cfg.DirBck, cfg.DirData, cfg.DirImg, cfg.DirImgSmall, IO.Path.Combine(cfg.DirSys, cDIR_HLP),
+                       cfg.DirDataPanel, IO.Path.Combine(cfg.DirDataPanel, cDIR_PNL_TRASH), IO.Path.Combine(cfg.DirDataPanel, "_TMP")}
+            IO.Directory.CreateDirectory(d)
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' On a first run the main database is made from the system database.
+    ''' </summary>
+    Public Sub CheckSetupProgramFiles(ByVal cpy As String, ByRef cfg As tCfg)
+        If Not IO.File.Exists(cfg.PathDbMain) Then IO.File.Copy(IO.Path.Combine(cfg.DirSys, cDB_Sys), cfg.PathDbMain)
+    End Sub
+
+    Public Sub SetLogin(ByVal op As tOper, ByVal sDirExe As String)
+        IO.File.WriteAllText(IO.Path.Combine(sDirExe, "_lgn"), DB_Crypto(op.UID & "|" & op.PWD))
+    End Sub
+
+    Public Function GetPnlNameAndPnlCodeFromPrg(ByVal sPrgFile As String, ByVal cn As OleDbConnection) As String
+        Try
+            Dim id As Integer
+            Using f As IO.FileStream = IO.File.OpenRead(sPrgFile)
+                id = f.ReadByte
+            End Using
+            Return GetFieldValue("SELECT txt FROM pnl WHERE id=" & id.ToString, "txt", cn)
+        Catch
+            Return ""
+        End Try
+    End Function
+
+    ' ----- programming image: the record of instance ix starts at sb + offset*(ix-1) -----
+
+    Public Function Prg_GetObjTxt(ByVal ix As Integer, ByVal tbl As Integer, ByVal nb As Integer, ByVal sb As Long, ByVal offset As Integer, ByVal buf As List(Of Byte)) As String
+        Dim p As Long = sb + CLng(offset) * (ix - 1)
+        If p < 0 OrElse p + nb > buf.Count Then Return ""
+        Return Text.Encoding.GetEncoding(28591).GetString(buf.GetRange(p, nb).ToArray).Replace(Chr(0), " ").Trim
+    End Function
+
+    Public Sub Prg_SetObjTxt(ByVal txt As String, ByVal ix As Integer, ByVal tbl As Integer, ByVal nb As Integer, ByVal sb As Long, ByVal offset As Integer, ByVal buf As List(Of Byte))
+        Dim p As Long = sb + CLng(offset) * (ix - 1)
+        Dim b() As Byte = Text.Encoding.GetEncoding(28591).GetBytes(Left(txt & Space(nb), nb))
+        For i As Integer = 0 To nb - 1
+            If p + i < buf.Count Then buf(p + i) = b(i)
+        Next
+    End Sub
+
+    Public Function Prg_GetObjTxt2(ByVal obj As String, ByVal ix As Integer, ByVal buf As List(Of Byte), ByVal sField As String) As String
+        Dim cmd As New OleDbCommand("SELECT * FROM pnl_obj WHERE pnl=" & buf(0).ToString & " AND " & sField & "=?", cnMain)
+        cmd.Parameters.AddWithValue("@obj", obj)
+        Dim rd As OleDbDataReader = cmd.ExecuteReader
+        Prg_GetObjTxt2 = ""
+        If rd.Read AndAlso Val(rd("sb").ToString) > 0 Then Prg_GetObjTxt2 = Prg_GetObjTxt(ix, Val(rd("tbl").ToString), Val(rd("nb").ToString), Val(rd("sb").ToString), Val(rd("offset").ToString), buf)
+        rd.Close()
+        If Prg_GetObjTxt2 = "" Then Prg_GetObjTxt2 = GetFieldValue("SELECT txt FROM obj WHERE obj='" & obj.Replace("'", "''") & "'", "txt", cnMain) & " " & ix.ToString
+    End Function
+
+    ' Filled with the programming editor (struct, structd, tbl and tblcalc rows).
+    Public Function Prg_GetValue(ByVal ix As Integer, ByVal ixP As Integer, ByVal rs As OleDbDataReader, ByVal cn As OleDbConnection, ByVal buf As List(Of Byte)) As String
+        Throw New NotImplementedException
+    End Function
+
+    Public Sub Prg_SetValue(ByVal value As String, ByVal ix As Integer, ByVal ixP As Integer, ByVal rs As OleDbDataReader, ByVal cn As OleDbConnection, ByVal buf As List(Of Byte))
+        Throw New NotImplementedException
+    End Sub
+
+    Public Function CheckCalcValue(ByVal ix As Integer, ByVal idCalc As Long, ByVal cn As OleDbConnection, ByVal buf As List(Of Byte)) As Boolean
+        Throw New NotImplementedException
+    End Function
+
+End Module
