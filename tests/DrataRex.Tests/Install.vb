@@ -1,0 +1,69 @@
+Imports DrataRex
+
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
+''' <summary>
+''' A fresh install tree in a temporary folder, made from the build's sys/ files, with the main
+''' database opened as the program's start does.
+''' </summary>
+Friend Module Install
+
+    Private Function BuildSys() As String
+        Dim d As String = AppDomain.CurrentDomain.BaseDirectory.TrimEnd("/"c, "\"c)
+        Do Until IO.File.Exists(IO.Path.Combine(d, "build", "sys", "obsys.mdb"))
+            d = IO.Path.GetDirectoryName(d)
+        Loop
+        Return IO.Path.Combine(d, "build", "sys")
+    End Function
+
+    Public Function NewInstall(Optional lang As Integer = 2) As String
+        Dim root As String = IO.Path.Combine(IO.Path.GetTempPath(), "dratarex-" & Guid.NewGuid.ToString("N"))
+        Dim sys As String = IO.Path.Combine(root, "sys")
+        IO.Directory.CreateDirectory(IO.Path.Combine(sys, "cfg"))
+        For Each f In IO.Directory.GetFiles(BuildSys(), "*.mdb")
+            IO.File.Copy(f, IO.Path.Combine(sys, IO.Path.GetFileName(f)))
+        Next
+        For Each f In IO.Directory.GetFiles(IO.Path.Combine(BuildSys(), "cfg"))
+            IO.File.Copy(f, IO.Path.Combine(sys, "cfg", IO.Path.GetFileName(f)))
+        Next
+        ' a started build has marked its system database aligned: this install starts unaligned
+        Dim sysDb As Object = Nothing
+        OpenConnection(IO.Path.Combine(sys, "obsys.mdb"), sysDb)
+        GetFieldValue("UPDATE opt SET upg=0", "", sysDb)
+        EraseConnection(sysDb, False)
+        mEnvironment.myCpy = "WELVANOR"
+        myCfg = New mEnvironment.tCfg With {.DirExe = IO.Path.Combine(sys, "bin"), .DirSys = sys, .SoftwareLanguage = lang,
+            .DirBck = IO.Path.Combine(root, "backup"), .DirData = IO.Path.Combine(root, "archive"), .SoftwareName = "DrataRex",
+            .DirImg = IO.Path.Combine(sys, "images"), .DirImgSmall = IO.Path.Combine(sys, "images", "small"), .DirCfg = IO.Path.Combine(sys, "cfg")}
+        myCfg.PathDbSys = IO.Path.Combine(myCfg.DirData, "obmain.mdb")
+        myCfg.PathDbMain = myCfg.PathDbSys
+        IO.Directory.CreateDirectory(myCfg.DirExe)
+        CheckSetupProgramDirectories(myCpy, myCfg)
+        CheckSetupProgramFiles(myCpy, myCfg)
+        OpenConnection(myCfg.PathDbMain, cnMain)
+        Return root
+    End Function
+
+    ''' <summary>
+    ''' Runs AllineaDati as the start does, choosing the first language in its dialog.
+    ''' </summary>
+    Public Sub Align()
+        Dim t As New System.Windows.Forms.Timer With {.Interval = 300}
+        AddHandler t.Tick, Sub()
+                               For Each f In System.Windows.Forms.Application.OpenForms.Cast(Of System.Windows.Forms.Form).ToList
+                                   If f.GetType.Name = "fCfgLng" Then f.Close()
+                               Next
+                           End Sub
+        t.Start()
+        mMain.AllineaDati(myCfg, cnMain)
+        t.Dispose()
+    End Sub
+
+    ''' <summary>
+    ''' Runs sql on the main database through the program's own reader; column v of the first row.
+    ''' </summary>
+    Public Function Scalar(sql As String) As String
+        Return GetFieldValue(sql, "v", cnMain)
+    End Function
+
+End Module
