@@ -91,17 +91,9 @@ Namespace Global.System.Data.OleDb
         End Function
 
         Private Function Query(sql As String) As List(Of Object())
-            Dim rows As New List(Of Object())
             Using c As New SqliteCommand(sql, Db)
-                Using rd = c.ExecuteReader
-                    While rd.Read
-                        Dim v(rd.FieldCount - 1) As Object
-                        rd.GetValues(v)
-                        rows.Add(v)
-                    End While
-                End Using
+                Return New OleDbDataReader(c.ExecuteReader).Rows
             End Using
-            Return rows
         End Function
     End Class
 
@@ -256,7 +248,7 @@ Namespace Global.System.Data.OleDb
 
         Private ReadOnly names As New List(Of String)
         Private ReadOnly tables As New List(Of String)
-        Private ReadOnly rows As New List(Of Object())
+        Friend ReadOnly Rows As New List(Of Object())
         Private pos As Integer = -1
 
         Friend Sub New(rd As SqliteDataReader)
