@@ -1,0 +1,60 @@
+Imports DrataRex
+Imports System.Reflection
+
+Public Class StartTests
+    Implements IDisposable
+
+    Public Sub New()
+        NewInstall()
+        Align()
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        EraseConnection(cnMain, False)
+    End Sub
+
+    Private Function LoginLevel(uid As String, pwd As String) As Integer
+        Dim args As Object() = {New tOper With {.UID = uid, .PWD = pwd}, myCfg.DirExe}
+        Using login As New fLogin_WELVANOR
+            GetType(fLogin_WELVANOR).GetMethod("myCheckOper", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(login, args)
+        End Using
+        Return CType(args(0), tOper).LVL
+    End Function
+
+    <Fact>
+    Public Sub LoginTakesAdminUntilOperatorSavesNewCredentials()
+        Assert.Equal(2, LoginLevel("admin", "admin"))
+        Assert.Equal(-1, LoginLevel("admin", "wrong"))
+        Using usr As New fUsr_WELVANOR
+            usr.Show()
+            usr.txtUid.Text = "tech"
+            usr.txtPwd.Text = "s3cret"
+            usr.btnOK.PerformClick()
+        End Using
+        Assert.Equal(-1, LoginLevel("admin", "admin"))
+        Assert.Equal(2, LoginLevel("tech", "s3cret"))
+    End Sub
+
+    <Fact>
+    Public Sub MainMenuSavesSettingsAndSwitchesLanguage()
+        Get_CfgGeneral(myCfg.DirSys, myCfgGeneral, "")
+        Dim main = DrataRex.My.MyProject.Forms.fMain_WELVANOR
+        main.Show()
+        Assert.Equal("System language", main.mnuLang.Text)
+        main.mnuIcon16.PerformClick()
+        main.mnuTrash2.PerformClick()
+        main.mnuMDI.PerformClick()
+        Dim saved As tCfgGeneral
+        Get_CfgGeneral(myCfg.DirSys, saved, "")
+        Assert.Equal(16, saved.icon_size)
+        Assert.Equal(0, saved.trash)
+        Assert.Equal(0, saved.mdi)
+        Assert.False(main.mnuTrash.Visible)
+
+        main.mnuLang.DropDownItems(0).PerformClick()
+        Assert.Equal("Lingua di sistema", main.mnuLang.Text)
+        Assert.Equal(1, Get_CfgLanguage(myCfg.DirSys, ""))
+        main.Dispose()
+    End Sub
+
+End Class
