@@ -27,6 +27,7 @@ Public Class fAbout_WELVANOR
         lblT.Text = myCfg.SoftwareName
         lblV.Text = lblV.Text & " " & GetSoftwareRelease(myCpy, "")
         lblWeb.Text = My.Resources.WELVANOR_WEBSITE
+        lblWeb.LinkArea = New LinkArea(0, lblWeb.Text.Length)
     End Sub
 
     Private Sub lblWeb_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs) Handles lblWeb.LinkClicked

@@ -96,7 +96,7 @@ Module mCfg
         cfg.imgHdr = Item(d, "imgHdr", "")
         cfg.imgLogo = Item(d, "imgLogo", "")
         cfg.signature = Item(d, "signature", "")
-        cfg.link = Item(d, "link", "")
+        cfg.link = Item(d, "link", My.Resources.WELVANOR_WEBSITE)
         cfg.p.MarginL = 40 : cfg.p.MarginR = 40 : cfg.p.MarginT = 30 : cfg.p.MarginB = 40
         cfg.p.BodyT = 130
     End Sub

@@ -47,9 +47,22 @@ Module mPrint
         gfx.DrawString(s, font, brush, New XPoint(pt.X, pt.Y), XStringFormats.TopLeft)
     End Sub
 
+    ''' <summary>
+    ''' The image is read through System.Drawing and handed on as a plain PNG, which PDFsharp's own
+    ''' importer reads whatever the file's format or depth was.
+    ''' </summary>
+    Private Function LoadImage(ByVal f As String) As XImage
+        Dim ms As New System.IO.MemoryStream
+        Using bmp As New System.Drawing.Bitmap(f)
+            bmp.Save(ms, System.Drawing.Imaging.ImageFormat.Png)
+        End Using
+        ms.Position = 0
+        Return XImage.FromStream(ms)
+    End Function
+
     Public Sub PDF_SetLayout(ByRef cfg As tCfgLayout, ByVal sDirImg As String)
         If GlobalFontSettings.FontResolver Is Nothing Then GlobalFontSettings.FontResolver = New cFontResolver
-        fBody = New XFont("Body", 10, XFontStyleEx.Regular)
+        fBody = New XFont("Body", 7, XFontStyleEx.Regular)
         fTitle = New XFont("Body", 16, XFontStyleEx.Bold)
         fFooter = New XFont("Body", 8, XFontStyleEx.Regular)
         If cfg.p.BodyT = 0 Then Get_CfgLayout(myCfg.DirSys, cfg, myCpy)
@@ -90,7 +103,7 @@ Module mPrint
         Using gfx As XGraphics = XGraphics.FromPdfPage(doc.Pages(doc.PageCount - 1), XGraphicsPdfPageOptions.Append)
             Dim f As String = System.IO.Path.Combine(sDirImg, If(cfg.imgLogo, ""))
             If cfg.imgLogo <> "" AndAlso System.IO.File.Exists(f) Then
-                Using img As XImage = XImage.FromFile(f)
+                Using img As XImage = LoadImage(f)
                     Dim h As Double = Math.Min(80, img.PointHeight)
                     Dim w As Double = img.PointWidth * h / img.PointHeight
                     gfx.DrawImage(img, x, y, w, h)
@@ -115,7 +128,7 @@ Module mPrint
             Dim w As Double = page.Width.Point, h As Double = page.Height.Point
             Using gfx As XGraphics = XGraphics.FromPdfPage(page, XGraphicsPdfPageOptions.Append)
                 If cfg.imgHdr <> "" AndAlso System.IO.File.Exists(f) Then
-                    Using img As XImage = XImage.FromFile(f)
+                    Using img As XImage = LoadImage(f)
                         Dim iw As Double = w - cfg.p.MarginL - cfg.p.MarginR
                         Dim ih As Double = Math.Min(cfg.p.BodyT - cfg.p.MarginT - 10, img.PointHeight * iw / img.PointWidth)
                         gfx.DrawImage(img, cfg.p.MarginL, cfg.p.MarginT, img.PointWidth * ih / img.PointHeight, ih)
