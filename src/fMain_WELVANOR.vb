@@ -134,6 +134,8 @@ Public Class fMain_WELVANOR
         mnuMDI.Checked = (Not Not myCfgGeneral.mdi)
         mnuTrash2.Checked = Not Not myCfgGeneral.trash
         mnuTrash.Visible = mnuTrash2.Checked
+        cmnuOpenAnag.Items.Add("1331 Elenco impianti", Nothing, AddressOf OpenPanels)
+        cmnuOpenAnag.Items.Add("7001 Elenco clienti", Nothing, AddressOf OpenCust)
         TXTonTAG(Me)
         SetFormLayout(Me, Me, myCfgDrawing, 1)
         GetAllTXT(Me, Nothing, cnMain)

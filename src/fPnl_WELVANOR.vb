@@ -136,7 +136,7 @@ part2:
 
         ' // Se c'è la finestra del cestino aperta sistema gli elementi
         For Each k In Application.OpenForms
-            If LCase(k.name) = "ftrash" Then
+            If LCase(k.name) = "ftrash_welvanor" Then
                 k.LoadTblItems(AnagType.obFile)
                 Exit For
             End If

@@ -95,33 +95,403 @@ Partial Public Class fPrg_WELVANOR
     ''' </summary>
     Friend WithEvents sps As New Speech.Synthesis.SpeechSynthesizer
 
-    ' Filled with the programming editor and the panel link.
+    ' Filled with the panel link.
     Public Sub StartComm(address As String, byWeb As Boolean, s As String)
-    End Sub
-
-    Private Sub LoadData(id As Long, ix As Integer, cn As OleDbConnection, g As mClasses.cGRD, buf As List(Of Byte))
-    End Sub
-
-    Private Sub EditData(row As Integer, col As Integer)
-    End Sub
-
-    Private Sub RefreshNode2(n As TreeNode, cn As OleDbConnection, buf As List(Of Byte))
-    End Sub
-
-    Private Sub TRW2_SetMenu1()
-    End Sub
-
-    Private Sub CmdMenuHandler()
-    End Sub
-
-    Private Sub SendCommandSingleParameter(cmdix As Integer, text As String)
     End Sub
 
     Private Sub RefreshItem(it As ListViewItem, iml As ImageList, stato As Object, pnl As Byte, cn As OleDbConnection)
     End Sub
 
+    Private Sub SendCommandSingleParameter(cmdix As Integer, text As String)
+    End Sub
+
+    ''' <summary>
+    ''' The value list that a drop-down cell offers, shown under the cell.
+    ''' </summary>
+    Friend cmnuDdw As New ContextMenuStrip
+
+    Private Sub fPrg_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+        GetAllTXT(Me, Nothing, cnMain)
+        For Each m In {cmnuTRW1, cmnuTRW2, cmnuGRD, cmnuLsw1, cmnuLsw2, cmnuLsw3, cmnuLsw4}
+            GetAllTXT(m, Nothing, cnMain)
+        Next
+        Set_Toolbar_Size(tlb, myCfgGeneral.icon_size)
+        Set_Toolbar_MDI(tlb, myCfgGeneral.mdi)
+        Set_Menu_MDI(mnu, myCfgGeneral.mdi)
+        SetFormLayout(Me, fMain_WELVANOR, myCfgDrawing, 1)
+
+        myComm = New cComm2
+        myComm.Prg.AddRange(IO.File.ReadAllBytes(myPrgFile))
+        myCN = New OleDbConnection
+        OpenConnection(IO.Path.Combine(myCfg.DirSys, myComm.Prg(0).ToString & cEXT_MDB), myCN)
+        vIT = New List(Of String)
+        sNotConnected = GetTXT(7003, cnMain)
+        myEvents = New cEvents(cnMain.ConnectionString)
+
+        grd = New mClasses.cGRD With {.Dock = DockStyle.Fill, .ContextMenuStrip = cmnuGRD, .ReadOnly = True, .AllowUserToAddRows = False,
+            .AllowUserToDeleteRows = False, .AllowUserToResizeRows = False, .RowHeadersVisible = False, .MultiSelect = False,
+            .SelectionMode = DataGridViewSelectionMode.CellSelect, .AutoSizeColumnsMode = DataGridViewAutoSizeColumnsMode.AllCells}
+        pGrd.Controls.Add(grd)
+        trw1 = New mClasses.cTRW With {.Dock = DockStyle.Fill, .HideSelection = False, .ContextMenuStrip = cmnuTRW1}
+        sp1.Panel1.Controls.Add(trw1)
+        trw2 = New mClasses.cTRW With {.Dock = DockStyle.Fill, .HideSelection = False, .ContextMenuStrip = cmnuTRW2}
+        sp1.Panel2.Controls.Add(trw2)
+        lsw.Dock = DockStyle.Fill
+        lsw.BringToFront()
+        AddHandler grd.CellPainting, AddressOf grd_CellPainting
+        AddHandler grd.KeyDown, AddressOf grd_KeyDown
+        AddHandler grd.SelectionChanged, AddressOf grd_SelectionChanged
+        AddHandler grd.CurrentCellChanged, AddressOf grd_CurrentCellChanged
+        AddHandler grd.CellDoubleClick, AddressOf grd_CellDoubleClick
+        AddHandler grd.KeyPress, AddressOf grd_KeyPress
+        AddHandler btnTest.Click, AddressOf btnTest_Click
+        AddHandler mnuTest.Click, AddressOf btnTest_Click
+        AddHandler mnuTxtExport.Click, AddressOf mnuTxtExport_Click
+        AddHandler mnuTxtImport.Click, AddressOf mnuTxtImport_Click
+
+        Text = IO.Path.GetFileName(myPrgFile)
+        lblPath.Text = ""
+        sp2.Panel2Collapsed = True
+        spLog.Panel2Collapsed = Not mnuLog.Checked
+        TRW1_Load()
+        CmdMenuHandler()
+    End Sub
+
+    Private Sub mnuClose_Click(sender As Object, e As EventArgs) Handles mnuClose.Click
+        Close()
+    End Sub
+
+    Private Sub fPrg_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
+        If Tag <> "FORCECLOSING" AndAlso SomethingToSave Then
+            Dim myMsg As Integer = MsgBox(GetTXT(723, cnMain), MsgBoxStyle.AbortRetryIgnore Or MsgBoxStyle.OkCancel Or MsgBoxStyle.DefaultButton3, myCfg.SoftwareName)
+            If myMsg = vbYes Then
+                SavePrg(Nothing, Nothing)
+            ElseIf myMsg = vbCancel Then
+                e.Cancel = True
+                Exit Sub
+            End If
+        End If
+        ClosePrgValAna(myPrgFile)
+        EraseConnection(myCN, False)
+        sps.Dispose()
+    End Sub
+
+    Private Sub fPrg_KeyDown(sender As Object, e As KeyEventArgs) Handles Me.KeyDown
+        If e.KeyCode = Keys.Escape Then
+            txtAUX.Visible = False
+            sp2.Panel2Collapsed = True
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' The tree of the model: the struct elements (view2 0) under each parent, the XML
+    ''' description left out.
+    ''' </summary>
+    Private Sub TRW1_Load()
+        trw1.Nodes.Clear()
+        TRW1_AddNodes(trw1.Nodes, 0)
+    End Sub
+
+    Private Sub TRW1_AddNodes(nodes As TreeNodeCollection, idp As Long)
+        Dim cmd As New OleDbCommand("SELECT * FROM struct WHERE idp=? AND view2=0 AND del=0 AND txt<>'XML' ORDER BY ord", myCN)
+        cmd.Parameters.AddWithValue("@idp", idp)
+        Dim rd As OleDbDataReader = cmd.ExecuteReader
+        Do While rd.Read
+            If rd("adv") <> 0 And Not btnAdvMinus.Visible Then Continue Do
+            Dim n As TreeNode = nodes.Add(rd("id").ToString, If(rd("lng") > 0, GetTXT(rd("lng"), cnMain), rd("txt").ToString))
+            n.Tag = cID & rd("id").ToString
+            TRW1_AddNodes(n.Nodes, rd("id"))
+        Loop
+        rd.Close()
+        cmd.Dispose()
+    End Sub
+
+    ''' <summary>
+    ''' A block with instances lists them in trw2 and shows the first; any other node shows its own
+    ''' parameters.
+    ''' </summary>
+    Private Sub trw1_AfterSelect(sender As Object, e As TreeViewEventArgs) Handles trw1.AfterSelect
+        n1 = e.Node
+        txtAUX.Visible = False
+        sp2.Panel2Collapsed = True
+        trw2.Nodes.Clear()
+        trw2.Tag = ""
+        Dim id As Long = Val(GetParameter(n1.Tag, cID))
+        Dim maxi As Integer = Val(GetFieldValue("SELECT maxi FROM struct WHERE id=" & id.ToString, "maxi", myCN))
+        For ix As Integer = 1 To maxi
+            Dim n As TreeNode = trw2.Nodes.Add("")
+            n.Tag = cID & id.ToString & " " & cIX & ix.ToString
+            RefreshNode2(n, myCN, myComm.Prg)
+        Next
+        sp1.Panel2Collapsed = (trw2.Nodes.Count = 0)
+        lblPath.Text = n1.FullPath
+        If trw2.Nodes.Count > 0 Then
+            trw2.SelectedNode = trw2.Nodes(0)
+        Else
+            LoadData(id, 0, myCN, grd, myComm.Prg)
+        End If
+        CmdMenuHandler()
+    End Sub
+
+    Private Sub trw2_AfterSelect(sender As Object, e As TreeViewEventArgs) Handles trw2.AfterSelect
+        n2 = e.Node
+        txtAUX.Visible = False
+        sp2.Panel2Collapsed = True
+        lblPath.Text = n1.FullPath & " \ " & n2.Text
+        LoadData(Val(GetParameter(n2.Tag, cID)), Val(GetParameter(n2.Tag, cIX)), myCN, grd, myComm.Prg)
+        TRW2_SetMenu1()
+    End Sub
+
+    Private Sub trw_NodeMouseClick(sender As Object, e As TreeNodeMouseClickEventArgs) Handles trw1.NodeMouseClick, trw2.NodeMouseClick
+        If e.Button = MouseButtons.Right Then sender.SelectedNode = e.Node
+    End Sub
+
+    ''' <summary>
+    ''' The parameters of struct node id for instance ix: the label, then the value as the cell
+    ''' type shows it; the Tag keeps the keys that EditData and the painting read.
+    ''' </summary>
+    Private Sub LoadData(id As Long, ix As Integer, cn As OleDbConnection, g As mClasses.cGRD, buf As List(Of Byte))
+        LoadingData = True
+        g.Rows.Clear()
+        g.Columns.Clear()
+        g.Columns.Add("txt", "")
+        g.Columns.Add("value", "")
+        Dim cmd As New OleDbCommand("SELECT * FROM structd WHERE idp=? ORDER BY ord", cn)
+        cmd.Parameters.AddWithValue("@idp", id)
+        Dim rd As OleDbDataReader = cmd.ExecuteReader
+        Do While rd.Read
+            If rd("adv") <> 0 And Not btnAdvMinus.Visible Then Continue Do
+            Dim r As Integer = g.Rows.Add(If(rd("lng") > 0, GetTXT(rd("lng"), cnMain), rd("txt").ToString), "")
+            g.Rows(r).Cells(0).Style = g.ColumnHeadersDefaultCellStyle
+            If rd("adv") <> 0 Then g.Rows(r).Cells(1).Style.ForeColor = AdvColor
+            FillCell(g.Rows(r).Cells(1), rd, ix, cn, buf)
+        Loop
+        rd.Close()
+        cmd.Dispose()
+        g.AutoResizeColumns()
+        LoadingData = False
+    End Sub
+
+    Private Sub FillCell(c As DataGridViewCell, rd As OleDbDataReader, ix As Integer, cn As OleDbConnection, buf As List(Of Byte))
+        Dim t As Integer = rd("type"), t2 As Integer = rd("type2")
+        Dim v As String = If(t = cType_Object, t2.ToString, Prg_GetValue(ix, 0, rd, cn, buf))
+        c.Tag = cID & rd("id").ToString & " " & cIX & ix.ToString & " " & cIXP & "0 " & cSTRUCT_TYPE & t.ToString & " " & cSTRUCT_TYPE2 & t2.ToString &
+            " " & cSTRUCT_TBL & rd("tbl").ToString & " " & cSTRUCT_MINV & rd("minv").ToString & " " & cSTRUCT_MAXV & rd("maxv").ToString & " " & cVALUE & v.Replace(" ", "")
+        Dim s As String = v
+        Select Case t
+            Case cType_TextBox
+                If {cTxt_Pwd, cTxt_NumPwd, cTxt_NumCodePwd}.Contains(t2) Then s = StrDup(v.Length, "*")
+            Case cType_CheckBox
+                Dim pair() As String = {Chr(cAsc_Chk), cUNCHK}
+                Select Case t2
+                    Case cCbx_HL : pair = {cHIGH, cLOW}
+                    Case cCbx_ANDOR : pair = {cAND, cOR}
+                    Case cCbx_MINSEC : pair = {cMIN, cSEC}
+                    Case cCbx_01 : pair = {"1", "0"}
+                End Select
+                s = If(v = "0", pair(1), pair(0))
+            Case cType_DropDown, cType_DropDownSpecial, cType_DropDownStato
+                s = GetFieldValue("SELECT txt FROM tbl WHERE idP=" & Val(rd("tbl")).ToString & " AND map=" & Val(v).ToString, "txt", cn)
+                If s = "" Then s = v
+            Case cType_Object
+                Dim l As New List(Of String)
+                Dim cmd As New OleDbCommand("SELECT * FROM tbl WHERE idP=? AND map=?", cn)
+                cmd.Parameters.AddWithValue("@idP", Val(rd("tbl")))
+                cmd.Parameters.AddWithValue("@map", t2)
+                Dim rt As OleDbDataReader = cmd.ExecuteReader
+                If rt.Read Then
+                    For i As Integer = 1 To rt("rip")
+                        If Prg_GetValue(i, ix, rt, cn, buf) <> "0" Then l.Add(i.ToString)
+                    Next
+                End If
+                rt.Close()
+                cmd.Dispose()
+                s = String.Join(",", l)
+        End Select
+        c.Value = s
+    End Sub
+
+    ''' <summary>
+    ''' The editor that fits the cell: a text box over it, a toggle, the list of values or the
+    ''' check list of objects.
+    ''' </summary>
+    Private Sub EditData(row As Integer, col As Integer)
+        If row < 0 Or col < 1 Then Exit Sub
+        Dim c As DataGridViewCell = grd.Rows(row).Cells(col)
+        If c.Tag Is Nothing Then Exit Sub
+        EditCellRow = row : EditCellColumn = col
+        grd.CurrentCell = c
+        Dim v As String = GetParameter(c.Tag, cVALUE)
+        Select Case Val(GetParameter(c.Tag, cSTRUCT_TYPE))
+            Case cType_TextBox
+                If Val(GetParameter(c.Tag, cSTRUCT_TYPE2)) = cTxt_RGB Then
+                    CD.Color = GetColor(v)
+                    If CD.ShowDialog() = DialogResult.OK Then SaveCell(c, CD.Color.R & "," & CD.Color.G & "," & CD.Color.B)
+                    Exit Sub
+                End If
+                txtAUX.Bounds = txtAUX.Parent.RectangleToClient(grd.RectangleToScreen(grd.GetCellDisplayRectangle(col, row, False)))
+                txtAUX.Text = If(c.Value.ToString.Trim("*"c) = "", v, c.Value)
+                txtAUX.Visible = True
+                txtAUX.BringToFront()
+                txtAUX.Focus()
+                txtAUX.SelectAll()
+            Case cType_CheckBox
+                SaveCell(c, If(v = "0", "1", "0"))
+            Case cType_DropDown, cType_DropDownSpecial, cType_DropDownStato
+                cmnuDdw.Items.Clear()
+                Dim cmd As New OleDbCommand("SELECT * FROM tbl WHERE idP=? ORDER BY map", myCN)
+                cmd.Parameters.AddWithValue("@idP", Val(GetParameter(c.Tag, cSTRUCT_TBL)))
+                Dim rd As OleDbDataReader = cmd.ExecuteReader
+                Do While rd.Read
+                    Dim map As String = rd("map").ToString
+                    Dim it As ToolStripMenuItem = cmnuDdw.Items.Add(rd("txt").ToString, Nothing, Sub() SaveCell(c, map))
+                    it.Checked = (map = v)
+                Loop
+                rd.Close()
+                cmd.Dispose()
+                Dim r As Rectangle = grd.GetCellDisplayRectangle(col, row, False)
+                cmnuDdw.Show(grd, r.Left, r.Bottom)
+            Case cType_Object
+                LoadingData = True
+                lsw.Items.Clear()
+                Dim cmd As New OleDbCommand("SELECT * FROM tbl WHERE idP=? AND map=?", myCN)
+                cmd.Parameters.AddWithValue("@idP", Val(GetParameter(c.Tag, cSTRUCT_TBL)))
+                cmd.Parameters.AddWithValue("@map", Val(v))
+                Dim rd As OleDbDataReader = cmd.ExecuteReader
+                If rd.Read Then
+                    For i As Integer = 1 To rd("rip")
+                        Dim it As ListViewItem = lsw.Items.Add(Format(i, "000") & " - " & Prg_GetObjTxt(i, 0, rd("nbr"), rd("sbr"), rd("offsetr"), myComm.Prg))
+                        it.Checked = Prg_GetValue(i, Val(GetParameter(c.Tag, cIX)), rd, myCN, myComm.Prg) <> "0"
+                        it.Font = If(it.Checked, myCfgDrawing.FontBold, myCfgDrawing.Font)
+                    Next
+                End If
+                rd.Close()
+                cmd.Dispose()
+                sp2.Panel2Collapsed = False
+                LoadingData = False
+        End Select
+    End Sub
+
+    ''' <summary>
+    ''' Writes a value into the image through the cell's structd row, then shows it again.
+    ''' </summary>
+    Private Sub SaveCell(c As DataGridViewCell, value As String)
+        Dim cmd As New OleDbCommand("SELECT * FROM structd WHERE id=?", myCN)
+        cmd.Parameters.AddWithValue("@id", Val(GetParameter(c.Tag, cID)))
+        Dim rd As OleDbDataReader = cmd.ExecuteReader
+        If rd.Read Then
+            Dim ix As Integer = Val(GetParameter(c.Tag, cIX))
+            Prg_SetValue(value, ix, 0, rd, myCN, myComm.Prg)
+            FillCell(c, rd, ix, myCN, myComm.Prg)
+            grd.AutoResizeColumns()
+            SomethingToSave = True
+        End If
+        rd.Close()
+        cmd.Dispose()
+        If trw2.SelectedNode IsNot Nothing Then RefreshNode2(trw2.SelectedNode, myCN, myComm.Prg)
+    End Sub
+
+    Private Sub txtAUX_KeyDown(sender As Object, e As KeyEventArgs) Handles txtAUX.KeyDown
+        If e.KeyCode = Keys.Enter Then
+            e.SuppressKeyPress = True
+            tmrSaveData.Enabled = True
+        ElseIf e.KeyCode = Keys.Escape Then
+            txtAUX.Visible = False
+            grd.Focus()
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' Commits the text box: numbers stay within minv..maxv, codes are digits with minv..maxv of
+    ''' them; anything else is refused with text 7004 and the box stays open.
+    ''' </summary>
+    Private Sub tmrSaveData_Tick(sender As Object, e As EventArgs) Handles tmrSaveData.Tick
+        tmrSaveData.Enabled = False
+        If Not txtAUX.Visible Or EditCellRow < 0 Then Exit Sub
+        Dim c As DataGridViewCell = grd.Rows(EditCellRow).Cells(EditCellColumn)
+        Dim s As String = txtAUX.Text
+        Dim minv As Integer = Val(GetParameter(c.Tag, cSTRUCT_MINV)), maxv As Integer = Val(GetParameter(c.Tag, cSTRUCT_MAXV))
+        Dim ok As Boolean = True
+        Select Case Val(GetParameter(c.Tag, cSTRUCT_TYPE2))
+            Case cTxt_Num, cTxt_NumPwd
+                ok = IsNumeric(s) AndAlso (maxv <= minv OrElse (Val(s) >= minv And Val(s) <= maxv))
+            Case cTxt_NumCode, cTxt_NumCodePwd
+                ok = s.All(AddressOf Char.IsDigit) AndAlso (maxv <= minv OrElse (s.Length >= minv And s.Length <= maxv))
+        End Select
+        If Not ok Then
+            MsgBox(GetTXT(7004, cnMain), MsgBoxStyle.Exclamation, myCfg.SoftwareName)
+            txtAUX.Focus()
+            Exit Sub
+        End If
+        txtAUX.Visible = False
+        SaveCell(c, s)
+        grd.Focus()
+    End Sub
+
+    Private Sub lsw_ItemChecked(sender As Object, e As ItemCheckedEventArgs) Handles lsw.ItemChecked
+        If LoadingData Or grd.CurrentCell Is Nothing Then Exit Sub
+        SomethingToSave = True
+        Dim cmd As New OleDbCommand("SELECT * FROM structd WHERE id=?", myCN)
+        cmd.Parameters.AddWithValue("@id", Val(GetParameter(grd.CurrentCell.Tag, cID)))
+        Dim rd As OleDbDataReader = cmd.ExecuteReader
+        If rd.Read Then FillCell(grd.CurrentCell, rd, Val(GetParameter(grd.CurrentCell.Tag, cIX)), myCN, myComm.Prg)
+        rd.Close()
+        cmd.Dispose()
+    End Sub
+
+    ''' <summary>
+    ''' An instance node reads "001 - name" from the image (or the block text and the number).
+    ''' </summary>
+    Private Sub RefreshNode2(n As TreeNode, cn As OleDbConnection, buf As List(Of Byte))
+        Dim ix As Integer = Val(GetParameter(n.Tag, cIX))
+        Dim cmd As New OleDbCommand("SELECT * FROM struct WHERE id=?", cn)
+        cmd.Parameters.AddWithValue("@id", Val(GetParameter(n.Tag, cID)))
+        Dim rd As OleDbDataReader = cmd.ExecuteReader
+        If rd.Read Then
+            Dim s As String = If(rd("nbr") > 0, Prg_GetObjTxt(ix, rd("tblr"), rd("nbr"), rd("sbr"), rd("offsetr"), buf), rd("txt").ToString & " " & ix.ToString)
+            n.Text = Format(ix, "000") & " - " & s
+        End If
+        rd.Close()
+        cmd.Dispose()
+    End Sub
+
+    Private Sub TRW2_SetMenu1()
+        Dim menuMode As Boolean = trw2.Tag <> ""
+        cmnuTrw2New.Visible = menuMode
+        cmnuTrw2Del.Visible = menuMode
+        cmnuTrw2Copy.Enabled = trw2.SelectedNode IsNot Nothing
+        cmnuTrw2Paste.Enabled = sNodeTagToCopy <> ""
+        cmnuTrw2Rec.Enabled = myComm.IsRunning AndAlso GetNumRipBlock(trw2) > 0
+        cmnuTrw2Send.Enabled = cmnuTrw2Rec.Enabled
+        mnuEdit.DropDown = cmnuTRW2
+        mnuEdit.Enabled = True
+    End Sub
+
+    ''' <summary>
+    ''' The commands follow the tab and the link: the transfers only while connected, the
+    ''' advanced view only on the programming tab.
+    ''' </summary>
+    Private Sub CmdMenuHandler()
+        Dim run As Boolean = myComm IsNot Nothing AndAlso myComm.IsRunning
+        btnStart.Enabled = Not run : mnuStart.Enabled = Not run
+        btnStop.Enabled = run : mnuStop.Enabled = run
+        For Each it As ToolStripItem In {btnMem, btnMemStop, btnDownload, btnDownloadStop, btnUpload, btnUploadStop, btnTest, mnuMem, mnuMemStop,
+                                         mnuSend, mnuSendNoCode, mnuSendStop, mnuRec, mnuRecStop, mnuTest, mnuSendXML, mnuUpdateFW, mnuStopUpdateFW}
+            it.Enabled = run
+        Next
+        Dim prg As Boolean = tbsMain.SelectedTab Is tabPRG
+        btnAdvPlus.Enabled = prg : btnAdvMinus.Enabled = prg : mnuAdvPlus.Enabled = prg : mnuAdvMinus.Enabled = prg
+        mnuEdit.DropDown = If(prg, cmnuGRD, Nothing)
+        mnuEdit.Enabled = prg
+    End Sub
+
+    ''' <summary>
+    ''' A colour value is "R,G,B"; anything else paints black.
+    ''' </summary>
     Private Function GetColor(s As String) As Color
-        Return Color.Empty
+        Dim c() As String = s.Split(","c)
+        If c.Length <> 3 OrElse Not c.All(Function(x) IsNumeric(x)) Then Return Color.Black
+        Return Color.FromArgb(Val(c(0)) And 255, Val(c(1)) And 255, Val(c(2)) And 255)
     End Function
 
 End Class

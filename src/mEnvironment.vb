@@ -234,17 +234,113 @@ Module mEnvironment
         If Prg_GetObjTxt2 = "" Then Prg_GetObjTxt2 = GetFieldValue("SELECT txt FROM obj WHERE obj='" & obj.Replace("'", "''") & "'", "txt", cnMain) & " " & ix.ToString
     End Function
 
-    ' Filled with the programming editor (struct, structd, tbl and tblcalc rows).
-    Public Function Prg_GetValue(ByVal ix As Integer, ByVal ixP As Integer, ByVal rs As OleDbDataReader, ByVal cn As OleDbConnection, ByVal buf As List(Of Byte)) As String
-        Throw New NotImplementedException
+    ''' <summary>
+    ''' Where the value of a struct, structd or tbl row lies for instance ix (1-based, 0 = none) inside
+    ''' parent instance ixP: sb + offset*(ix-1), moved by offset2 (cOffset_Div8 one byte every 8
+    ''' instances, cOffset_Mod8) and by offsetrip*(ixP-1).
+    ''' </summary>
+    Private Function Prg_Address(ByVal rs As OleDbDataReader, ByVal ix As Integer, ByVal ixP As Integer) As Long
+        Dim i As Integer = Math.Max(ix, 1) - 1
+        Dim p As Long = rs("sb") + CLng(rs("offset")) * i
+        Select Case rs("offset2")
+            Case cOffset_Div8 : p += i \ 8
+            Case cOffset_Mod8 : p += i Mod 8
+        End Select
+        If ixP > 0 Then p += CLng(rs("offsetrip")) * (ixP - 1)
+        Return p
     End Function
 
+    ''' <summary>
+    ''' The bits of the byte that hold the value: mb, or the instance's own bit for cMB_IxMask and
+    ''' the parent's for cMB_IxpMask; 0 means the whole nb bytes.
+    ''' </summary>
+    Private Function Prg_Mask(ByVal rs As OleDbDataReader, ByVal ix As Integer, ByVal ixP As Integer) As Integer
+        Select Case rs("mb")
+            Case cMB_IxMask : Return 1 << ((Math.Max(ix, 1) - 1) Mod 8)
+            Case cMB_IxpMask : Return 1 << ((Math.Max(ixP, 1) - 1) Mod 8)
+            Case Else : Return rs("mb") And 255
+        End Select
+    End Function
+
+    Private Function Prg_IsText(ByVal rs As OleDbDataReader) As Boolean
+        Return rs("type") = cType_TextBox AndAlso Not {cTxt_Num, cTxt_NumPwd, cTxt_RGB}.Contains(rs("type2"))
+    End Function
+
+    ''' <summary>
+    ''' The raw value: the text of a text box, "R,G,B" for a colour, otherwise the number (masked
+    ''' bits shifted down, or nb bytes high byte first).
+    ''' </summary>
+    Public Function Prg_GetValue(ByVal ix As Integer, ByVal ixP As Integer, ByVal rs As OleDbDataReader, ByVal cn As OleDbConnection, ByVal buf As List(Of Byte)) As String
+        Dim p As Long = Prg_Address(rs, ix, ixP)
+        Dim nb As Integer = Math.Max(CInt(rs("nb")), 1)
+        If p < 0 OrElse p + nb > buf.Count Then Return ""
+        If Prg_IsText(rs) Then Return Prg_GetObjTxt(1, 0, nb, p, 0, buf)
+        If rs("type") = cType_TextBox AndAlso rs("type2") = cTxt_RGB Then Return String.Join(",", buf.GetRange(p, 3))
+        Dim m As Integer = Prg_Mask(rs, ix, ixP)
+        Dim v As Long = 0
+        If m <> 0 Then
+            v = buf(p) And m
+            Do While (m And 1) = 0
+                m >>= 1 : v >>= 1
+            Loop
+        Else
+            For i As Integer = 0 To nb - 1
+                v = v * 256 + buf(p + i)
+            Next
+        End If
+        Return v.ToString
+    End Function
+
+    ''' <summary>
+    ''' Writes a value as Prg_GetValue reads it; the check marks and the High/AND/min pairs of the
+    ''' check boxes stand for 1 and 0.
+    ''' </summary>
     Public Sub Prg_SetValue(ByVal value As String, ByVal ix As Integer, ByVal ixP As Integer, ByVal rs As OleDbDataReader, ByVal cn As OleDbConnection, ByVal buf As List(Of Byte))
-        Throw New NotImplementedException
+        Select Case value
+            Case Chr(cAsc_Chk), cHIGH, cAND, cMIN : value = "1"
+            Case cUNCHK, cLOW, cOR, cSEC : value = "0"
+        End Select
+        Dim p As Long = Prg_Address(rs, ix, ixP)
+        Dim nb As Integer = Math.Max(CInt(rs("nb")), 1)
+        If p < 0 OrElse p + nb > buf.Count Then Exit Sub
+        If Prg_IsText(rs) Then
+            Prg_SetObjTxt(value, 1, 0, nb, p, 0, buf)
+        ElseIf rs("type") = cType_TextBox AndAlso rs("type2") = cTxt_RGB Then
+            Dim c() As String = value.Split(","c)
+            For i As Integer = 0 To Math.Min(c.Length, 3) - 1
+                buf(p + i) = CByte(Val(c(i)) And 255)
+            Next
+        ElseIf Prg_Mask(rs, ix, ixP) <> 0 Then
+            Dim m As Integer = Prg_Mask(rs, ix, ixP), k As Integer = m, v As Integer = Val(value)
+            Do While (k And 1) = 0
+                k >>= 1 : v <<= 1
+            Loop
+            buf(p) = (buf(p) And Not m) Or (v And m)
+        Else
+            Dim v As Long = Val(value)
+            For i As Integer = nb - 1 To 0 Step -1
+                buf(p + i) = v And 255 : v >>= 8
+            Next
+        End If
     End Sub
 
+    ''' <summary>
+    ''' True (leave instance ix out) when every tblcalc row of group idCalc finds its value in the
+    ''' masked byte sb + offsetrip*(ix-1).
+    ''' </summary>
     Public Function CheckCalcValue(ByVal ix As Integer, ByVal idCalc As Long, ByVal cn As OleDbConnection, ByVal buf As List(Of Byte)) As Boolean
-        Throw New NotImplementedException
+        Dim cmd As New OleDbCommand("SELECT * FROM tblcalc WHERE idP=? ORDER BY id", cn)
+        cmd.Parameters.AddWithValue("@idP", idCalc)
+        Dim rd As OleDbDataReader = cmd.ExecuteReader
+        Dim skip As Boolean = rd.HasRows
+        Do While rd.Read
+            Dim p As Long = rd("sb") + CLng(rd("offsetrip")) * (Math.Max(ix, 1) - 1)
+            Dim m As Integer = If(rd("mb") = 0, 255, rd("mb"))
+            If p >= buf.Count OrElse (buf(p) And m) <> rd("value") Then skip = False
+        Loop
+        rd.Close()
+        cmd.Dispose()
+        Return skip
     End Function
 
 End Module

@@ -8,8 +8,8 @@ CREATE TABLE txt (id INTEGER PRIMARY KEY, txt TEXT COLLATE NOCASE);
 
 -- Operators and customers; lvl holds the encrypted level name (customers: GUEST).
 CREATE TABLE rubrica (id INTEGER PRIMARY KEY, del INTEGER DEFAULT 0, lvl TEXT COLLATE NOCASE, name TEXT COLLATE NOCASE, to0 TEXT COLLATE NOCASE, gsm TEXT COLLATE NOCASE, email TEXT COLLATE NOCASE);
-INSERT INTO rubrica VALUES (1, 0, '0326262431', 'Mario Rossi', 'Via Roma 1', '+39 333 0000001', 'mario.rossi@example.com');
-INSERT INTO rubrica VALUES (2, 0, '0326262431', 'Anna Bianchi', 'Corso Italia 5', '+39 333 0000002', 'anna.bianchi@example.com');
+INSERT INTO rubrica VALUES (1, 0, '', 'Mario Rossi', 'Via Roma 1', '+39 333 0000001', 'mario.rossi@example.com');
+INSERT INTO rubrica VALUES (2, 0, '', 'Anna Bianchi', 'Corso Italia 5', '+39 333 0000002', 'anna.bianchi@example.com');
 
 CREATE TABLE impianti (id INTEGER PRIMARY KEY, name TEXT COLLATE NOCASE, prg TEXT COLLATE NOCASE, tel TEXT COLLATE NOCASE, ip TEXT COLLATE NOCASE, tcp TEXT COLLATE NOCASE DEFAULT '0', idr INTEGER DEFAULT 0, del INTEGER DEFAULT 0, fav TEXT COLLATE NOCASE, eol0 INTEGER DEFAULT 0, eol1 INTEGER DEFAULT 0, tm0 INTEGER DEFAULT 0, tm1 INTEGER DEFAULT 0, fw0 INTEGER DEFAULT 0, fw1 INTEGER DEFAULT 0);
 INSERT INTO impianti (id, name, prg, tel, ip, tcp, idr) VALUES (1, 'Villa Rossi', '', '000 0000000', '127.0.0.1', '0', 1);

@@ -20,7 +20,7 @@ Friend Module Install
         Dim root As String = IO.Path.Combine(IO.Path.GetTempPath(), "dratarex-" & Guid.NewGuid.ToString("N"))
         Dim sys As String = IO.Path.Combine(root, "sys")
         IO.Directory.CreateDirectory(IO.Path.Combine(sys, "cfg"))
-        For Each f In IO.Directory.GetFiles(BuildSys(), "*.mdb")
+        For Each f In IO.Directory.GetFiles(BuildSys()).Where(Function(x) {".mdb", ".prg"}.Contains(IO.Path.GetExtension(x)))
             IO.File.Copy(f, IO.Path.Combine(sys, IO.Path.GetFileName(f)))
         Next
         For Each f In IO.Directory.GetFiles(IO.Path.Combine(BuildSys(), "cfg"))
@@ -67,3 +67,30 @@ Friend Module Install
     End Function
 
 End Module
+
+''' <summary>
+''' Answers the next modal window that the code opens (a message box, a dialog) with result, as
+''' the user's click would; prepare runs on that window first.
+''' </summary>
+Friend Class Answer
+    Implements IDisposable
+    Private ReadOnly t As New System.Windows.Forms.Timer With {.Interval = 200}
+    Public Seen As New List(Of String)
+
+    Public Sub New(result As System.Windows.Forms.DialogResult, Optional prepare As Action(Of System.Windows.Forms.Form) = Nothing)
+        AddHandler t.Tick, Sub()
+                               For Each f In System.Windows.Forms.Application.OpenForms.Cast(Of System.Windows.Forms.Form).ToList
+                                   If f.Modal Then
+                                       Seen.Add(String.Join(" ", f.Controls.Cast(Of System.Windows.Forms.Control).Select(Function(c) c.Text)) & f.Text)
+                                       If prepare IsNot Nothing Then prepare(f)
+                                       f.DialogResult = result
+                                   End If
+                               Next
+                           End Sub
+        t.Start()
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        t.Dispose()
+    End Sub
+End Class

@@ -1,0 +1,73 @@
+Imports DrataRex
+Imports System.Windows.Forms
+
+Public Class AnagTests
+    Implements IDisposable
+
+    Private ReadOnly main As fMain_WELVANOR
+
+    Public Sub New()
+        NewInstall()
+        Align()
+        Get_CfgGeneral(myCfg.DirSys, myCfgGeneral, "")
+        main = DrataRex.My.MyProject.Forms.fMain_WELVANOR
+        main.Show()
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        main.Dispose()
+        EraseConnection(cnMain, False)
+    End Sub
+
+    Private Function Trash() As fTrash_WELVANOR
+        Dim t = DrataRex.My.MyProject.Forms.fTrash_WELVANOR
+        t.MdiParent = main
+        t.Show()
+        Return t
+    End Function
+
+    <Fact>
+    Public Sub NewInstallationOpensItsCardAndGoesToTrashAndBack()
+        Dim list = OpenAnag(cnMain, GetSQL(33, 0), 33, main)
+        list.btnNew.PerformClick()
+        Assert.Contains(Application.OpenForms.Cast(Of Form), Function(f) TypeOf f Is fPnl_WELVANOR AndAlso CType(f, fPnl_WELVANOR).myID = 3)
+        Assert.Equal(3, list.grd.Rows.Count)
+
+        Using New Answer(DialogResult.OK)
+            list.btnTrash.PerformClick()
+        End Using
+        Assert.Equal("1", Scalar("SELECT del AS v FROM impianti WHERE id=3"))
+        Assert.Equal(2, list.grd.Rows.Count)
+
+        Dim t = Trash()
+        Dim row As ListViewItem = Assert.Single(t.lsw.Groups(AnagType.obPnl.ToString).Items.Cast(Of ListViewItem))
+        row.Selected = True
+        t.btnRestore.PerformClick()
+        Assert.Equal("0", Scalar("SELECT del AS v FROM impianti WHERE id=3"))
+        Assert.Equal(3, list.grd.Rows.Count)
+    End Sub
+
+    <Fact>
+    Public Sub CardMakesProgrammingFromModelAndTrashKeepsItsFolder()
+        Dim t = Trash()
+        Dim card = OpenPnl_WELVANOR(1, main)
+        Using New Answer(DialogResult.OK, Sub(d) CType(d, fPnlList_WELVANOR).btnOK.PerformClick())
+            card.btnNewFav.PerformClick()
+        End Using
+        Dim made As String = IO.Path.Combine(myCfg.DirDataPanel, "1", "DR 8 control panel Default.prg")
+        Assert.Equal(IO.File.ReadAllBytes(IO.Path.Combine(myCfg.DirSys, "l2_31.prg")), IO.File.ReadAllBytes(made))
+
+        card.tbs.SelectedTab = card.tabdoc
+        card.lsw.Items(0).Selected = True
+        Using New Answer(DialogResult.OK)
+            card.cmnuTrash.PerformClick()
+        End Using
+        Assert.False(IO.File.Exists(made))
+        Dim item As ListViewItem = Assert.Single(t.lsw.Groups(AnagType.obFile.ToString).Items.Cast(Of ListViewItem))
+        Assert.Equal("[1]DR 8 control panel Default.prg", item.Text)
+        item.Selected = True
+        t.btnRestore.PerformClick()
+        Assert.True(IO.File.Exists(made))
+    End Sub
+
+End Class
