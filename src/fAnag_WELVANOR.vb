@@ -76,6 +76,16 @@ Public Class fAnag_WELVANOR
         GRD_RefreshData()
     End Sub
 
+    ''' <summary>
+    ''' A card's menu handler disables what stands on the main toolbar while it opens, this list's
+    ''' buttons among them: they come back when the list is active again.
+    ''' </summary>
+    Private Sub fAnag_Activated(sender As Object, e As EventArgs) Handles Me.Activated
+        For Each it As ToolStripItem In tlb.Items
+            it.Enabled = True
+        Next
+    End Sub
+
     Private Sub NewRow(sender As Object, e As EventArgs) Handles mnuNew.Click, btnNew.Click
         Dim cmd As New OleDbCommand("INSERT INTO " & GetTbl(myType) & " (name, del) VALUES (?, 0)", myCn)
         cmd.Parameters.AddWithValue("name", GetTXT(23, cnMain))

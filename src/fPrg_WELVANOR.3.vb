@@ -365,7 +365,10 @@ Partial Public Class fPrg_WELVANOR
 
     Private Sub cmnuDel_Click(sender As Object, e As EventArgs) Handles cmnuTrw2Del.Click
         If IsNothing(Me.trw2.SelectedNode) Then Exit Sub
-        TRW_DelNode(trw2.SelectedNode, myComm.Prg.ToArray, cnMenu)
+        ' TRW_DelNode clears the records in the array it is given: the image takes them back.
+        Dim buf() As Byte = myComm.Prg.ToArray
+        TRW_DelNode(trw2.SelectedNode, buf, cnMenu)
+        myComm.Prg.Clear() : myComm.Prg.AddRange(buf)
     End Sub
 #End Region
 

@@ -109,6 +109,7 @@ Partial Public Class fPrg_WELVANOR
     ''' The value list that a drop-down cell offers, shown under the cell.
     ''' </summary>
     Friend cmnuDdw As New ContextMenuStrip
+    Private ShowAdv As Boolean = False
 
     Private Sub fPrg_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         GetAllTXT(Me, Nothing, cnMain)
@@ -148,11 +149,15 @@ Partial Public Class fPrg_WELVANOR
         AddHandler mnuTest.Click, AddressOf btnTest_Click
         AddHandler mnuTxtExport.Click, AddressOf mnuTxtExport_Click
         AddHandler mnuTxtImport.Click, AddressOf mnuTxtImport_Click
+        AddHandler mnuTxtImport.Click, AddressOf TextsImported
 
         Text = IO.Path.GetFileName(myPrgFile)
         lblPath.Text = ""
         sp2.Panel2Collapsed = True
         spLog.Panel2Collapsed = Not mnuLog.Checked
+        Get_CfgPrg(myCfg.DirSys, myCfgPrg)
+        mnuAdvOpen.Checked = myCfgPrg.adv <> 0
+        SetAdvanced(mnuAdvOpen.Checked)
         TRW1_Load()
         CmdMenuHandler()
     End Sub
@@ -172,6 +177,7 @@ Partial Public Class fPrg_WELVANOR
             End If
         End If
         ClosePrgValAna(myPrgFile)
+        If cnMenu IsNot Nothing Then EraseConnection(cnMenu, False)
         EraseConnection(myCN, False)
         sps.Dispose()
     End Sub
@@ -197,7 +203,7 @@ Partial Public Class fPrg_WELVANOR
         cmd.Parameters.AddWithValue("@idp", idp)
         Dim rd As OleDbDataReader = cmd.ExecuteReader
         Do While rd.Read
-            If rd("adv") <> 0 And Not btnAdvMinus.Visible Then Continue Do
+            If rd("adv") <> 0 And Not ShowAdv Then Continue Do
             Dim n As TreeNode = nodes.Add(rd("id").ToString, If(rd("lng") > 0, GetTXT(rd("lng"), cnMain), rd("txt").ToString))
             n.Tag = cID & rd("id").ToString
             TRW1_AddNodes(n.Nodes, rd("id"))
@@ -218,6 +224,14 @@ Partial Public Class fPrg_WELVANOR
         trw2.Tag = ""
         Dim id As Long = Val(GetParameter(n1.Tag, cID))
         Dim maxi As Integer = Val(GetFieldValue("SELECT maxi FROM struct WHERE id=" & id.ToString, "maxi", myCN))
+        Dim menuId As String = IsMenuTree(n1, myCN)
+        If menuId <> "" Then
+            If cnMenu Is Nothing Then cnMenu = New OleDbConnection
+            If cnMenu.State <> ConnectionState.Open Then OpenConnection(Menu_CreateDB(Val(IO.Path.GetFileName(IO.Path.GetDirectoryName(myPrgFile))), myCfg), cnMenu)
+            DB_LoadAllMenu(myComm.Prg, myCN, cnMenu)
+            TRW_LoadAll(trw2, cnMenu)
+            trw2.Tag = menuId
+        End If
         For ix As Integer = 1 To maxi
             Dim n As TreeNode = trw2.Nodes.Add("")
             n.Tag = cID & id.ToString & " " & cIX & ix.ToString
@@ -238,7 +252,12 @@ Partial Public Class fPrg_WELVANOR
         txtAUX.Visible = False
         sp2.Panel2Collapsed = True
         lblPath.Text = n1.FullPath & " \ " & n2.Text
-        LoadData(Val(GetParameter(n2.Tag, cID)), Val(GetParameter(n2.Tag, cIX)), myCN, grd, myComm.Prg)
+        If trw2.Tag <> "" Then
+            ' A keypad menu record: the fixed folders 1-4 have no parameters.
+            LoadData(Val(trw2.Tag), If(Val(n2.Name) < 5, -1, Val(n2.Name)), myCN, grd, myComm.Prg)
+        Else
+            LoadData(Val(GetParameter(n2.Tag, cID)), Val(GetParameter(n2.Tag, cIX)), myCN, grd, myComm.Prg)
+        End If
         TRW2_SetMenu1()
     End Sub
 
@@ -256,11 +275,12 @@ Partial Public Class fPrg_WELVANOR
         g.Columns.Clear()
         g.Columns.Add("txt", "")
         g.Columns.Add("value", "")
+        If ix < 0 Then id = -1
         Dim cmd As New OleDbCommand("SELECT * FROM structd WHERE idp=? ORDER BY ord", cn)
         cmd.Parameters.AddWithValue("@idp", id)
         Dim rd As OleDbDataReader = cmd.ExecuteReader
         Do While rd.Read
-            If rd("adv") <> 0 And Not btnAdvMinus.Visible Then Continue Do
+            If rd("adv") <> 0 And Not ShowAdv Then Continue Do
             Dim r As Integer = g.Rows.Add(If(rd("lng") > 0, GetTXT(rd("lng"), cnMain), rd("txt").ToString), "")
             g.Rows(r).Cells(0).Style = g.ColumnHeadersDefaultCellStyle
             If rd("adv") <> 0 Then g.Rows(r).Cells(1).Style.ForeColor = AdvColor
@@ -344,8 +364,8 @@ Partial Public Class fPrg_WELVANOR
                 Dim rd As OleDbDataReader = cmd.ExecuteReader
                 Do While rd.Read
                     Dim map As String = rd("map").ToString
-                    Dim it As ToolStripMenuItem = cmnuDdw.Items.Add(rd("txt").ToString, Nothing, Sub() SaveCell(c, map))
-                    it.Checked = (map = v)
+                    Dim it As New ToolStripMenuItem(rd("txt").ToString, Nothing, Sub() SaveCell(c, map)) With {.Checked = (map = v)}
+                    cmnuDdw.Items.Add(it)
                 Loop
                 rd.Close()
                 cmd.Dispose()
@@ -443,6 +463,10 @@ Partial Public Class fPrg_WELVANOR
     ''' An instance node reads "001 - name" from the image (or the block text and the number).
     ''' </summary>
     Private Sub RefreshNode2(n As TreeNode, cn As OleDbConnection, buf As List(Of Byte))
+        If trw2.Tag <> "" Then
+            n.Text = TRW_GetNodeText(Val(n.Name), buf, cn)
+            Exit Sub
+        End If
         Dim ix As Integer = Val(GetParameter(n.Tag, cIX))
         Dim cmd As New OleDbCommand("SELECT * FROM struct WHERE id=?", cn)
         cmd.Parameters.AddWithValue("@id", Val(GetParameter(n.Tag, cID)))
@@ -493,5 +517,124 @@ Partial Public Class fPrg_WELVANOR
         If c.Length <> 3 OrElse Not c.All(Function(x) IsNumeric(x)) Then Return Color.Black
         Return Color.FromArgb(Val(c(0)) And 255, Val(c(1)) And 255, Val(c(2)) And 255)
     End Function
+
+    ''' <summary>
+    ''' The advanced parameters (adv rows) are shown or hidden, and the tree and grid reload.
+    ''' </summary>
+    Private Sub SetAdvanced(show As Boolean)
+        ShowAdv = show
+        btnAdvPlus.Visible = Not show : mnuAdvPlus.Visible = Not show
+        btnAdvMinus.Visible = show : mnuAdvMinus.Visible = show
+        If trw2.SelectedNode IsNot Nothing Then
+            trw2_AfterSelect(trw2, New TreeViewEventArgs(trw2.SelectedNode))
+        ElseIf trw1.SelectedNode IsNot Nothing Then
+            LoadData(Val(GetParameter(trw1.SelectedNode.Tag, cID)), 0, myCN, grd, myComm.Prg)
+        End If
+    End Sub
+
+    Private Sub AdvToggle(sender As Object, e As EventArgs) Handles btnAdvPlus.Click, btnAdvMinus.Click, mnuAdvPlus.Click, mnuAdvMinus.Click
+        SetAdvanced(sender Is btnAdvPlus Or sender Is mnuAdvPlus)
+    End Sub
+
+    Private Sub mnuAdvOpen_Click(sender As Object, e As EventArgs) Handles mnuAdvOpen.Click
+        myCfgPrg.adv = Math.Abs(Val(mnuAdvOpen.Checked))
+        Set_CfgPrg(myCfg.DirSys, myCfgPrg)
+    End Sub
+
+    ''' <summary>
+    ''' Names imported by fPrgTxt went straight into the image: the instances show them.
+    ''' </summary>
+    Private Sub TextsImported(sender As Object, e As EventArgs)
+        SomethingToSave = True
+        For Each n As TreeNode In trw2.Nodes
+            RefreshNode2(n, myCN, myComm.Prg)
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' The copied rows (copia) of the selected instance take the values of the model's template.
+    ''' </summary>
+    Private Sub cmnuTrw2Reset_Click(sender As Object, e As EventArgs) Handles cmnuTrw2Reset.Click
+        If trw2.SelectedNode Is Nothing OrElse trw2.Tag <> "" Then Exit Sub
+        Dim def As String = IO.Path.Combine(myCfg.DirSys, "l" & myCfg.SoftwareLanguage.ToString & "_" & myComm.Prg(0).ToString & cEXT_PRG)
+        If Not IO.File.Exists(def) Then Exit Sub
+        Dim src As New List(Of Byte)(IO.File.ReadAllBytes(def))
+        Dim ix As Integer = Val(GetParameter(trw2.SelectedNode.Tag, cIX))
+        Dim cmd As New OleDbCommand("SELECT * FROM structd WHERE copia<>0 AND idp=?", myCN)
+        cmd.Parameters.AddWithValue("@idp", Val(GetParameter(trw2.SelectedNode.Tag, cID)))
+        Dim rd As OleDbDataReader = cmd.ExecuteReader
+        Do While rd.Read
+            Prg_SetValue(Prg_GetValue(ix, 0, rd, myCN, src), ix, 0, rd, myCN, myComm.Prg)
+        Loop
+        rd.Close()
+        cmd.Dispose()
+        SomethingToSave = True
+        trw2_AfterSelect(trw2, New TreeViewEventArgs(trw2.SelectedNode))
+        RefreshNode2(trw2.SelectedNode, myCN, myComm.Prg)
+    End Sub
+
+    Private Sub mnuFileXMLExport_Click(sender As Object, e As EventArgs) Handles mnuFileXMLExport.Click
+        Dim d As Array = XML_GetDataFile(myComm, myCN, cnMain)
+        If d IsNot Nothing Then IO.File.WriteAllBytes(IO.Path.ChangeExtension(myPrgFile, cEXT_XML), d)
+    End Sub
+
+    ''' <summary>
+    ''' The navigation file beside the programming is built again from the saved image.
+    ''' </summary>
+    Private Sub SaveMW(sender As Object, e As EventArgs) Handles mnuSave.Click, btnSave.Click
+        Dim mw As String = IO.Path.ChangeExtension(myPrgFile, cEXT_MW)
+        If IO.File.Exists(mw) Then IO.File.Delete(mw)
+        NewMW(myPrgFile, myComm.Prg, myCN, myCfg.DirSys, cnMain)
+    End Sub
+
+    ''' <summary>
+    ''' The programming as a PDF beside the file, with the layout's header, footer and signature:
+    ''' every node of the tree with each instance's parameters as the grid shows them.
+    ''' </summary>
+    Private Sub PrintPDF(sender As Object, e As EventArgs) Handles btnPrint.Click, mnuPrint.Click
+        Dim fOut As String = IO.Path.ChangeExtension(myPrgFile, cEXT_PDF)
+        PDF_SetLayout(myCfglayout, myCfg.DirImg)
+        Dim doc As PdfSharp.Pdf.PdfDocument = PDF_NewDocument(Text, "", "")
+        Dim page As PdfSharp.Pdf.PdfPage = PDF_AddPage(doc, myCfglayout)
+        Dim gfx As PdfSharp.Drawing.XGraphics = PdfSharp.Drawing.XGraphics.FromPdfPage(page)
+        Dim y As Double = myCfglayout.p.BodyT
+        PDF_DrawTitle(gfx, page, myCfglayout, y, GetTXT(1738, cnMain), myPrgFile, GetPnlNameAndPnlCodeFromPrg(myPrgFile, cnMain))
+        Dim g As New mClasses.cGRD With {.AllowUserToAddRows = False}
+        Dim nodes As New List(Of TreeNode)
+        Dim walk As Action(Of TreeNodeCollection) = Sub(c)
+                                                       For Each n As TreeNode In c
+                                                           nodes.Add(n) : walk(n.Nodes)
+                                                       Next
+                                                   End Sub
+        walk(trw1.Nodes)
+        For Each n In nodes
+            Dim id As Long = Val(GetParameter(n.Tag, cID))
+            Dim maxi As Integer = Val(GetFieldValue("SELECT maxi FROM struct WHERE id=" & id.ToString, "maxi", myCN))
+            For ix As Integer = If(maxi > 0, 1, 0) To maxi
+                LoadData(id, ix, myCN, g, myComm.Prg)
+                If g.Rows.Count = 0 Then Continue For
+                Dim lines As New List(Of String) From {n.FullPath & If(ix > 0, " - " & Format(ix, "000"), "")}
+                For Each r As DataGridViewRow In g.Rows
+                    lines.Add(r.Cells(0).Value & ": " & r.Cells(1).Value)
+                Next
+                For i As Integer = 0 To lines.Count - 1
+                    If y > page.Height.Point - myCfglayout.p.MarginB - 30 Then
+                        gfx.Dispose()
+                        page = PDF_AddPage(doc, myCfglayout)
+                        gfx = PdfSharp.Drawing.XGraphics.FromPdfPage(page)
+                        y = myCfglayout.p.BodyT
+                    End If
+                    gfx.DrawString(lines(i), If(i = 0, fTitle, fBody), PdfSharp.Drawing.XBrushes.Black, New PdfSharp.Drawing.XPoint(myCfglayout.p.MarginL + If(i = 0, 0, 12), y), PdfSharp.Drawing.XStringFormats.TopLeft)
+                    y += gfx.MeasureString(lines(i), If(i = 0, fTitle, fBody)).Height + If(i = 0, 2, 0)
+                Next
+                y += 6
+            Next
+        Next
+        gfx.Dispose()
+        PDF_DrawHdrFtr(doc, myCfglayout, myCfg.DirImg)
+        doc.Save(fOut)
+        doc.Close()
+        Process.Start(fOut)
+    End Sub
 
 End Class

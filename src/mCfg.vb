@@ -22,6 +22,7 @@ Module mCfg
         Dim cdir_p2 As Integer
         Dim cdir_p3 As Integer
         Dim cdir_p4 As Integer
+        Dim adv As Integer
     End Structure
 
     ''' <summary>
@@ -111,10 +112,11 @@ Module mCfg
         cfg.cdir_p2 = Val(Item(d, "cdir_p2", "1"))
         cfg.cdir_p3 = Val(Item(d, "cdir_p3", "1"))
         cfg.cdir_p4 = Val(Item(d, "cdir_p4", "1"))
+        cfg.adv = Val(Item(d, "adv", "0"))
     End Sub
 
     Public Sub Set_CfgPrg(ByVal sDir As String, ByVal cfg As tCfgPrg)
-        WriteCfg(sDir, "prg", New Dictionary(Of String, String) From {{"cdir_p1", cfg.cdir_p1}, {"cdir_p2", cfg.cdir_p2}, {"cdir_p3", cfg.cdir_p3}, {"cdir_p4", cfg.cdir_p4}})
+        WriteCfg(sDir, "prg", New Dictionary(Of String, String) From {{"cdir_p1", cfg.cdir_p1}, {"cdir_p2", cfg.cdir_p2}, {"cdir_p3", cfg.cdir_p3}, {"cdir_p4", cfg.cdir_p4}, {"adv", cfg.adv}})
     End Sub
 
     ''' <summary>

@@ -252,12 +252,13 @@ Module mEnvironment
 
     ''' <summary>
     ''' The bits of the byte that hold the value: mb, or the instance's own bit for cMB_IxMask and
-    ''' the parent's for cMB_IxpMask; 0 means the whole nb bytes.
+    ''' the parent's for cMB_IxpMask; 0 and 255 mean the whole nb bytes.
     ''' </summary>
     Private Function Prg_Mask(ByVal rs As OleDbDataReader, ByVal ix As Integer, ByVal ixP As Integer) As Integer
         Select Case rs("mb")
             Case cMB_IxMask : Return 1 << ((Math.Max(ix, 1) - 1) Mod 8)
             Case cMB_IxpMask : Return 1 << ((Math.Max(ixP, 1) - 1) Mod 8)
+            Case 255 : Return 0
             Case Else : Return rs("mb") And 255
         End Select
     End Function

@@ -259,7 +259,8 @@ Namespace Global.System.Data.OleDb
                 Catch
                 End Try
                 For i As Integer = 0 To rd.FieldCount - 1
-                    names.Add(rd.GetName(i))
+                    ' SQLite numbers a repeated column name ("txt:1"); Jet keeps the name.
+                    names.Add(Text.RegularExpressions.Regex.Replace(rd.GetName(i), ":\d+$", ""))
                     Dim t As String = ""
                     If schema IsNot Nothing AndAlso schema.Columns.Contains("BaseTableName") AndAlso i < schema.Rows.Count Then t = schema.Rows(i)("BaseTableName").ToString
                     tables.Add(t)

@@ -51,7 +51,10 @@ Public Class AnagTests
     Public Sub CardMakesProgrammingFromModelAndTrashKeepsItsFolder()
         Dim t = Trash()
         Dim card = OpenPnl_WELVANOR(1, main)
-        Using New Answer(DialogResult.OK, Sub(d) CType(d, fPnlList_WELVANOR).btnOK.PerformClick())
+        Using New Answer(DialogResult.OK, Function(d)
+                                              CType(d, fPnlList_WELVANOR).btnOK.PerformClick()
+                                              Return True
+                                          End Function)
             card.btnNewFav.PerformClick()
         End Using
         Dim made As String = IO.Path.Combine(myCfg.DirDataPanel, "1", "DR 8 control panel Default.prg")

@@ -1,10 +1,13 @@
 Imports DrataRex
 Imports System.Windows.Forms
 
-Public Class EditorTests
+''' <summary>
+''' A programming file made from the model in installation 1's folder, for the editor's tests.
+''' </summary>
+Public MustInherit Class EditorFixture
     Implements IDisposable
 
-    Private ReadOnly prg As String
+    Protected ReadOnly prg As String
 
     Public Sub New()
         NewInstall()
@@ -22,25 +25,25 @@ Public Class EditorTests
     ''' <summary>
     ''' Opens the file and selects block b of the tree (its first instance when it has them).
     ''' </summary>
-    Private Function Open(b As Integer) As fPrg_WELVANOR
+    Protected Function Open(b As Integer) As fPrg_WELVANOR
         Dim f As fPrg_WELVANOR = OpenPrg(prg, Nothing)
         f.trw1.SelectedNode = f.trw1.Nodes(b)
         Return f
     End Function
 
-    Private Function Cell(f As fPrg_WELVANOR, row As Integer) As DataGridViewCell
+    Protected Function Cell(f As fPrg_WELVANOR, row As Integer) As DataGridViewCell
         Return f.grd.Rows(row).Cells(1)
     End Function
 
     ''' <summary>
     ''' Edits a cell as the grid's "Open" entry does.
     ''' </summary>
-    Private Sub Edit(f As fPrg_WELVANOR, row As Integer)
+    Protected Sub Edit(f As fPrg_WELVANOR, row As Integer)
         f.grd.CurrentCell = Cell(f, row)
         f.cmnuGrdEdit.PerformClick()
     End Sub
 
-    Private Sub Type(f As fPrg_WELVANOR, text As String)
+    Protected Sub Type(f As fPrg_WELVANOR, text As String)
         f.txtAUX.Text = text
         f.tmrSaveData.Enabled = True
         Dim t0 As Date = Now
@@ -50,9 +53,14 @@ Public Class EditorTests
         Loop
     End Sub
 
-    Private Function Bytes() As Byte()
+    Protected Function Bytes() As Byte()
         Return IO.File.ReadAllBytes(prg)
     End Function
+
+End Class
+
+Public Class EditorTests
+    Inherits EditorFixture
 
     <Fact>
     Public Sub ZoneCellsOfEachTypeAreWrittenSavedAndReadBack()
@@ -84,7 +92,10 @@ Public Class EditorTests
     <Fact>
     Public Sub ColourCellTakesTheDialogsColour()
         Dim f = Open(2)
-        Using New Answer(DialogResult.OK, Sub(d) f.CD.Color = Drawing.Color.FromArgb(10, 20, 30))
+        Using New Answer(DialogResult.OK, Function(d)
+                                              f.CD.Color = Drawing.Color.FromArgb(10, 20, 30)
+                                              Return False
+                                          End Function)
             Edit(f, 1)
         End Using
         Assert.Equal("10,20,30", Cell(f, 1).Value)

@@ -68,22 +68,23 @@ Friend Module Install
 
 End Module
 
+
 ''' <summary>
-''' Answers the next modal window that the code opens (a message box, a dialog) with result, as
-''' the user's click would; prepare runs on that window first.
+''' Answers each modal window that the code opens (a message box, a dialog) once, with result, as
+''' the user's click would; a window that prepare handles itself (it returns True) is left to it.
 ''' </summary>
 Friend Class Answer
     Implements IDisposable
     Private ReadOnly t As New System.Windows.Forms.Timer With {.Interval = 200}
+    Private ReadOnly done As New HashSet(Of System.Windows.Forms.Form)
     Public Seen As New List(Of String)
 
-    Public Sub New(result As System.Windows.Forms.DialogResult, Optional prepare As Action(Of System.Windows.Forms.Form) = Nothing)
+    Public Sub New(result As System.Windows.Forms.DialogResult, Optional prepare As Func(Of System.Windows.Forms.Form, Boolean) = Nothing)
         AddHandler t.Tick, Sub()
                                For Each f In System.Windows.Forms.Application.OpenForms.Cast(Of System.Windows.Forms.Form).ToList
-                                   If f.Modal Then
+                                   If f.Modal AndAlso f.Visible AndAlso done.Add(f) Then
                                        Seen.Add(String.Join(" ", f.Controls.Cast(Of System.Windows.Forms.Control).Select(Function(c) c.Text)) & f.Text)
-                                       If prepare IsNot Nothing Then prepare(f)
-                                       f.DialogResult = result
+                                       If prepare Is Nothing OrElse Not prepare(f) Then f.DialogResult = result
                                    End If
                                Next
                            End Sub
