@@ -131,11 +131,11 @@ Partial Public Class fPrg_WELVANOR
 	End Sub
 
 	'============================================================================
-	Private Sub SendCommand(sender As Object, e As EventArgs) Handles btnUpload.Click, btnDownload.Click, btnMem.Click, btnMemStop.Click, btnUploadStop.Click, btnDownloadStop.Click
+	Private Sub SendCommand(sender As Object, e As EventArgs) Handles btnUpload.Click, btnDownload.Click, btnMem.Click, btnMemStop.Click, btnUploadStop.Click, btnDownloadStop.Click, mnuMem.Click, mnuMemStop.Click, mnuSend.Click, mnuSendNoCode.Click, mnuSendStop.Click, mnuRec.Click, mnuRecStop.Click, mnuSendXML.Click
 		If Not myComm.IsRunning Then Return
 		Dim myType As String = sender.text
 		' Buttons without text are identified by their tooltip text.
-		If myType.Length = 0 Then myType = sender.tooltiptext
+		If Len(myType) = 0 Then myType = sender.tooltiptext
 		Dim Value As New List(Of Byte)
 		Select Case sender.name
 			Case btnMem.Name, mnuMem.Name
@@ -314,12 +314,12 @@ Partial Public Class fPrg_WELVANOR
 			'MULTY BLOCK
 			If n > 0 Then
 				If add + (n - 1) + (NumBlock - 1) * CLng(hys) > buf.Length - 1 Then Return
-				If 6 + (n - 1) + (NumBlock - 1) > al.Count - 1 Then Return
+				If 6 + (n - 1) + (NumBlock - 1) * n > al.Count - 1 Then Return
 			End If
 			For g = 0 To NumBlock - 1
 				For p = 0 To n - 1
-					' Block g is written at add + g*hys. Its data is read from index 6+p+g.
-					buf(add + p + g * hys) = (buf(add + p + g * hys) And Not nr) Or (al(6 + p + g) And nr)
+					' Block g is written at add + g*hys. Its data is read from index 6+p+g*n.
+					buf(add + p + g * hys) = (buf(add + p + g * hys) And Not nr) Or (al(6 + p + g * n) And nr)
 				Next
 			Next
 		End If

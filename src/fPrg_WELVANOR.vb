@@ -95,14 +95,121 @@ Partial Public Class fPrg_WELVANOR
     ''' </summary>
     Friend WithEvents sps As New Speech.Synthesis.SpeechSynthesizer
 
-    ' Filled with the panel link.
+    ''' <summary>
+    ''' Connects to the panel at address (IP or name with an optional port, or the COM port of the
+    ''' card); the link runs in BGWConnect until it is stopped.
+    ''' </summary>
     Public Sub StartComm(address As String, byWeb As Boolean, s As String)
+        StartConnectionAddress = address
+        If BGWConnect.IsBusy Then Exit Sub
+        ResetStato()
+        mnuLog.Checked = True
+        RTB_WriteLog(GetTXT(507, cnMain) & " " & address)
+        BGWConnect.RunWorkerAsync(address)
+    End Sub
+
+    Private Sub StartStop(sender As Object, e As EventArgs) Handles btnStart.Click, mnuStart.Click, btnStop.Click, mnuStop.Click
+        If sender Is btnStart Or sender Is mnuStart Then
+            StartComm(StartConnectionAddress, False, "")
+        Else
+            RTB_WriteLog(GetTXT(509, cnMain))
+            myComm.StopComm()
+            BGWConnect.CancelAsync()
+        End If
+    End Sub
+
+    Private Sub BGWConnect_DoWork(sender As Object, e As DoWorkEventArgs) Handles BGWConnect.DoWork
+        myComm.Run(e.Argument)
+    End Sub
+
+    Private Sub BGWConnect_RunWorkerCompleted(sender As Object, e As RunWorkerCompletedEventArgs) Handles BGWConnect.RunWorkerCompleted
+        ResetStato()
+        ClosePrgValAna(myPrgFile)
+        CmdMenuHandler()
+    End Sub
+
+    Private Sub Comm_LogLine(text As String, isError As Boolean)
+        If InvokeRequired Then
+            BeginInvoke(Sub() Comm_LogLine(text, isError))
+            Exit Sub
+        End If
+        RTB_WriteLog(text, If(isError, Color.MistyRose, RTB.BackColor), If(isError, Color.DarkRed, RTB.ForeColor))
+        myLogs.Write(text)
+    End Sub
+
+    Private Sub Comm_RunningChanged()
+        If InvokeRequired Then
+            BeginInvoke(New MethodInvoker(AddressOf Comm_RunningChanged))
+            Exit Sub
+        End If
+        CmdMenuHandler()
+        If myComm.IsRunning Then AskForFwVersion() Else ResetStato()
+    End Sub
+
+    ''' <summary>
+    ''' A received programming replaces what the editor shows; a downloaded memory opens.
+    ''' </summary>
+    Private Sub Comm_TransferDone(cmd As Integer, ok As Boolean)
+        If InvokeRequired Then
+            BeginInvoke(Sub() Comm_TransferDone(cmd, ok))
+            Exit Sub
+        End If
+        If Not ok Then Exit Sub
+        Select Case cmd
+            Case 10
+                SomethingToSave = True
+                TRW1_Load()
+                ClearNodes(trw2)
+                grd.Rows.Clear()
+            Case 16
+                OpenMemory()
+        End Select
+    End Sub
+
+    ''' <summary>
+    ''' 43 brings bytes of the image back (WriteBlockPrg); 52 is the panel's firmware version.
+    ''' </summary>
+    Private Sub Comm_FrameReceived(cmd As Integer, data As List(Of Byte))
+        If InvokeRequired Then
+            BeginInvoke(Sub() Comm_FrameReceived(cmd, data))
+            Exit Sub
+        End If
+        Select Case cmd
+            Case 43
+                Dim b() As Byte = myComm.Prg.ToArray
+                WriteBlockPrg(data, b)
+                myComm.Prg.Clear() : myComm.Prg.AddRange(b)
+                SomethingToSave = True
+                If trw2.SelectedNode IsNot Nothing Then RefreshNode2(trw2.SelectedNode, myCN, myComm.Prg)
+                RefreshNode()
+            Case 52
+                Comm_LogLine(GetTXT(652, cnMain) & ": " & System.Text.Encoding.ASCII.GetString(data.ToArray), False)
+        End Select
+    End Sub
+
+    ''' <summary>
+    ''' The parameter of the current cell goes to (42) or comes from (43) the panel: n bytes at its
+    ''' address under its bit mask, the file saved first.
+    ''' </summary>
+    Private Sub SendCommandSingleParameter(cmdix As Integer, text As String)
+        If Not myComm.IsRunning OrElse grd.CurrentCell Is Nothing OrElse grd.CurrentCell.Tag Is Nothing Then Exit Sub
+        IO.File.WriteAllBytes(myPrgFile, myComm.Prg.ToArray())
+        Dim cmd As New OleDbCommand("SELECT * FROM structd WHERE id=?", myCN)
+        cmd.Parameters.AddWithValue("@id", Val(GetParameter(grd.CurrentCell.Tag, cID)))
+        Dim rd As OleDbDataReader = cmd.ExecuteReader
+        If rd.Read Then
+            Dim ix As Integer = Val(GetParameter(grd.CurrentCell.Tag, cIX))
+            Dim a As Long = Prg_Address(rd, ix, 0), n As Integer = Math.Max(CInt(rd("nb")), 1)
+            Dim mask As Integer = Prg_Mask(rd, ix, 0)
+            Dim payload As New List(Of Byte) From {n, a \ 256, a Mod 256, If(mask = 0, 255, mask), 0, 0}
+            If cmdix = 42 Then payload.AddRange(myComm.Prg.GetRange(a, n))
+            myComm.SetCommand(cmdix, payload, text)
+        End If
+        rd.Close()
+        cmd.Dispose()
     End Sub
 
     Private Sub RefreshItem(it As ListViewItem, iml As ImageList, stato As Object, pnl As Byte, cn As OleDbConnection)
-    End Sub
-
-    Private Sub SendCommandSingleParameter(cmdix As Integer, text As String)
     End Sub
 
     ''' <summary>
@@ -110,6 +217,17 @@ Partial Public Class fPrg_WELVANOR
     ''' </summary>
     Friend cmnuDdw As New ContextMenuStrip
     Private ShowAdv As Boolean = False
+    Private LoadingTree As Boolean = False
+
+    ''' <summary>
+    ''' Mono selects, one after the other, the nodes that a Clear is removing: no selection handler
+    ''' runs meanwhile.
+    ''' </summary>
+    Private Sub ClearNodes(t As TreeView)
+        LoadingTree = True
+        t.Nodes.Clear()
+        LoadingTree = False
+    End Sub
 
     Private Sub fPrg_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         GetAllTXT(Me, Nothing, cnMain)
@@ -128,6 +246,11 @@ Partial Public Class fPrg_WELVANOR
         vIT = New List(Of String)
         sNotConnected = GetTXT(7003, cnMain)
         myEvents = New cEvents(cnMain.ConnectionString)
+        myLogs = New cLogs(IO.Path.ChangeExtension(myPrgFile, ".log"))
+        AddHandler myComm.LogLine, AddressOf Comm_LogLine
+        AddHandler myComm.RunningChanged, AddressOf Comm_RunningChanged
+        AddHandler myComm.TransferDone, AddressOf Comm_TransferDone
+        AddHandler myComm.FrameReceived, AddressOf Comm_FrameReceived
 
         grd = New mClasses.cGRD With {.Dock = DockStyle.Fill, .ContextMenuStrip = cmnuGRD, .ReadOnly = True, .AllowUserToAddRows = False,
             .AllowUserToDeleteRows = False, .AllowUserToResizeRows = False, .RowHeadersVisible = False, .MultiSelect = False,
@@ -176,6 +299,8 @@ Partial Public Class fPrg_WELVANOR
                 Exit Sub
             End If
         End If
+        myComm.StopComm()
+        BGWConnect.CancelAsync()
         ClosePrgValAna(myPrgFile)
         If cnMenu IsNot Nothing Then EraseConnection(cnMenu, False)
         EraseConnection(myCN, False)
@@ -194,7 +319,7 @@ Partial Public Class fPrg_WELVANOR
     ''' description left out.
     ''' </summary>
     Private Sub TRW1_Load()
-        trw1.Nodes.Clear()
+        ClearNodes(trw1)
         TRW1_AddNodes(trw1.Nodes, 0)
     End Sub
 
@@ -217,10 +342,11 @@ Partial Public Class fPrg_WELVANOR
     ''' parameters.
     ''' </summary>
     Private Sub trw1_AfterSelect(sender As Object, e As TreeViewEventArgs) Handles trw1.AfterSelect
+        If e.Node Is Nothing OrElse e.Node.TreeView Is Nothing OrElse LoadingTree Then Exit Sub
         n1 = e.Node
         txtAUX.Visible = False
         sp2.Panel2Collapsed = True
-        trw2.Nodes.Clear()
+        ClearNodes(trw2)
         trw2.Tag = ""
         Dim id As Long = Val(GetParameter(n1.Tag, cID))
         Dim maxi As Integer = Val(GetFieldValue("SELECT maxi FROM struct WHERE id=" & id.ToString, "maxi", myCN))
@@ -248,6 +374,7 @@ Partial Public Class fPrg_WELVANOR
     End Sub
 
     Private Sub trw2_AfterSelect(sender As Object, e As TreeViewEventArgs) Handles trw2.AfterSelect
+        If e.Node Is Nothing OrElse e.Node.TreeView Is Nothing OrElse LoadingTree Then Exit Sub
         n2 = e.Node
         txtAUX.Visible = False
         sp2.Panel2Collapsed = True

@@ -239,7 +239,7 @@ Module mEnvironment
     ''' parent instance ixP: sb + offset*(ix-1), moved by offset2 (cOffset_Div8 one byte every 8
     ''' instances, cOffset_Mod8) and by offsetrip*(ixP-1).
     ''' </summary>
-    Private Function Prg_Address(ByVal rs As OleDbDataReader, ByVal ix As Integer, ByVal ixP As Integer) As Long
+    Public Function Prg_Address(ByVal rs As OleDbDataReader, ByVal ix As Integer, ByVal ixP As Integer) As Long
         Dim i As Integer = Math.Max(ix, 1) - 1
         Dim p As Long = rs("sb") + CLng(rs("offset")) * i
         Select Case rs("offset2")
@@ -254,7 +254,7 @@ Module mEnvironment
     ''' The bits of the byte that hold the value: mb, or the instance's own bit for cMB_IxMask and
     ''' the parent's for cMB_IxpMask; 0 and 255 mean the whole nb bytes.
     ''' </summary>
-    Private Function Prg_Mask(ByVal rs As OleDbDataReader, ByVal ix As Integer, ByVal ixP As Integer) As Integer
+    Public Function Prg_Mask(ByVal rs As OleDbDataReader, ByVal ix As Integer, ByVal ixP As Integer) As Integer
         Select Case rs("mb")
             Case cMB_IxMask : Return 1 << ((Math.Max(ix, 1) - 1) Mod 8)
             Case cMB_IxpMask : Return 1 << ((Math.Max(ixP, 1) - 1) Mod 8)

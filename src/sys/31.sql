@@ -15,23 +15,23 @@ INSERT INTO tblcalc (idP,sb,value,offsetrip) VALUES (1,35,0,24), (1,36,0,24), (1
 -- A zone whose type byte is 0 (not used) is left out (CheckCalcValue).
 INSERT INTO tblcalc (idP,sb,mb,value,offsetrip) VALUES (2,32,255,0,24);
 -- The parameters of each block: type/type2 as mDefine's cType_/cTxt_/cDdw_/cCbx_, the value at sb + offset*(ix-1), nb bytes, mb bit mask.
-INSERT INTO structd (id,idp,ord,txt,lng,type,type2,tbl,sb,nb,mb,offset,copia,minv,maxv,adv) VALUES (1,1,1,'Nome impianto',8011,1,0,0,5,11,0,0,0,0,0,0);
-INSERT INTO structd (id,idp,ord,txt,lng,type,type2,tbl,sb,nb,mb,offset,copia,minv,maxv,adv) VALUES (2,1,2,'Tempo di ingresso (s)',8012,1,2,0,1,1,0,0,0,0,120,0);
-INSERT INTO structd (id,idp,ord,txt,lng,type,type2,tbl,sb,nb,mb,offset,copia,minv,maxv,adv) VALUES (3,1,3,'Tempo di uscita (s)',8013,1,2,0,2,1,0,0,0,0,120,0);
-INSERT INTO structd (id,idp,ord,txt,lng,type,type2,tbl,sb,nb,mb,offset,copia,minv,maxv,adv) VALUES (4,1,4,'Uscita sirena',8014,2,4,0,3,1,1,0,0,0,0,0);
-INSERT INTO structd (id,idp,ord,txt,lng,type,type2,tbl,sb,nb,mb,offset,copia,minv,maxv,adv) VALUES (5,1,5,'Lingua',8015,3,2,2,4,1,0,0,0,0,0,0);
-INSERT INTO structd (id,idp,ord,txt,lng,type,type2,tbl,sb,nb,mb,offset,copia,minv,maxv,adv) VALUES (6,1,6,'Base tempi ronda',8016,2,6,0,3,1,2,0,0,0,0,1);
-INSERT INTO structd (id,idp,ord,txt,lng,type,type2,tbl,sb,nb,mb,offset,copia,minv,maxv,adv) VALUES (10,2,1,'Nome',8021,1,0,0,16,16,0,24,0,0,0,0);
-INSERT INTO structd (id,idp,ord,txt,lng,type,type2,tbl,sb,nb,mb,offset,copia,minv,maxv,adv) VALUES (11,2,2,'Tipo',8022,3,2,1,32,1,255,24,1,0,0,0);
-INSERT INTO structd (id,idp,ord,txt,lng,type,type2,tbl,sb,nb,mb,offset,copia,minv,maxv,adv) VALUES (12,2,3,'Escludibile',8023,2,0,0,33,1,1,24,1,0,0,0);
-INSERT INTO structd (id,idp,ord,txt,lng,type,type2,tbl,sb,nb,mb,offset,copia,minv,maxv,adv) VALUES (13,2,4,'Ritardo (s)',8024,1,2,0,34,1,255,24,1,0,120,0);
-INSERT INTO structd (id,idp,ord,txt,lng,type,type2,tbl,sb,nb,mb,offset,copia,minv,maxv,adv) VALUES (14,2,5,'Gruppi',8025,5,1,10,35,1,255,24,1,0,0,0);
-INSERT INTO structd (id,idp,ord,txt,lng,type,type2,tbl,sb,nb,mb,offset,copia,minv,maxv,adv) VALUES (15,2,6,'Doppio bilanciamento',8026,2,0,0,33,1,2,24,1,0,0,1);
-INSERT INTO structd (id,idp,ord,txt,lng,type,type2,tbl,sb,nb,mb,offset,copia,minv,maxv,adv) VALUES (20,3,1,'Nome',8021,1,0,0,208,16,0,24,0,0,0,0);
-INSERT INTO structd (id,idp,ord,txt,lng,type,type2,tbl,sb,nb,mb,offset,copia,minv,maxv,adv) VALUES (21,3,2,'Colore',8031,1,14,14,224,3,255,24,1,0,0,0);
-INSERT INTO structd (id,idp,ord,txt,lng,type,type2,tbl,sb,nb,mb,offset,copia,minv,maxv,adv) VALUES (30,4,1,'Nome',8021,1,0,0,304,16,0,24,0,0,0,0);
-INSERT INTO structd (id,idp,ord,txt,lng,type,type2,tbl,sb,nb,mb,offset,copia,minv,maxv,adv) VALUES (31,4,2,'Codice',8041,1,5,0,320,6,0,24,0,4,6,0);
-INSERT INTO structd (id,idp,ord,txt,lng,type,type2,tbl,sb,nb,mb,offset,copia,minv,maxv,adv) VALUES (32,4,3,'Gruppi',8025,5,2,10,326,1,255,24,1,0,0,0);
+INSERT INTO structd (id,idp,ord,txt,lng,type,type2,tbl,sb,nb,mb,offset,copia,minv,maxv,adv,rip) VALUES (1,1,1,'Nome impianto',8011,1,0,0,5,11,0,0,0,0,0,0,0);
+INSERT INTO structd (id,idp,ord,txt,lng,type,type2,tbl,sb,nb,mb,offset,copia,minv,maxv,adv,rip) VALUES (2,1,2,'Tempo di ingresso (s)',8012,1,2,0,1,1,0,0,0,0,120,0,0);
+INSERT INTO structd (id,idp,ord,txt,lng,type,type2,tbl,sb,nb,mb,offset,copia,minv,maxv,adv,rip) VALUES (3,1,3,'Tempo di uscita (s)',8013,1,2,0,2,1,0,0,0,0,120,0,0);
+INSERT INTO structd (id,idp,ord,txt,lng,type,type2,tbl,sb,nb,mb,offset,copia,minv,maxv,adv,rip) VALUES (4,1,4,'Uscita sirena',8014,2,4,0,3,1,1,0,0,0,0,0,0);
+INSERT INTO structd (id,idp,ord,txt,lng,type,type2,tbl,sb,nb,mb,offset,copia,minv,maxv,adv,rip) VALUES (5,1,5,'Lingua',8015,3,2,2,4,1,0,0,0,0,0,0,0);
+INSERT INTO structd (id,idp,ord,txt,lng,type,type2,tbl,sb,nb,mb,offset,copia,minv,maxv,adv,rip) VALUES (6,1,6,'Base tempi ronda',8016,2,6,0,3,1,2,0,0,0,0,1,0);
+INSERT INTO structd (id,idp,ord,txt,lng,type,type2,tbl,sb,nb,mb,offset,copia,minv,maxv,adv,rip) VALUES (10,2,1,'Nome',8021,1,0,0,16,16,0,24,0,0,0,0,1);
+INSERT INTO structd (id,idp,ord,txt,lng,type,type2,tbl,sb,nb,mb,offset,copia,minv,maxv,adv,rip) VALUES (11,2,2,'Tipo',8022,3,2,1,32,1,255,24,1,0,0,0,1);
+INSERT INTO structd (id,idp,ord,txt,lng,type,type2,tbl,sb,nb,mb,offset,copia,minv,maxv,adv,rip) VALUES (12,2,3,'Escludibile',8023,2,0,0,33,1,1,24,1,0,0,0,1);
+INSERT INTO structd (id,idp,ord,txt,lng,type,type2,tbl,sb,nb,mb,offset,copia,minv,maxv,adv,rip) VALUES (13,2,4,'Ritardo (s)',8024,1,2,0,34,1,255,24,1,0,120,0,1);
+INSERT INTO structd (id,idp,ord,txt,lng,type,type2,tbl,sb,nb,mb,offset,copia,minv,maxv,adv,rip) VALUES (14,2,5,'Gruppi',8025,5,1,10,35,1,255,24,1,0,0,0,1);
+INSERT INTO structd (id,idp,ord,txt,lng,type,type2,tbl,sb,nb,mb,offset,copia,minv,maxv,adv,rip) VALUES (15,2,6,'Doppio bilanciamento',8026,2,0,0,33,1,2,24,1,0,0,1,1);
+INSERT INTO structd (id,idp,ord,txt,lng,type,type2,tbl,sb,nb,mb,offset,copia,minv,maxv,adv,rip) VALUES (20,3,1,'Nome',8021,1,0,0,208,16,0,24,0,0,0,0,1);
+INSERT INTO structd (id,idp,ord,txt,lng,type,type2,tbl,sb,nb,mb,offset,copia,minv,maxv,adv,rip) VALUES (21,3,2,'Colore',8031,1,14,14,224,3,255,24,1,0,0,0,1);
+INSERT INTO structd (id,idp,ord,txt,lng,type,type2,tbl,sb,nb,mb,offset,copia,minv,maxv,adv,rip) VALUES (30,4,1,'Nome',8021,1,0,0,304,16,0,24,0,0,0,0,1);
+INSERT INTO structd (id,idp,ord,txt,lng,type,type2,tbl,sb,nb,mb,offset,copia,minv,maxv,adv,rip) VALUES (31,4,2,'Codice',8041,1,5,0,320,6,0,24,0,4,6,0,1);
+INSERT INTO structd (id,idp,ord,txt,lng,type,type2,tbl,sb,nb,mb,offset,copia,minv,maxv,adv,rip) VALUES (32,4,3,'Gruppi',8025,5,2,10,326,1,255,24,1,0,0,0,1);
 -- Value lists (idP) with their texts; list 10 are object lists: rip items named at sbr + offsetr*(i-1), one bit each at sb + (i-1)\8, offsetrip bytes a block instance.
 INSERT INTO tbl (idP,map,txt,lng) VALUES (1,0,'Non usata',8051);
 INSERT INTO tbl (idP,map,txt,lng) VALUES (1,1,'Istantanea',8052);

@@ -19,7 +19,11 @@ Public MustInherit Class EditorFixture
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
+        Finish()
         EraseConnection(cnMain, False)
+    End Sub
+
+    Protected Overridable Sub Finish()
     End Sub
 
     ''' <summary>

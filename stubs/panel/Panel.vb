@@ -1,0 +1,245 @@
+''' <summary>
+''' Stand-in for the alarm panel, a device that is not rebuilt here. It listens on this machine
+''' only: the command channel on TCP 127.0.0.1:10001 and TFTP (RFC 1350) on UDP 127.0.0.1:69.
+''' It keeps its programming image (panel.prg), event memory (panel.mem), firmware (panel.fw)
+''' and web-server XML (panel.xml) in its data folder and answers each command for real.
+''' A frame of the command channel is 0xA5, command, length (2 bytes, high first), data.
+''' </summary>
+Public Class Panel
+    Public Const CommandPort As Integer = 10001
+    Public Const TftpPort As Integer = 69
+    Public Const FirmwareVersion As String = "1.00"
+    Private Const BlockSize As Integer = 512
+
+    Public ReadOnly Dir As String
+    Private tcp As TcpListener
+    Private udp As UdpClient
+    Private running As Boolean
+    Private ReadOnly lockImage As New Object
+
+    Public Sub New(dataDir As String)
+        Dir = dataDir
+        Directory.CreateDirectory(Dir)
+    End Sub
+
+    Public Function FilePath(name As String) As String
+        Return Path.Combine(Dir, "panel." & name)
+    End Function
+
+    Public Function Image() As Byte()
+        SyncLock lockImage
+            Return If(File.Exists(FilePath("prg")), File.ReadAllBytes(FilePath("prg")), New Byte() {})
+        End SyncLock
+    End Function
+
+    Private Sub SaveImage(b As Byte())
+        SyncLock lockImage
+            File.WriteAllBytes(FilePath("prg"), b)
+        End SyncLock
+    End Sub
+
+    Public Sub Start()
+        running = True
+        tcp = New TcpListener(IPAddress.Loopback, CommandPort)
+        tcp.Start()
+        udp = New UdpClient(New IPEndPoint(IPAddress.Loopback, TftpPort))
+        Call New Thread(AddressOf AcceptLoop) With {.IsBackground = True}.Start()
+        Call New Thread(AddressOf TftpLoop) With {.IsBackground = True}.Start()
+    End Sub
+
+    Public Sub [Stop]()
+        running = False
+        tcp.Stop()
+        udp.Close()
+    End Sub
+
+    ' ----- command channel -----
+
+    Private Sub AcceptLoop()
+        Do While running
+            Dim c As TcpClient
+            Try
+                c = tcp.AcceptTcpClient()
+            Catch
+                Exit Do
+            End Try
+            Call New Thread(Sub() Serve(c)) With {.IsBackground = True}.Start()
+        Loop
+    End Sub
+
+    Private Sub Serve(c As TcpClient)
+        Using c
+            Dim s As NetworkStream = c.GetStream()
+            Try
+                Do While running
+                    Dim h(3) As Byte
+                    If Not ReadAll(s, h) OrElse h(0) <> &HA5 Then Exit Do
+                    Dim data(h(2) * 256 + h(3) - 1) As Byte
+                    If Not ReadAll(s, data) Then Exit Do
+                    Console.WriteLine("command " & h(1) & " (" & data.Length & " bytes)")
+                    ' A read of one byte at 1 that carries data asks for the firmware version (52).
+                    If h(1) = 43 AndAlso data.Length > 6 AndAlso data(1) = 0 AndAlso data(2) = 1 Then
+                        Send(s, 52, Text.Encoding.ASCII.GetBytes(FirmwareVersion))
+                        Continue Do
+                    End If
+                    Dim reply As Byte() = Execute(h(1), data)
+                    If reply IsNot Nothing Then Send(s, h(1), reply)
+                Loop
+            Catch ex As IOException
+            End Try
+        End Using
+    End Sub
+
+    Private Shared Function ReadAll(s As Stream, b As Byte()) As Boolean
+        Dim n As Integer = 0
+        Do While n < b.Length
+            Dim k As Integer = s.Read(b, n, b.Length - n)
+            If k = 0 Then Return False
+            n += k
+        Loop
+        Return True
+    End Function
+
+    Private Shared Sub Send(s As Stream, cmd As Integer, data As Byte())
+        Dim f As New List(Of Byte) From {&HA5, cmd, data.Length \ 256, data.Length Mod 256}
+        f.AddRange(data)
+        SyncLock s
+            s.Write(f.ToArray, 0, f.Count)
+        End SyncLock
+    End Sub
+
+    ''' <summary>
+    ''' 42 writes and 43 reads bytes of the image: n, address (high, low), bit mask, stride,
+    ''' number of blocks (0 = one), then the data; the reply of 43 carries the image's bytes.
+    ''' </summary>
+    Private Function Execute(cmd As Integer, d As Byte()) As Byte()
+        Select Case cmd
+            Case 42, 43
+                If d.Length < 6 Then Return Nothing
+                Dim n As Integer = d(0), addr As Integer = d(1) * 256 + d(2), mask As Integer = d(3), stride As Integer = d(4)
+                Dim blocks As Integer = Math.Max(CInt(d(5)), 1)
+                Dim img As Byte() = Image()
+                Dim reply As New List(Of Byte)(d.Take(6))
+                For g As Integer = 0 To blocks - 1
+                    For p As Integer = 0 To n - 1
+                        Dim a As Integer = addr + g * stride + p
+                        If a >= img.Length Then Return Nothing
+                        If cmd = 42 AndAlso 6 + g * n + p < d.Length Then img(a) = (img(a) And Not mask) Or (d(6 + g * n + p) And mask)
+                        reply.Add(img(a))
+                    Next
+                Next
+                If cmd = 42 Then SaveImage(img)
+                Return reply.ToArray
+        End Select
+        Return Nothing
+    End Function
+
+    ' ----- TFTP -----
+
+    Private Sub TftpLoop()
+        Do While running
+            Dim from As New IPEndPoint(IPAddress.Any, 0)
+            Dim p As Byte()
+            Try
+                p = udp.Receive(from)
+            Catch
+                Exit Do
+            End Try
+            If p.Length < 4 OrElse p(0) <> 0 OrElse (p(1) <> 1 And p(1) <> 2) Then Continue Do
+            Dim name As String = Text.Encoding.ASCII.GetString(p, 2, Array.IndexOf(p, CByte(0), 2) - 2)
+            Dim isRead As Boolean = p(1) = 1
+            Dim peer As IPEndPoint = from
+            Call New Thread(Sub() Transfer(isRead, name, peer)) With {.IsBackground = True}.Start()
+        Loop
+    End Sub
+
+    Private Sub Transfer(isRead As Boolean, name As String, peer As IPEndPoint)
+        Using u As New UdpClient(New IPEndPoint(IPAddress.Loopback, 0))
+            u.Client.ReceiveTimeout = 3000
+            Console.WriteLine(If(isRead, "read ", "write ") & name)
+            Try
+                If isRead Then
+                    Dim data As Byte() = If(name = "prg", Image(), If(File.Exists(FilePath(name)), File.ReadAllBytes(FilePath(name)), New Byte() {}))
+                    Dim blk As Integer = 1
+                    Do
+                        Dim len As Integer = Math.Min(BlockSize, data.Length - (blk - 1) * BlockSize)
+                        Dim pkt As New List(Of Byte) From {0, 3, blk \ 256, blk Mod 256}
+                        pkt.AddRange(data.Skip((blk - 1) * BlockSize).Take(len))
+                        If Not SendAndAck(u, pkt.ToArray, peer, blk) Then Exit Sub
+                        If len < BlockSize Then Exit Do
+                        blk += 1
+                    Loop
+                Else
+                    Dim got As New List(Of Byte)
+                    Dim blk As Integer = 0
+                    u.Send({0, 4, 0, 0}, 4, peer)
+                    Do
+                        Dim from As New IPEndPoint(IPAddress.Any, 0)
+                        Dim p As Byte() = u.Receive(from)
+                        If p(1) = 5 Then Exit Sub
+                        If p(1) <> 3 Then Continue Do
+                        Dim n As Integer = p(2) * 256 + p(3)
+                        If n = blk + 1 Then got.AddRange(p.Skip(4)) : blk = n
+                        u.Send({0, 4, p(2), p(3)}, 4, peer)
+                        If n = blk AndAlso p.Length - 4 < BlockSize Then Exit Do
+                    Loop
+                    Store(name, got.ToArray)
+                End If
+            Catch ex As SocketException
+                Console.WriteLine("transfer of " & name & " timed out")
+            End Try
+        End Using
+    End Sub
+
+    Private Shared Function SendAndAck(u As UdpClient, pkt As Byte(), peer As IPEndPoint, blk As Integer) As Boolean
+        For tries As Integer = 1 To 3
+            u.Send(pkt, pkt.Length, peer)
+            Try
+                Do
+                    Dim from As New IPEndPoint(IPAddress.Any, 0)
+                    Dim a As Byte() = u.Receive(from)
+                    If a(1) = 5 Then Return False
+                    If a(1) = 4 AndAlso a(2) * 256 + a(3) = blk Then Return True
+                Loop
+            Catch ex As SocketException
+            End Try
+        Next
+        Return False
+    End Function
+
+    ''' <summary>
+    ''' "prgnocode" replaces the image but keeps the panel's own user codes (model 31: six bytes at
+    ''' 320 in each of the 8 user records of 24 bytes).
+    ''' </summary>
+    Private Sub Store(name As String, data As Byte())
+        Select Case name
+            Case "prg" : SaveImage(data)
+            Case "prgnocode"
+                Dim old As Byte() = Image()
+                For u As Integer = 0 To 7
+                    For i As Integer = 320 + 24 * u To 325 + 24 * u
+                        If i < old.Length And i < data.Length Then data(i) = old(i)
+                    Next
+                Next
+                SaveImage(data)
+            Case Else : File.WriteAllBytes(FilePath(name), data)
+        End Select
+        Console.WriteLine("stored " & name & " (" & data.Length & " bytes)")
+    End Sub
+
+End Class
+
+Public Module Program
+    ''' <summary>
+    ''' DrataRexPanel [data folder] [programming file to start from]
+    ''' </summary>
+    Public Sub Main(args As String())
+        Dim p As New Panel(If(args.Length > 0, args(0), "panel-data"))
+        If args.Length > 1 AndAlso Not File.Exists(p.FilePath("prg")) Then File.Copy(args(1), p.FilePath("prg"))
+        p.Start()
+        Console.WriteLine("panel on 127.0.0.1:" & Panel.CommandPort & " (TFTP " & Panel.TftpPort & "), data in " & Path.GetFullPath(p.Dir) & "; Enter stops it")
+        ' Without a console (started in the background) it runs until it is killed.
+        If Console.ReadLine() Is Nothing Then Thread.Sleep(Timeout.Infinite)
+        p.Stop()
+    End Sub
+End Module
