@@ -38,7 +38,38 @@ Public Class Panel
         End SyncLock
     End Sub
 
+    ''' <summary>
+    ''' Appends an event to the memory: byte 0 of the file is the model, then each event as its
+    ''' length and its bytes (byte 0 its protocol: 0 the panel's own, 1 Contact ID, 4 SIA).
+    ''' </summary>
+    Public Sub AddEvent(ev As Byte())
+        SyncLock lockImage
+            Dim m As New List(Of Byte)(If(File.Exists(FilePath("mem")), File.ReadAllBytes(FilePath("mem")), Image().Take(1)))
+            m.Add(ev.Length)
+            m.AddRange(ev)
+            File.WriteAllBytes(FilePath("mem"), m.ToArray)
+        End SyncLock
+    End Sub
+
+    ''' <summary>
+    ''' An event of the panel's own protocol, stamped now: day, month, hour, minute, second,
+    ''' code, 0, detail (the zone, group or user).
+    ''' </summary>
+    Public Shared Function NativeEvent(code As Integer, detail As Integer) As Byte()
+        Dim t As Date = Now
+        Return {0, t.Day, t.Month, t.Hour, t.Minute, t.Second, code, 0, detail}
+    End Function
+
     Public Sub Start()
+        If Not File.Exists(FilePath("mem")) AndAlso File.Exists(FilePath("prg")) Then
+            ' A first memory of events of each protocol and category, and one the catalogue lacks.
+            Dim t As Date = Now
+            For Each ev In {NativeEvent(1, 2), NativeEvent(2, 2), NativeEvent(12, 1), NativeEvent(99, 1),
+                            New Byte() {1, 0, 1, t.Hour, t.Minute, t.Day, t.Month, 1, 2, 3, 4, 0, 0, 1, 1, 3, 0, 48, 53},
+                            New Byte() {4, 0, 7, t.Hour, t.Minute, t.Day, t.Month}.Concat(Text.Encoding.ASCII.GetBytes("123456NBA12")).Concat({0}).ToArray}
+                AddEvent(ev)
+            Next
+        End If
         running = True
         tcp = New TcpListener(IPAddress.Loopback, CommandPort)
         tcp.Start()

@@ -111,6 +111,20 @@ Public Class CommTests
     End Sub
 
     <Fact>
+    Public Sub DownloadedMemoryOpensBesideTheProgramming()
+        Dim f = Connect()
+        f.btnMem.PerformClick()
+        WaitFor(Function() Application.OpenForms.OfType(Of fMem_WELVANOR).Any)
+        Dim m As fMem_WELVANOR = Application.OpenForms.OfType(Of fMem_WELVANOR).Single
+        Assert.Equal(IO.Path.GetDirectoryName(prg), IO.Path.GetDirectoryName(m.myMemFile))
+        Assert.Equal(prg, m.myPrgFile)
+        Assert.Equal(6, m.lsw.Items.Count)
+        Assert.Equal("Zone alarm 2", m.lsw.Items(0).SubItems(3).Text)
+        m.Close()
+        Disconnect(f)
+    End Sub
+
+    <Fact>
     Public Sub PanelNotRunningIsReported()
         panel.Stop()
         OpenPnl_WELVANOR(1, main).btnGoNET.PerformClick()
