@@ -11,6 +11,8 @@ Imports System.Net.Sockets
 ''' </summary>
 Public Class cComm2
     Public Const cPortCmd As Integer = 10001
+    ''' <summary>The firmware update: the file's bytes go to the panel as "fw".</summary>
+    Public Const cCmdFirmware As Integer = 200
     Private Const cBlock As Integer = 512
 
     Public Prg As New List(Of Byte)
@@ -25,7 +27,7 @@ Public Class cComm2
     Public Event LogLine(text As String, isError As Boolean)
     ''' <summary>The link came up or went down.</summary>
     Public Event RunningChanged()
-    ''' <summary>A transfer (10, 11, 14, 16, 17) has ended; ok is False when it was stopped or failed.</summary>
+    ''' <summary>A transfer (10, 11, 14, 16, 17, cCmdFirmware) has ended; ok is False when it was stopped or failed.</summary>
     Public Event TransferDone(cmd As Integer, ok As Boolean)
     ''' <summary>A frame from the panel: the reply of 42/43 and whatever the panel reports.</summary>
     Public Event FrameReceived(cmd As Integer, data As List(Of Byte))
@@ -126,6 +128,7 @@ Public Class cComm2
             Dim cmd As Integer = inbuf(1)
             Dim data As List(Of Byte) = inbuf.GetRange(4, len)
             inbuf.RemoveRange(0, 4 + len)
+            If cmd = 62 Then AnalogicValues.Enqueue(data)
             RaiseEvent FrameReceived(cmd, data)
         Loop
     End Sub
@@ -150,6 +153,8 @@ Public Class cComm2
                 ok = TftpPut(If(cmd = 11, "prg", "prgnocode"), Prg.ToArray)
             Case 14
                 ok = TftpPut("xml", value.ToArray)
+            Case cCmdFirmware
+                ok = TftpPut("fw", value.ToArray)
             Case 16
                 Dim b As Byte() = TftpGet("mem")
                 ok = b IsNot Nothing

@@ -184,7 +184,176 @@ Partial Public Class fPrg_WELVANOR
                 RefreshNode()
             Case 52
                 Comm_LogLine(GetTXT(652, cnMain) & ": " & System.Text.Encoding.ASCII.GetString(data.ToArray), False)
+            Case 60
+                ' The status of the objects: code, count, one state a byte, for each object type.
+                Dim p As Integer = 0
+                Do While p + 3 <= data.Count
+                    Dim code As String = System.Text.Encoding.ASCII.GetString(data.ToArray, p, 2)
+                    For i As Integer = 1 To data(p + 2)
+                        If p + 2 + i >= data.Count Then Exit For
+                        Dim key As String = code & i.ToString
+                        If Not myComm.Stato.ContainsKey(key) OrElse myComm.Stato(key) <> data(p + 2 + i) Then vIT.Add(key)
+                        myComm.Stato(key) = data(p + 2 + i)
+                    Next
+                    p += 3 + data(p + 2)
+                Loop
+                RefreshStatoChanged()
+            Case 61
+                ' A live event of the panel, in the log with its category's colour.
+                myEvents.Enqueue(data, myComm.Prg(0), myCpy)
+                Dim ev As cEvents.tEvent = myEvents.TryDequeue()
+                Dim c As Integer = Val(GetFieldValue("SELECT backcolor FROM eol_cat WHERE id=" & ev.DataDB.Cat.ToString, "backcolor", cnMain))
+                RTB_WriteLog(ev.SenderDate & " " & ev.SenderTime & " " & ev.Text, If(c = 0, RTB.BackColor, Color.FromArgb(255, (c >> 16) And 255, (c >> 8) And 255, c And 255)), Color.Black)
+                myLogs.Write(ev.SenderDate & " " & ev.SenderTime & " " & ev.Text)
+            Case 62
+                RefreshAnalogicValue()
         End Select
+    End Sub
+
+    ''' <summary>
+    ''' The object types of the model (pnl_obj) in the pickers of the four lists of the interactive
+    ''' panel, and the layout of the lists as it was saved.
+    ''' </summary>
+    Private Sub CDIR_Load()
+        Dim btns() As ToolStripDropDownButton = {btnObj1, btnObj2, btnObj3, btnObj4}
+        Dim cmd As New OleDbCommand("SELECT pnl_obj.*, obj.txt FROM (pnl_obj INNER JOIN obj ON pnl_obj.obj=obj.obj) WHERE pnl_obj.pnl=? AND pnl_obj.maxi>0 AND obj.ob<>0 ORDER BY obj.ord", cnMain)
+        cmd.Parameters.AddWithValue("@pnl", CInt(myComm.Prg(0)))
+        Dim rd As OleDbDataReader = cmd.ExecuteReader
+        Dim n As Integer = 0
+        Do While rd.Read
+            For k As Integer = 1 To 4
+                Dim m As New ToolStripMenuItem(rd("txt").ToString) With {.Name = "obj" & k & "|" & rd("obj").ToString, .Tag = rd("obj").ToString, .CheckOnClick = True}
+                AddHandler m.CheckedChanged, AddressOf ObjPicked
+                btns(k - 1).DropDownItems.Insert(n, m)
+                ReDim Preserve aMNU(If(aMNU Is Nothing, 0, aMNU.Length))
+                aMNU(aMNU.Length - 1) = m
+            Next
+            n += 1
+        Loop
+        rd.Close()
+        cmd.Dispose()
+        Get_CfgPrg(myCfg.DirSys, myCfgPrg)
+        mnuViewCdir1.Checked = myCfgPrg.cdir_p1 <> 0 : mnuViewCdir2.Checked = myCfgPrg.cdir_p2 <> 0
+        mnuViewCdir3.Checked = myCfgPrg.cdir_p3 <> 0 : mnuViewCdir4.Checked = myCfgPrg.cdir_p4 <> 0
+        ViewPanel(Nothing, Nothing)
+        tbsMain.SelectedTab = tabPRG
+    End Sub
+
+    ''' <summary>
+    ''' A picked object type lists its objects in that list (name "ZO3", the status beside) with
+    ''' its commands (obj_cmd) on the list's toolbar and menu; unpicked, they go.
+    ''' </summary>
+    Private Sub ObjPicked(sender As Object, e As EventArgs)
+        Dim k As Integer = Val(Mid(sender.Name, 4, 1))
+        Dim code As String = sender.Tag
+        Dim lsw As ListView = {lsw1, lsw2, lsw3, lsw4}(k - 1)
+        Dim tlb As ToolStrip = {tlb1, tlb2, tlb3, tlb4}(k - 1)
+        Dim cmnu As ContextMenuStrip = {cmnuLsw1, cmnuLsw2, cmnuLsw3, cmnuLsw4}(k - 1)
+        If lsw.Groups(code) IsNot Nothing Then
+            For Each it In lsw.Groups(code).Items.Cast(Of ListViewItem).ToList
+                lsw.Items.Remove(it)
+            Next
+            lsw.Groups.Remove(lsw.Groups(code))
+            If tlb.Items.ContainsKey("btn" & k & "|" & code) Then tlb.Items(tlb.Items.IndexOfKey("btn" & k & "|" & code)).Dispose()
+            For Each it In cmnu.Items.Cast(Of ToolStripItem).Where(Function(x) x.Tag = code).ToList
+                it.Dispose()
+            Next
+        End If
+        If Not sender.Checked Then Exit Sub
+
+        Dim maxi As Integer = Val(GetFieldValue("SELECT maxi FROM pnl_obj WHERE pnl=" & myComm.Prg(0).ToString & " AND obj='" & code & "'", "maxi", cnMain))
+        Dim g As New ListViewGroup(code, CStr(sender.Text)) With {.Tag = maxi.ToString & "|"}
+        lsw.Groups.Add(g)
+        lsw.BeginUpdate()
+        For ix As Integer = 1 To maxi
+            Dim name As String = Prg_GetObjTxt2(code, ix, myComm.Prg, "obj")
+            If mnuViewOnlyProgrammedItems.Checked AndAlso Prg_GetValue(ix, 0, ObjName(code), myCN, myComm.Prg) = "" Then Continue For
+            Dim it As ListViewItem = lsw.Items.Add(code & ix.ToString, Format(ix, "000") & " - " & name, 0)
+            it.Group = g
+            it.SubItems.Add(sNotConnected)
+            RefreshItem(it, lsw.SmallImageList, myComm.Stato, myComm.Prg(0), cnMain)
+        Next
+        lsw.EndUpdate()
+
+        Dim btn As New ToolStripDropDownButton(CStr(sender.Text)) With {.Name = "btn" & k & "|" & code}
+        Dim cmd As New OleDbCommand("SELECT * FROM obj_cmd WHERE obj=? ORDER BY obj_ord", cnMain)
+        cmd.Parameters.AddWithValue("@obj", code)
+        Dim rd As OleDbDataReader = cmd.ExecuteReader
+        Do While rd.Read
+            For Each m In {New ToolStripMenuItem(rd("txt").ToString) With {.Name = "cmd" & k & "|" & code & "|" & rd("id").ToString},
+                           New ToolStripMenuItem(rd("txt").ToString) With {.Name = "cmn" & k & "|" & code & "|" & rd("id").ToString, .Tag = code}}
+                AddHandler m.Click, AddressOf aCMD_Click
+                If m.Tag Is Nothing Then btn.DropDownItems.Add(m) Else cmnu.Items.Add(m)
+            Next
+        Loop
+        rd.Close()
+        cmd.Dispose()
+        If btn.DropDownItems.Count > 0 Then tlb.Items.Add(btn)
+    End Sub
+
+    ''' <summary>
+    ''' The name field of an object type as a text row (pnl_obj), for "only programmed items": an
+    ''' object without a name is not programmed.
+    ''' </summary>
+    Private Function ObjName(code As String) As OleDbDataReader
+        Dim cmd As New OleDbCommand("SELECT sb, nb, 0 AS mb, offset, 0 AS offset2, 0 AS offsetrip, 1 AS type, 0 AS type2 FROM pnl_obj WHERE pnl=? AND obj=?", cnMain)
+        cmd.Parameters.AddWithValue("@pnl", CInt(myComm.Prg(0)))
+        cmd.Parameters.AddWithValue("@obj", code)
+        Dim rd As OleDbDataReader = cmd.ExecuteReader
+        rd.Read()
+        Return rd
+    End Function
+
+    Private Sub mnuViewOnlyProgrammedItems_Click(sender As Object, e As EventArgs) Handles mnuViewOnlyProgrammedItems.Click
+        For Each m In aMNU.Where(Function(x) x.Checked)
+            ObjPicked(m, e)
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' An object of the lists as its state in Stato says: the state's text (obj_sts) and the colours
+    ''' of its style (obj_sty_sts), with a dot of that colour as its image.
+    ''' </summary>
+    Private Sub RefreshItem(it As ListViewItem, iml As ImageList, stato As Object, pnl As Byte, cn As OleDbConnection)
+        If stato Is Nothing OrElse Not stato.ContainsKey(it.Name) Then Exit Sub
+        Dim code As String = it.Name.TrimEnd("0123456789".ToCharArray)
+        Dim cmd As New OleDbCommand("SELECT obj_sts.id, obj_sts.txt, obj_sty_sts.backcolor, obj_sty_sts.forecolor FROM ((obj_sts LEFT JOIN obj_sty ON obj_sty.obj=obj_sts.obj) LEFT JOIN obj_sty_sts ON (obj_sty_sts.sty=obj_sty.id AND obj_sty_sts.sts=obj_sts.id)) WHERE obj_sts.obj=? AND obj_sts.obj_ord=?", cn)
+        cmd.Parameters.AddWithValue("@obj", code)
+        cmd.Parameters.AddWithValue("@ord", CInt(stato(it.Name)))
+        Dim rd As OleDbDataReader = cmd.ExecuteReader
+        If rd.Read Then
+            Dim c As Integer = Val(rd("backcolor").ToString), f As Integer = Val(rd("forecolor").ToString)
+            Dim back As Color = Color.FromArgb(255, (c >> 16) And 255, (c >> 8) And 255, c And 255)
+            Dim key As String = "sts" & rd("id").ToString
+            If Not iml.Images.ContainsKey(key) Then
+                Dim b As New Bitmap(iml.ImageSize.Width, iml.ImageSize.Height)
+                Using gr As Graphics = Graphics.FromImage(b)
+                    gr.FillEllipse(New SolidBrush(back), 2, 2, b.Width - 4, b.Height - 4)
+                    gr.DrawEllipse(Pens.Black, 2, 2, b.Width - 5, b.Height - 5)
+                End Using
+                iml.Images.Add(key, b)
+            End If
+            it.ImageKey = key
+            it.BackColor = back
+            it.ForeColor = Color.FromArgb(255, (f >> 16) And 255, (f >> 8) And 255, f And 255)
+            it.SubItems(1).Text = rd("txt").ToString
+        End If
+        rd.Close()
+        cmd.Dispose()
+    End Sub
+
+    ''' <summary>
+    ''' A firmware file chosen by the user goes to the panel over TFTP; the stop entry breaks it.
+    ''' </summary>
+    Private Sub mnuUpdateFW_Click(sender As Object, e As EventArgs) Handles mnuUpdateFW.Click, mnuStopUpdateFW.Click
+        If Not myComm.IsRunning Then Exit Sub
+        If sender Is mnuStopUpdateFW Then
+            myComm.SetCommand(35, Nothing, mnuStopUpdateFW.Text)
+            Exit Sub
+        End If
+        Using ofd As New OpenFileDialog With {.Title = mnuUpdateFW.Text}
+            If ofd.ShowDialog() = DialogResult.OK Then myComm.SetCommand(cComm2.cCmdFirmware, New List(Of Byte)(IO.File.ReadAllBytes(ofd.FileName)), mnuUpdateFW.Text)
+        End Using
     End Sub
 
     ''' <summary>
@@ -207,9 +376,6 @@ Partial Public Class fPrg_WELVANOR
         End If
         rd.Close()
         cmd.Dispose()
-    End Sub
-
-    Private Sub RefreshItem(it As ListViewItem, iml As ImageList, stato As Object, pnl As Byte, cn As OleDbConnection)
     End Sub
 
     ''' <summary>
@@ -278,10 +444,13 @@ Partial Public Class fPrg_WELVANOR
         lblPath.Text = ""
         sp2.Panel2Collapsed = True
         spLog.Panel2Collapsed = Not mnuLog.Checked
+        pRTB.Dock = DockStyle.Fill
+        RTB.Dock = DockStyle.Fill
         Get_CfgPrg(myCfg.DirSys, myCfgPrg)
         mnuAdvOpen.Checked = myCfgPrg.adv <> 0
         SetAdvanced(mnuAdvOpen.Checked)
         TRW1_Load()
+        CDIR_Load()
         CmdMenuHandler()
     End Sub
 
@@ -632,7 +801,7 @@ Partial Public Class fPrg_WELVANOR
         Next
         Dim prg As Boolean = tbsMain.SelectedTab Is tabPRG
         btnAdvPlus.Enabled = prg : btnAdvMinus.Enabled = prg : mnuAdvPlus.Enabled = prg : mnuAdvMinus.Enabled = prg
-        mnuEdit.DropDown = If(prg, cmnuGRD, Nothing)
+        If prg Then mnuEdit.DropDown = cmnuGRD
         mnuEdit.Enabled = prg
     End Sub
 

@@ -16,6 +16,18 @@ Public Class Panel
     Private udp As UdpClient
     Private running As Boolean
     Private ReadOnly lockImage As New Object
+    Private ReadOnly clients As New List(Of Stream)
+
+    ''' <summary>The states of the objects: zones 0 rest, 1 alarm, 2 bypassed; groups and outputs 0 off, 1 on.</summary>
+    Public ReadOnly States As New Dictionary(Of String, Integer())
+    Public ClockOffset As TimeSpan
+    Public WalkTest As Boolean
+
+    Public ReadOnly Property Clock As Date
+        Get
+            Return Now + ClockOffset
+        End Get
+    End Property
 
     Public Sub New(dataDir As String)
         Dir = dataDir
@@ -55,12 +67,15 @@ Public Class Panel
     ''' An event of the panel's own protocol, stamped now: day, month, hour, minute, second,
     ''' code, 0, detail (the zone, group or user).
     ''' </summary>
-    Public Shared Function NativeEvent(code As Integer, detail As Integer) As Byte()
-        Dim t As Date = Now
+    Public Function NativeEvent(code As Integer, detail As Integer) As Byte()
+        Dim t As Date = Clock
         Return {0, t.Day, t.Month, t.Hour, t.Minute, t.Second, code, 0, detail}
     End Function
 
     Public Sub Start()
+        For Each o In {"ZO", "GR", "OU"}
+            States(o) = New Integer(If(o = "ZO", 7, 3)) {}
+        Next
         If Not File.Exists(FilePath("mem")) AndAlso File.Exists(FilePath("prg")) Then
             ' A first memory of events of each protocol and category, and one the catalogue lacks.
             Dim t As Date = Now
@@ -76,6 +91,51 @@ Public Class Panel
         udp = New UdpClient(New IPEndPoint(IPAddress.Loopback, TftpPort))
         Call New Thread(AddressOf AcceptLoop) With {.IsBackground = True}.Start()
         Call New Thread(AddressOf TftpLoop) With {.IsBackground = True}.Start()
+        Call New Thread(AddressOf AnalogLoop) With {.IsBackground = True}.Start()
+    End Sub
+
+    ''' <summary>
+    ''' Every five seconds the battery reading goes to the connected programs (62: channel, ADC high
+    ''' and low, voltage step).
+    ''' </summary>
+    Private Sub AnalogLoop()
+        Dim r As New Random
+        Do While running
+            Thread.Sleep(5000)
+            Dim adc As Integer = 2900 + r.Next(40)
+            Push(62, {0, adc \ 256, adc Mod 256, 200 + r.Next(5)})
+        Loop
+    End Sub
+
+    Private Sub Push(cmd As Integer, data As Byte())
+        SyncLock clients
+            For Each c In clients.ToList
+                Try
+                    Send(c, cmd, data)
+                Catch ex As IOException
+                    clients.Remove(c)
+                End Try
+            Next
+        End SyncLock
+    End Sub
+
+    ''' <summary>
+    ''' The status of every object (60): for each, its code, the count and one state a byte.
+    ''' </summary>
+    Private Sub PushStatus()
+        Dim d As New List(Of Byte)
+        For Each kv In States
+            d.AddRange(Text.Encoding.ASCII.GetBytes(kv.Key))
+            d.Add(kv.Value.Length)
+            d.AddRange(kv.Value.Select(Function(x) CByte(x)))
+        Next
+        Push(60, d.ToArray)
+    End Sub
+
+    ''' <summary>An event goes into the memory and, live, to the connected programs (61).</summary>
+    Private Sub Report(ev As Byte())
+        AddEvent(ev)
+        Push(61, ev)
     End Sub
 
     Public Sub [Stop]()
@@ -101,6 +161,10 @@ Public Class Panel
     Private Sub Serve(c As TcpClient)
         Using c
             Dim s As NetworkStream = c.GetStream()
+            SyncLock clients
+                clients.Add(s)
+            End SyncLock
+            PushStatus()
             Try
                 Do While running
                     Dim h(3) As Byte
@@ -113,11 +177,15 @@ Public Class Panel
                         Send(s, 52, Text.Encoding.ASCII.GetBytes(FirmwareVersion))
                         Continue Do
                     End If
+                    Command(h(1), data)
                     Dim reply As Byte() = Execute(h(1), data)
                     If reply IsNot Nothing Then Send(s, h(1), reply)
                 Loop
             Catch ex As IOException
             End Try
+            SyncLock clients
+                clients.Remove(s)
+            End SyncLock
         End Using
     End Sub
 
@@ -137,6 +205,61 @@ Public Class Panel
         SyncLock s
             s.Write(f.ToArray, 0, f.Count)
         End SyncLock
+    End Sub
+
+    ''' <summary>
+    ''' The objects named by a bitmap, from byte 'first' of d: item i is bit i-1.
+    ''' </summary>
+    Private Shared Function Items(d As Byte(), first As Integer, count As Integer) As List(Of Integer)
+        Dim l As New List(Of Integer)
+        For i As Integer = 0 To count - 1
+            If first + i \ 8 < d.Length AndAlso (d(first + i \ 8) And (1 << (i Mod 8))) <> 0 Then l.Add(i)
+        Next
+        Return l
+    End Function
+
+    ''' <summary>
+    ''' The object commands (the ids of obj_cmd: 1-4 groups, 5-7 zones, 8-9 outputs, their objects
+    ''' as a bitmap), the date (15), a user code on a keypad or reader (121, 122), the output test
+    ''' (123), the walk test (128, 129) and the reboot (133) change the panel, which reports
+    ''' the events and its new status.
+    ''' </summary>
+    Private Sub Command(cmd As Integer, d As Byte())
+        Select Case cmd
+            Case 1, 2, 3
+                For Each g In Items(d, 0, 4)
+                    States("GR")(g) = If(cmd = 3, 0, 1)
+                    Report(NativeEvent(If(cmd = 3, 13, 12), g + 1))
+                Next
+            Case 4
+                For z As Integer = 0 To 7
+                    If States("ZO")(z) = 1 Then States("ZO")(z) = 0
+                Next
+            Case 5, 6, 7
+                For Each z In Items(d, 0, 8)
+                    States("ZO")(z) = {2, 0, 1}(cmd - 5)
+                    If cmd = 7 Then Report(NativeEvent(1, z + 1))
+                Next
+            Case 8, 9
+                For Each o In Items(d, 0, 4)
+                    States("OU")(o) = If(cmd = 8, 1, 0)
+                Next
+            Case 15
+                If d.Length >= 5 Then ClockOffset = New Date(2000 + d(2), d(1), d(0), d(3), d(4), 0) - Now
+            Case 121, 122
+                If d.Length >= 1 Then Report(NativeEvent(6, d(0)))
+            Case 123
+                If d.Length >= 1 AndAlso d(0) >= 1 AndAlso d(0) <= 4 Then States("OU")(d(0) - 1) = 1
+            Case 128, 129
+                WalkTest = (cmd = 128)
+            Case 133
+                For Each v In States.Values
+                    Array.Clear(v, 0, v.Length)
+                Next
+            Case Else
+                Exit Sub
+        End Select
+        PushStatus()
     End Sub
 
     ''' <summary>

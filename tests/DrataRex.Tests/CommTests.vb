@@ -124,6 +124,103 @@ Public Class CommTests
         Disconnect(f)
     End Sub
 
+    ''' <summary>
+    ''' Picks an object type for list k of the interactive panel and returns the list.
+    ''' </summary>
+    Private Function Pick(f As fPrg_WELVANOR, k As Integer, code As String) As ListView
+        Dim btn As ToolStripDropDownButton = {f.btnObj1, f.btnObj2, f.btnObj3, f.btnObj4}(k - 1)
+        btn.DropDownItems("obj" & k & "|" & code).PerformClick()
+        Return {f.lsw1, f.lsw2, f.lsw3, f.lsw4}(k - 1)
+    End Function
+
+    Private Sub Command(f As fPrg_WELVANOR, lsw As ListView, item As String, cmd As String)
+        lsw.Items(item).Selected = True
+        Dim k As Integer = Val(lsw.Name.Substring(3))
+        Dim code As String = item.TrimEnd("0123456789".ToCharArray)
+        Dim tlb As ToolStrip = {f.tlb1, f.tlb2, f.tlb3, f.tlb4}(k - 1)
+        CType(tlb.Items("btn" & k & "|" & code), ToolStripDropDownButton).DropDownItems("cmd" & k & "|" & code & "|" & cmd).PerformClick()
+    End Sub
+
+    <Fact>
+    Public Sub ObjectsShowTheirStateAndCommandsChangeIt()
+        Dim f = Connect()
+        Dim zones = Pick(f, 1, "ZO")
+        WaitFor(Function() zones.Items("ZO2").SubItems(1).Text = "Riposo")
+        Command(f, zones, "ZO2", "5")
+        WaitFor(Function() zones.Items("ZO2").SubItems(1).Text = "Esclusa")
+        Assert.Equal(2, panel.States("ZO")(1))
+        zones.Items("ZO2").Selected = False
+        Command(f, zones, "ZO3", "7")
+        WaitFor(Function() f.RTB.Text.Contains("Zone alarm 3"))
+        Dim outputs = Pick(f, 3, "OU")
+        WaitFor(Function() outputs.Items("OU1").ImageIndex <> 0)
+        Command(f, outputs, "OU1", "8")
+        WaitFor(Function() panel.States("OU")(0) = 1)
+        WaitFor(Function() outputs.Items("OU1").SubItems(1).Text = "Attiva")
+        Disconnect(f)
+        Assert.Equal("Not connected", zones.Items("ZO2").SubItems(1).Text)
+    End Sub
+
+    <Fact>
+    Public Sub TestCommandsReachThePanel()
+        Dim f = Connect()
+        Dim test = Function(tag As Integer) As fPrgCmd
+                       f.btnTest.PerformClick()
+                       Dim t As fPrgCmd = Application.OpenForms.OfType(Of fPrgCmd).Last
+                       t.lsw.Items.Cast(Of ListViewItem).First(Function(x) Val(x.Tag) = tag).Selected = True
+                       t.btnNext.PerformClick()
+                       Return t
+                   End Function
+        Dim d = test(15)
+        d.DT.Value = New Date(2030, 1, 2, 3, 4, 0)
+        d.btnOK.PerformClick()
+        WaitFor(Function() Math.Abs((panel.Clock - New Date(2030, 1, 2, 3, 4, 0)).TotalMinutes) < 2)
+        Dim u = test(121)
+        u.cmb.SelectedIndex = 1
+        u.btnOK.PerformClick()
+        WaitFor(Function() f.RTB.Text.Contains("User code 2"))
+        Dim o = test(123)
+        o.cmb.SelectedIndex = 3
+        o.btnOK.PerformClick()
+        WaitFor(Function() panel.States("OU")(3) = 1)
+        test(128)
+        WaitFor(Function() panel.WalkTest)
+        test(133)
+        WaitFor(Function() panel.States("OU")(3) = 0)
+        Disconnect(f)
+    End Sub
+
+    <Fact>
+    Public Sub AnalogReadingsOpenTheValuesWindow()
+        Dim f = Connect()
+        WaitFor(Function() Application.OpenForms.OfType(Of fPrgValAna).Any)
+        Assert.EndsWith(" V", Application.OpenForms.OfType(Of fPrgValAna).Single.lblA.Text)
+        Disconnect(f)
+        Assert.Empty(Application.OpenForms.OfType(Of fPrgValAna))
+    End Sub
+
+    <Fact>
+    Public Sub FirmwareFileSentIsThePanelsFile()
+        Dim fw As String = IO.Path.Combine(myCfg.DirData, "fw.bin")
+        IO.File.WriteAllBytes(fw, Enumerable.Range(0, 1500).Select(Function(i) CByte(i Mod 251)).ToArray)
+        Dim f = Connect()
+        Using New Answer(DialogResult.OK, Function(d)
+                                              Dim all As New List(Of Control) From {d}
+                                              For i As Integer = 0 To Integer.MaxValue
+                                                  If i >= all.Count Then Exit For
+                                                  all.AddRange(all(i).Controls.Cast(Of Control))
+                                              Next
+                                              all.OfType(Of ComboBox).First(Function(c) c.DropDownStyle <> ComboBoxStyle.DropDownList).Text = fw
+                                              all.OfType(Of Button).First(Function(b) b.Text.Replace("&", "") = "Open").PerformClick()
+                                              Return True
+                                          End Function)
+            f.mnuUpdateFW.PerformClick()
+        End Using
+        WaitFor(Function() IO.File.Exists(panel.FilePath("fw")) AndAlso IO.File.ReadAllBytes(panel.FilePath("fw")).Length = 1500)
+        Assert.Equal(IO.File.ReadAllBytes(fw), IO.File.ReadAllBytes(panel.FilePath("fw")))
+        Disconnect(f)
+    End Sub
+
     <Fact>
     Public Sub PanelNotRunningIsReported()
         panel.Stop()
