@@ -136,6 +136,8 @@ Public Class fMain_WELVANOR
         mnuTrash.Visible = mnuTrash2.Checked
         cmnuOpenAnag.Items.Add("1331 Elenco impianti", Nothing, AddressOf OpenPanels)
         cmnuOpenAnag.Items.Add("7001 Elenco clienti", Nothing, AddressOf OpenCust)
+        ' The lists' menu is also the hidden toolbar button's: Mono paints it only from the item it opens under.
+        AddHandler ApriToolStripMenuItem.DropDownOpening, Sub() cmnuOpenAnag.OwnerItem = ApriToolStripMenuItem
         TXTonTAG(Me)
         SetFormLayout(Me, Me, myCfgDrawing, 1)
         GetAllTXT(Me, Nothing, cnMain)

@@ -57,9 +57,9 @@ Module mEnvironment
         Oggetto_Centrale = 21
         TblCentrale = 22
         TblCalcCentrale = 23
-        Rubrica = 30
+        AccessTable = 30
         RubricaByID = 31
-        AccessTable = 32
+        Rubrica = 32
         Impianto = 33
         Attivit = 34
         Rapportino = 35

@@ -7,7 +7,7 @@ INSERT INTO opt VALUES (0);
 CREATE TABLE txt (id INTEGER PRIMARY KEY, txt TEXT COLLATE NOCASE);
 
 -- Operators and customers; lvl holds the encrypted level name (customers: GUEST).
-CREATE TABLE rubrica (id INTEGER PRIMARY KEY, del INTEGER DEFAULT 0, lvl TEXT COLLATE NOCASE, name TEXT COLLATE NOCASE, to0 TEXT COLLATE NOCASE, gsm TEXT COLLATE NOCASE, email TEXT COLLATE NOCASE);
+CREATE TABLE rubrica (id INTEGER PRIMARY KEY, del INTEGER DEFAULT 0, lvl TEXT COLLATE NOCASE DEFAULT '', name TEXT COLLATE NOCASE, to0 TEXT COLLATE NOCASE, gsm TEXT COLLATE NOCASE, email TEXT COLLATE NOCASE);
 INSERT INTO rubrica VALUES (1, 0, '', 'Mario Rossi', 'Via Roma 1', '+39 333 0000001', 'mario.rossi@example.com');
 INSERT INTO rubrica VALUES (2, 0, '', 'Anna Bianchi', 'Corso Italia 5', '+39 333 0000002', 'anna.bianchi@example.com');
 

@@ -48,6 +48,21 @@ Public Class AnagTests
     End Sub
 
     <Fact>
+    Public Sub CustomersListEditsItsRowsInPlace()
+        main.cmnuOpenAnag.Items(1).PerformClick()
+        Dim list As fAnag_WELVANOR = Application.OpenForms.OfType(Of fAnag_WELVANOR).Single(Function(f) f.myType = AnagType.obCust)
+        Assert.Equal(2, list.grd.Rows.Count)
+        list.btnNew.PerformClick()
+        list.grd.EditingControl.Text = "Luigi Verdi"
+        list.grd.EndEdit()
+        Assert.Equal("Luigi Verdi", Scalar("SELECT name AS v FROM rubrica WHERE id=3"))
+        Using New Answer(DialogResult.OK)
+            list.btnTrash.PerformClick()
+        End Using
+        Assert.Equal("1", Scalar("SELECT del AS v FROM rubrica WHERE id=3"))
+    End Sub
+
+    <Fact>
     Public Sub CardMakesProgrammingFromModelAndTrashKeepsItsFolder()
         Dim t = Trash()
         Dim card = OpenPnl_WELVANOR(1, main)
