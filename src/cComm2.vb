@@ -143,12 +143,7 @@ Public Class cComm2
         Dim ok As Boolean = True
         Select Case cmd
             Case 10
-                Dim b As Byte() = TftpGet("prg")
-                ok = b IsNot Nothing
-                If ok Then
-                    Prg.Clear()
-                    Prg.AddRange(b)
-                End If
+                ok = TftpGetInto("prg", Prg)
             Case 11, 17
                 ok = TftpPut(If(cmd = 11, "prg", "prgnocode"), Prg.ToArray)
             Case 14
@@ -156,12 +151,7 @@ Public Class cComm2
             Case cCmdFirmware
                 ok = TftpPut("fw", value.ToArray)
             Case 16
-                Dim b As Byte() = TftpGet("mem")
-                ok = b IsNot Nothing
-                If ok Then
-                    Memory.Clear()
-                    Memory.AddRange(b)
-                End If
+                ok = TftpGetInto("mem", Memory)
             Case Else
                 SendFrame(cmd, value)
                 Exit Sub
@@ -191,6 +181,17 @@ Public Class cComm2
             RaiseEvent LogLine(name & " " & data.Length & "/" & data.Length, False)
             Return True
         End Using
+    End Function
+
+    ''' <summary>
+    ''' A file of the panel replaces the contents of target; False when the transfer failed.
+    ''' </summary>
+    Private Function TftpGetInto(ByVal name As String, ByVal target As List(Of Byte)) As Boolean
+        Dim b As Byte() = TftpGet(name)
+        If b Is Nothing Then Return False
+        target.Clear()
+        target.AddRange(b)
+        Return True
     End Function
 
     Private Function TftpGet(ByVal name As String) As Byte()

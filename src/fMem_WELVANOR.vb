@@ -59,7 +59,7 @@ Public Class fMem_WELVANOR
             Dim it As ListViewItem = lsw.Items.Add(e.SenderDate)
             it.SubItems.AddRange({e.SenderTime, e.Code, e.Text, obj, GetFieldValue("SELECT txt FROM eol_cat WHERE id=" & e.DataDB.Cat, "txt", cnMain)})
             Dim c As Integer = Val(GetFieldValue("SELECT backcolor FROM eol_cat WHERE id=" & e.DataDB.Cat, "backcolor", cnMain))
-            If c <> 0 Then it.BackColor = Color.FromArgb(255, (c >> 16) And 255, (c >> 8) And 255, c And 255)
+            If c <> 0 Then it.BackColor = RgbColor(c)
         Loop
     End Sub
 

@@ -203,7 +203,7 @@ Partial Public Class fPrg_WELVANOR
                 myEvents.Enqueue(data, myComm.Prg(0), myCpy)
                 Dim ev As cEvents.tEvent = myEvents.TryDequeue()
                 Dim c As Integer = Val(GetFieldValue("SELECT backcolor FROM eol_cat WHERE id=" & ev.DataDB.Cat.ToString, "backcolor", cnMain))
-                RTB_WriteLog(ev.SenderDate & " " & ev.SenderTime & " " & ev.Text, If(c = 0, RTB.BackColor, Color.FromArgb(255, (c >> 16) And 255, (c >> 8) And 255, c And 255)), Color.Black)
+                RTB_WriteLog(ev.SenderDate & " " & ev.SenderTime & " " & ev.Text, If(c = 0, RTB.BackColor, RgbColor(c)), Color.Black)
                 myLogs.Write(ev.SenderDate & " " & ev.SenderTime & " " & ev.Text)
             Case 62
                 RefreshAnalogicValue()
@@ -261,13 +261,22 @@ Partial Public Class fPrg_WELVANOR
         End If
         If Not sender.Checked Then Exit Sub
 
-        Dim maxi As Integer = Val(GetFieldValue("SELECT maxi FROM pnl_obj WHERE pnl=" & myComm.Prg(0).ToString & " AND obj='" & code & "'", "maxi", cnMain))
+        ' An object without a name in the image is not programmed ("only programmed items").
+        Dim maxi As Integer = 0, tbl As Integer = 0, nb As Integer = 0, sb As Long = 0, ofs As Integer = 0
+        Dim cmd As New OleDbCommand("SELECT * FROM pnl_obj WHERE pnl=? AND obj=?", cnMain)
+        cmd.Parameters.AddWithValue("@pnl", CInt(myComm.Prg(0)))
+        cmd.Parameters.AddWithValue("@obj", code)
+        Dim rd As OleDbDataReader = cmd.ExecuteReader
+        If rd.Read Then
+            maxi = rd("maxi") : tbl = rd("tbl") : nb = rd("nb") : sb = rd("sb") : ofs = rd("offset")
+        End If
+        rd.Close()
         Dim g As New ListViewGroup(code, CStr(sender.Text)) With {.Tag = maxi.ToString & "|"}
         lsw.Groups.Add(g)
         lsw.BeginUpdate()
         For ix As Integer = 1 To maxi
             Dim name As String = Prg_GetObjTxt2(code, ix, myComm.Prg, "obj")
-            If mnuViewOnlyProgrammedItems.Checked AndAlso Prg_GetValue(ix, 0, ObjName(code), myCN, myComm.Prg) = "" Then Continue For
+            If mnuViewOnlyProgrammedItems.Checked AndAlso sb > 0 AndAlso Prg_GetObjTxt(ix, tbl, nb, sb, ofs, myComm.Prg) = "" Then Continue For
             Dim it As ListViewItem = lsw.Items.Add(code & ix.ToString, Format(ix, "000") & " - " & name, 0)
             it.Group = g
             it.SubItems.Add(sNotConnected)
@@ -276,9 +285,9 @@ Partial Public Class fPrg_WELVANOR
         lsw.EndUpdate()
 
         Dim btn As New ToolStripDropDownButton(CStr(sender.Text)) With {.Name = "btn" & k & "|" & code}
-        Dim cmd As New OleDbCommand("SELECT * FROM obj_cmd WHERE obj=? ORDER BY obj_ord", cnMain)
+        cmd = New OleDbCommand("SELECT * FROM obj_cmd WHERE obj=? ORDER BY obj_ord", cnMain)
         cmd.Parameters.AddWithValue("@obj", code)
-        Dim rd As OleDbDataReader = cmd.ExecuteReader
+        rd = cmd.ExecuteReader
         Do While rd.Read
             For Each m In {New ToolStripMenuItem(rd("txt").ToString) With {.Name = "cmd" & k & "|" & code & "|" & rd("id").ToString},
                            New ToolStripMenuItem(rd("txt").ToString) With {.Name = "cmn" & k & "|" & code & "|" & rd("id").ToString, .Tag = code}}
@@ -290,19 +299,6 @@ Partial Public Class fPrg_WELVANOR
         cmd.Dispose()
         If btn.DropDownItems.Count > 0 Then tlb.Items.Add(btn)
     End Sub
-
-    ''' <summary>
-    ''' The name field of an object type as a text row (pnl_obj), for "only programmed items": an
-    ''' object without a name is not programmed.
-    ''' </summary>
-    Private Function ObjName(code As String) As OleDbDataReader
-        Dim cmd As New OleDbCommand("SELECT sb, nb, 0 AS mb, offset, 0 AS offset2, 0 AS offsetrip, 1 AS type, 0 AS type2 FROM pnl_obj WHERE pnl=? AND obj=?", cnMain)
-        cmd.Parameters.AddWithValue("@pnl", CInt(myComm.Prg(0)))
-        cmd.Parameters.AddWithValue("@obj", code)
-        Dim rd As OleDbDataReader = cmd.ExecuteReader
-        rd.Read()
-        Return rd
-    End Function
 
     Private Sub mnuViewOnlyProgrammedItems_Click(sender As Object, e As EventArgs) Handles mnuViewOnlyProgrammedItems.Click
         For Each m In aMNU.Where(Function(x) x.Checked)
@@ -323,7 +319,7 @@ Partial Public Class fPrg_WELVANOR
         Dim rd As OleDbDataReader = cmd.ExecuteReader
         If rd.Read Then
             Dim c As Integer = Val(rd("backcolor").ToString), f As Integer = Val(rd("forecolor").ToString)
-            Dim back As Color = Color.FromArgb(255, (c >> 16) And 255, (c >> 8) And 255, c And 255)
+            Dim back As Color = RgbColor(c)
             Dim key As String = "sts" & rd("id").ToString
             If Not iml.Images.ContainsKey(key) Then
                 Dim b As New Bitmap(iml.ImageSize.Width, iml.ImageSize.Height)
@@ -335,7 +331,7 @@ Partial Public Class fPrg_WELVANOR
             End If
             it.ImageKey = key
             it.BackColor = back
-            it.ForeColor = Color.FromArgb(255, (f >> 16) And 255, (f >> 8) And 255, f And 255)
+            it.ForeColor = RgbColor(f)
             it.SubItems(1).Text = rd("txt").ToString
         End If
         rd.Close()
@@ -363,9 +359,7 @@ Partial Public Class fPrg_WELVANOR
     Private Sub SendCommandSingleParameter(cmdix As Integer, text As String)
         If Not myComm.IsRunning OrElse grd.CurrentCell Is Nothing OrElse grd.CurrentCell.Tag Is Nothing Then Exit Sub
         IO.File.WriteAllBytes(myPrgFile, myComm.Prg.ToArray())
-        Dim cmd As New OleDbCommand("SELECT * FROM structd WHERE id=?", myCN)
-        cmd.Parameters.AddWithValue("@id", Val(GetParameter(grd.CurrentCell.Tag, cID)))
-        Dim rd As OleDbDataReader = cmd.ExecuteReader
+        Dim rd As OleDbDataReader = CellRow(grd.CurrentCell)
         If rd.Read Then
             Dim ix As Integer = Val(GetParameter(grd.CurrentCell.Tag, cIX))
             Dim a As Long = Prg_Address(rd, ix, 0), n As Integer = Math.Max(CInt(rd("nb")), 1)
@@ -375,7 +369,6 @@ Partial Public Class fPrg_WELVANOR
             myComm.SetCommand(cmdix, payload, text)
         End If
         rd.Close()
-        cmd.Dispose()
     End Sub
 
     ''' <summary>
@@ -692,9 +685,7 @@ Partial Public Class fPrg_WELVANOR
     ''' Writes a value into the image through the cell's structd row, then shows it again.
     ''' </summary>
     Private Sub SaveCell(c As DataGridViewCell, value As String)
-        Dim cmd As New OleDbCommand("SELECT * FROM structd WHERE id=?", myCN)
-        cmd.Parameters.AddWithValue("@id", Val(GetParameter(c.Tag, cID)))
-        Dim rd As OleDbDataReader = cmd.ExecuteReader
+        Dim rd As OleDbDataReader = CellRow(c)
         If rd.Read Then
             Dim ix As Integer = Val(GetParameter(c.Tag, cIX))
             Prg_SetValue(value, ix, 0, rd, myCN, myComm.Prg)
@@ -703,7 +694,6 @@ Partial Public Class fPrg_WELVANOR
             SomethingToSave = True
         End If
         rd.Close()
-        cmd.Dispose()
         If trw2.SelectedNode IsNot Nothing Then RefreshNode2(trw2.SelectedNode, myCN, myComm.Prg)
     End Sub
 
@@ -747,13 +737,20 @@ Partial Public Class fPrg_WELVANOR
     Private Sub lsw_ItemChecked(sender As Object, e As ItemCheckedEventArgs) Handles lsw.ItemChecked
         If LoadingData Or grd.CurrentCell Is Nothing Then Exit Sub
         SomethingToSave = True
-        Dim cmd As New OleDbCommand("SELECT * FROM structd WHERE id=?", myCN)
-        cmd.Parameters.AddWithValue("@id", Val(GetParameter(grd.CurrentCell.Tag, cID)))
-        Dim rd As OleDbDataReader = cmd.ExecuteReader
+        Dim rd As OleDbDataReader = CellRow(grd.CurrentCell)
         If rd.Read Then FillCell(grd.CurrentCell, rd, Val(GetParameter(grd.CurrentCell.Tag, cIX)), myCN, myComm.Prg)
         rd.Close()
-        cmd.Dispose()
     End Sub
+
+    ''' <summary>
+    ''' The structd row of a grid cell (the "id:" of its Tag), not read yet.
+    ''' </summary>
+    Private Function CellRow(c As DataGridViewCell) As OleDbDataReader
+        Using cmd As New OleDbCommand("SELECT * FROM structd WHERE id=?", myCN)
+            cmd.Parameters.AddWithValue("@id", Val(GetParameter(c.Tag, cID)))
+            Return cmd.ExecuteReader
+        End Using
+    End Function
 
     ''' <summary>
     ''' An instance node reads "001 - name" from the image (or the block text and the number).

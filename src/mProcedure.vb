@@ -1,6 +1,13 @@
 Module mProcedure
 
     ''' <summary>
+    ''' A colour stored as a number, red in the high byte (0xRRGGBB, as eol_cat and obj_sty_sts keep it).
+    ''' </summary>
+    Public Function RgbColor(ByVal v As Integer) As Color
+        Return Color.FromArgb(255, (v >> 16) And 255, (v >> 8) And 255, v And 255)
+    End Function
+
+    ''' <summary>
     ''' The full path of sName in sDir, or of "name (n).ext" with the first n that is free.
     ''' </summary>
     Public Function GetFirstFileName(ByVal sDir As String, ByVal sName As String) As String
