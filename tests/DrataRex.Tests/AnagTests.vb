@@ -2,21 +2,18 @@ Imports DrataRex
 Imports System.Windows.Forms
 
 Public Class AnagTests
-    Implements IDisposable
+    Inherits AlignedInstall
 
     Private ReadOnly main As fMain_WELVANOR
 
     Public Sub New()
-        NewInstall()
-        Align()
         Get_CfgGeneral(myCfg.DirSys, myCfgGeneral, "")
         main = DrataRex.My.MyProject.Forms.fMain_WELVANOR
         main.Show()
     End Sub
 
-    Public Sub Dispose() Implements IDisposable.Dispose
+    Protected Overrides Sub Finish()
         main.Dispose()
-        EraseConnection(cnMain, False)
     End Sub
 
     Private Function Trash() As fTrash_WELVANOR

@@ -38,18 +38,26 @@ Public Class CommTests
     ''' <summary>
     ''' The card's network button opens the default programming and connects.
     ''' </summary>
-    Private Function Connect() As fPrg_WELVANOR
+    Private Function StartFromCard() As fPrg_WELVANOR
         OpenPnl_WELVANOR(1, main).btnGoNET.PerformClick()
-        Dim f As fPrg_WELVANOR = Application.OpenForms.OfType(Of fPrg_WELVANOR).Single
+        Return Application.OpenForms.OfType(Of fPrg_WELVANOR).Single
+    End Function
+
+    Private Function Connect() As fPrg_WELVANOR
+        Dim f = StartFromCard()
         WaitFor(Function() f.btnStop.Enabled)
         Return f
     End Function
 
+    Private Shared Sub CloseEditor(f As fPrg_WELVANOR)
+        f.Tag = "FORCECLOSING"
+        f.Close()
+    End Sub
+
     Private Sub Disconnect(f As fPrg_WELVANOR)
         f.btnStop.PerformClick()
         WaitFor(Function() Not f.BGWConnect.IsBusy)
-        f.Tag = "FORCECLOSING"
-        f.Close()
+        CloseEditor(f)
     End Sub
 
     <Fact>
@@ -224,12 +232,10 @@ Public Class CommTests
     <Fact>
     Public Sub PanelNotRunningIsReported()
         panel.Stop()
-        OpenPnl_WELVANOR(1, main).btnGoNET.PerformClick()
-        Dim f As fPrg_WELVANOR = Application.OpenForms.OfType(Of fPrg_WELVANOR).Single
+        Dim f = StartFromCard()
         WaitFor(Function() Not f.BGWConnect.IsBusy AndAlso f.RTB.Text.Contains("127.0.0.1: "))
         Assert.True(f.btnStart.Enabled)
-        f.Tag = "FORCECLOSING"
-        f.Close()
+        CloseEditor(f)
         panel.Start()
     End Sub
 

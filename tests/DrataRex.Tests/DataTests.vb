@@ -26,16 +26,7 @@ Public Class DataTests
 End Class
 
 Public Class CatalogueTests
-    Implements IDisposable
-
-    Public Sub New()
-        NewInstall()
-        Align()
-    End Sub
-
-    Public Sub Dispose() Implements IDisposable.Dispose
-        EraseConnection(cnMain, False)
-    End Sub
+    Inherits AlignedInstall
 
     <Fact>
     Public Sub EventsOfEachProtocolTakeTheirCatalogueText()

@@ -5,25 +5,15 @@ Imports System.Windows.Forms
 ''' A programming file made from the model in installation 1's folder, for the editor's tests.
 ''' </summary>
 Public MustInherit Class EditorFixture
-    Implements IDisposable
+    Inherits AlignedInstall
 
     Protected ReadOnly prg As String
 
     Public Sub New()
-        NewInstall()
-        Align()
         Dim d As String = IO.Path.Combine(myCfg.DirDataPanel, "1")
         IO.Directory.CreateDirectory(d)
         prg = IO.Path.Combine(d, "test.prg")
         IO.File.Copy(IO.Path.Combine(myCfg.DirSys, "l2_31.prg"), prg)
-    End Sub
-
-    Public Sub Dispose() Implements IDisposable.Dispose
-        Finish()
-        EraseConnection(cnMain, False)
-    End Sub
-
-    Protected Overridable Sub Finish()
     End Sub
 
     ''' <summary>

@@ -95,3 +95,23 @@ Friend Class Answer
         t.Dispose()
     End Sub
 End Class
+
+''' <summary>
+''' The tests of a fresh, aligned install; Finish runs before the main database closes.
+''' </summary>
+Public MustInherit Class AlignedInstall
+    Implements IDisposable
+
+    Public Sub New()
+        NewInstall()
+        Align()
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Finish()
+        EraseConnection(cnMain, False)
+    End Sub
+
+    Protected Overridable Sub Finish()
+    End Sub
+End Class

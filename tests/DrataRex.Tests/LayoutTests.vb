@@ -2,20 +2,14 @@ Imports DrataRex
 Imports System.Reflection
 
 Public Class LayoutTests
-    Implements IDisposable
+    Inherits AlignedInstall
 
     Public Sub New()
-        NewInstall()
-        Align()
         For Each n In {"hdr.png", "logo.png"}
             Using b As New Drawing.Bitmap(60, 20)
                 b.Save(IO.Path.Combine(myCfg.DirImg, n), Drawing.Imaging.ImageFormat.Png)
             End Using
         Next
-    End Sub
-
-    Public Sub Dispose() Implements IDisposable.Dispose
-        EraseConnection(cnMain, False)
     End Sub
 
     Private Function Filled(f As fCfgLayout) As fCfgLayout

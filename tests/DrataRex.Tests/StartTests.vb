@@ -2,16 +2,7 @@ Imports DrataRex
 Imports System.Reflection
 
 Public Class StartTests
-    Implements IDisposable
-
-    Public Sub New()
-        NewInstall()
-        Align()
-    End Sub
-
-    Public Sub Dispose() Implements IDisposable.Dispose
-        EraseConnection(cnMain, False)
-    End Sub
+    Inherits AlignedInstall
 
     Private Function LoginLevel(uid As String, pwd As String) As Integer
         Dim args As Object() = {New tOper With {.UID = uid, .PWD = pwd}, myCfg.DirExe}
