@@ -87,6 +87,7 @@ Public Class cComm2
             Else
                 If Not tcp.ConnectAsync(host, port).Wait(3000) Then Throw New SocketException(10060)
                 link = tcp.GetStream
+                Prg_Ip = host : Prg_Tcp = port : Prg_Tcp2 = TFTP_PORT
             End If
         Catch ex As Exception
             RaiseEvent LogLine(address & ": " & If(ex.InnerException, ex).Message, True)
@@ -176,7 +177,7 @@ Public Class cComm2
                 blk += 1
                 Dim part As Byte() = data.Skip((blk - 1) * cBlock).Take(cBlock).ToArray
                 pkt = New Byte() {0, TFTP_DATA, blk \ 256, blk Mod 256}.Concat(part).ToArray
-                If blk Mod 16 = 0 Then RaiseEvent LogLine(name & " " & Math.Min(blk * cBlock, data.Length) & "/" & data.Length, False)
+                If blk Mod Math.Max(data.Length \ cBlock \ 10, 16) = 0 Then RaiseEvent LogLine(name & " " & Math.Min(blk * cBlock, data.Length) & "/" & data.Length, False)
             Loop
             RaiseEvent LogLine(name & " " & data.Length & "/" & data.Length, False)
             Return True

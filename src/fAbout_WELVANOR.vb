@@ -6,7 +6,7 @@ Public Class fAbout_WELVANOR
 
     Friend WithEvents lblT As New Label With {.Dock = DockStyle.Top, .Height = 40, .TextAlign = ContentAlignment.MiddleCenter}
     Friend WithEvents lblV As New Label With {.Dock = DockStyle.Top, .Height = 24, .TextAlign = ContentAlignment.MiddleCenter, .Text = "3025 versione"}
-    Friend WithEvents lblWeb As New LinkLabel With {.Dock = DockStyle.Top, .Height = 24, .TextAlign = ContentAlignment.MiddleCenter}
+    Friend WithEvents lblWeb As New LinkLabel With {.AutoSize = True, .Top = 68}
     Friend WithEvents btnOK As New Button With {.Text = "OK", .Dock = DockStyle.Bottom, .Height = 30}
 
     Public Sub New()
@@ -28,6 +28,9 @@ Public Class fAbout_WELVANOR
         lblV.Text = lblV.Text & " " & GetSoftwareRelease(myCpy, "")
         lblWeb.Text = My.Resources.WELVANOR_WEBSITE
         lblWeb.LinkArea = New LinkArea(0, lblWeb.Text.Length)
+        ' Mono paints a centred LinkLabel's text cut off: the label takes its text's width and is
+        ' centred instead.
+        lblWeb.Left = (ClientSize.Width - lblWeb.Width) \ 2
     End Sub
 
     Private Sub lblWeb_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs) Handles lblWeb.LinkClicked

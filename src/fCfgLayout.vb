@@ -115,12 +115,12 @@ Public Class fCfgLayout
         Dim fImg As String = OFD_GetImgFile(txtHDR.Text)
         ' Only the file name is stored. The TextChanged handlers resolve it against the image
         ' folder.
-        If fImg <> "" Then txtHDR.Text = Path.GetFileName(OFD.FileName)
+        If fImg <> "" Then txtHDR.Text = Path.GetFileName(fImg)
     End Sub
 
     Private Sub btnLogo_Click(sender As Object, e As EventArgs) Handles btnLogo.Click
         Dim fImg As String = OFD_GetImgFile(txtLogo.Text)
-        If fImg <> "" Then txtLogo.Text = Path.GetFileName(OFD.FileName)
+        If fImg <> "" Then txtLogo.Text = Path.GetFileName(fImg)
     End Sub
 
     Private Sub txtHDR_TextChanged(sender As Object, e As EventArgs) Handles txtHDR.TextChanged

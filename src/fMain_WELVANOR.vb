@@ -138,6 +138,10 @@ Public Class fMain_WELVANOR
         cmnuOpenAnag.Items.Add("7001 Elenco clienti", Nothing, AddressOf OpenCust)
         ' The lists' menu is also the hidden toolbar button's: Mono paints it only from the item it opens under.
         AddHandler ApriToolStripMenuItem.DropDownOpening, Sub() cmnuOpenAnag.OwnerItem = ApriToolStripMenuItem
+        ' Mono raises no MdiChildActivate when a child closes: the removal of the child does it.
+        For Each c As Control In Controls
+            If TypeOf c Is MdiClient Then AddHandler c.ControlRemoved, AddressOf fMain_MdiChildActivate
+        Next
         TXTonTAG(Me)
         SetFormLayout(Me, Me, myCfgDrawing, 1)
         GetAllTXT(Me, Nothing, cnMain)

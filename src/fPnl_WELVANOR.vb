@@ -502,7 +502,7 @@ part_1:
     End Sub
 
 
-    Private Sub lsw_ItemSelectionChanged(ByVal sender As Object, ByVal e As System.Windows.Forms.ListViewItemSelectionChangedEventArgs)
+    Private Sub lsw_ItemSelectionChanged(ByVal sender As Object, ByVal e As System.Windows.Forms.ListViewItemSelectionChangedEventArgs) Handles lsw.ItemSelectionChanged
         ' // Abilita l' opzione favourite se viene selezionato un file che può essere preferito
         If lsw.SelectedItems.Count <> 1 Then
             cmnuFav.Enabled = False
@@ -901,7 +901,7 @@ part_1:
         LSW_Export()
     End Sub
 
-    Private Sub cmnuNewDoc_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnNew.Click, cmnuNewDoc.Click
+    Private Sub cmnuNewDoc_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnNew.Click, cmnuNewDoc.Click, mnuNewDoc.Click
         txtAUX.Tag = ""
         OpenPnlList()
     End Sub

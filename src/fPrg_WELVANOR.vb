@@ -161,6 +161,7 @@ Partial Public Class fPrg_WELVANOR
                 TRW1_Load()
                 ClearNodes(trw2)
                 grd.Rows.Clear()
+                mnuViewOnlyProgrammedItems_Click(Nothing, Nothing)
             Case 16
                 OpenMemory()
         End Select
@@ -185,7 +186,9 @@ Partial Public Class fPrg_WELVANOR
             Case 52
                 Comm_LogLine(GetTXT(652, cnMain) & ": " & System.Text.Encoding.ASCII.GetString(data.ToArray), False)
             Case 60
-                ' The status of the objects: code, count, one state a byte, for each object type.
+                ' The status of the objects: code, count, one state a byte, for each object type. The
+                ' first after connecting redraws the lists as a whole.
+                Dim full As Boolean = (myComm.Stato.Count = 0)
                 Dim p As Integer = 0
                 Do While p + 3 <= data.Count
                     Dim code As String = System.Text.Encoding.ASCII.GetString(data.ToArray, p, 2)
@@ -197,7 +200,12 @@ Partial Public Class fPrg_WELVANOR
                     Next
                     p += 3 + data(p + 2)
                 Loop
-                RefreshStatoChanged()
+                If full Then
+                    vIT.Clear()
+                    RefreshStato()
+                Else
+                    RefreshStatoChanged()
+                End If
             Case 61
                 ' A live event of the panel, in the log with its category's colour.
                 myEvents.Enqueue(data, myComm.Prg(0), myCpy)
@@ -455,7 +463,7 @@ Partial Public Class fPrg_WELVANOR
         If Tag <> "FORCECLOSING" AndAlso SomethingToSave Then
             Dim myMsg As Integer = MsgBox(GetTXT(723, cnMain), MsgBoxStyle.AbortRetryIgnore Or MsgBoxStyle.OkCancel Or MsgBoxStyle.DefaultButton3, myCfg.SoftwareName)
             If myMsg = vbYes Then
-                SavePrg(Nothing, Nothing)
+                mnuSave.PerformClick()
             ElseIf myMsg = vbCancel Then
                 e.Cancel = True
                 Exit Sub

@@ -49,21 +49,26 @@ Module mCfg
     Public myCfgPrg As tCfgPrg
     Public myCfglayout As tCfgLayout
 
-    ' Each group of settings is a file of "key=value" lines in the system folder.
+    ' Each group of settings is a file of "key=value" lines in the system folder; "%", CR and LF
+    ' of a value are written as %25, %0D and %0A, so a value of several lines comes back whole.
     Private Function ReadCfg(ByVal sDir As String, ByVal sName As String) As Dictionary(Of String, String)
         Dim d As New Dictionary(Of String, String)
         Dim f As String = IO.Path.Combine(sDir, sName & ".cfg")
         If IO.File.Exists(f) Then
             For Each l In IO.File.ReadAllLines(f, Text.Encoding.UTF8)
                 Dim i As Integer = l.IndexOf("="c)
-                If i > 0 Then d(l.Substring(0, i)) = l.Substring(i + 1)
+                If i > 0 Then d(l.Substring(0, i)) = Uri.UnescapeDataString(l.Substring(i + 1))
             Next
         End If
         Return d
     End Function
 
     Private Sub WriteCfg(ByVal sDir As String, ByVal sName As String, ByVal d As Dictionary(Of String, String))
-        IO.File.WriteAllLines(IO.Path.Combine(sDir, sName & ".cfg"), d.Select(Function(kv) kv.Key & "=" & kv.Value.Replace(vbCr, "").Replace(vbLf, " ")), Text.Encoding.UTF8)
+        Dim lines As New List(Of String)
+        For Each kv In d
+            lines.Add(kv.Key & "=" & kv.Value.Replace("%", "%25").Replace(vbCr, "%0D").Replace(vbLf, "%0A"))
+        Next
+        IO.File.WriteAllLines(IO.Path.Combine(sDir, sName & ".cfg"), lines, Text.Encoding.UTF8)
     End Sub
 
     Private Function Item(ByVal d As Dictionary(Of String, String), ByVal k As String, ByVal def As String) As String

@@ -229,7 +229,7 @@ Module mEnvironment
         cmd.Parameters.AddWithValue("@obj", obj)
         Dim rd As OleDbDataReader = cmd.ExecuteReader
         Prg_GetObjTxt2 = ""
-        If rd.Read AndAlso Val(rd("sb").ToString) > 0 Then Prg_GetObjTxt2 = Prg_GetObjTxt(ix, Val(rd("tbl").ToString), Val(rd("nb").ToString), Val(rd("sb").ToString), Val(rd("offset").ToString), buf)
+        If rd.Read AndAlso Val(rd("sb").ToString) > 0 AndAlso ix <= Val(rd("maxi").ToString) Then Prg_GetObjTxt2 = Prg_GetObjTxt(ix, Val(rd("tbl").ToString), Val(rd("nb").ToString), Val(rd("sb").ToString), Val(rd("offset").ToString), buf)
         rd.Close()
         If Prg_GetObjTxt2 = "" Then Prg_GetObjTxt2 = GetFieldValue("SELECT txt FROM obj WHERE obj='" & obj.Replace("'", "''") & "'", "txt", cnMain) & " " & ix.ToString
     End Function
@@ -293,14 +293,16 @@ Module mEnvironment
     End Function
 
     ''' <summary>
-    ''' Writes a value as Prg_GetValue reads it; the check marks and the High/AND/min pairs of the
-    ''' check boxes stand for 1 and 0.
+    ''' Writes a value as Prg_GetValue reads it; outside text rows the check marks and the
+    ''' High/AND/min pairs of the check boxes stand for 1 and 0.
     ''' </summary>
     Public Sub Prg_SetValue(ByVal value As String, ByVal ix As Integer, ByVal ixP As Integer, ByVal rs As OleDbDataReader, ByVal cn As OleDbConnection, ByVal buf As List(Of Byte))
-        Select Case value
-            Case Chr(cAsc_Chk), cHIGH, cAND, cMIN : value = "1"
-            Case cUNCHK, cLOW, cOR, cSEC : value = "0"
-        End Select
+        If Not Prg_IsText(rs) Then
+            Select Case value
+                Case Chr(cAsc_Chk), cHIGH, cAND, cMIN : value = "1"
+                Case cUNCHK, cLOW, cOR, cSEC : value = "0"
+            End Select
+        End If
         Dim p As Long = Prg_Address(rs, ix, ixP)
         Dim nb As Integer = Math.Max(CInt(rs("nb")), 1)
         If p < 0 OrElse p + nb > buf.Count Then Exit Sub

@@ -1004,9 +1004,9 @@ Module mMain
                 ' group's bit within it is 2 ^ (group Mod 8). For example, with totM = 4, zone 2
                 ' and group 10, the byte is offset + 8 + 1 and the bit value is 4. The same
                 ' address is checked in all three areas.
-                If (buf(ofs1_tempi + totM * jz + (jg \ 8)) = (2 ^ (jg Mod 8))) _
-                    Or (buf(ofs2_tempi + totM * jz + (jg \ 8)) = (2 ^ (jg Mod 8))) _
-                    Or (buf(ofs3_tempi + totM * jz + (jg \ 8)) = (2 ^ (jg Mod 8))) Then
+                If ((buf(ofs1_tempi + totM * jz + (jg \ 8)) And (2 ^ (jg Mod 8))) <> 0) _
+                    Or ((buf(ofs2_tempi + totM * jz + (jg \ 8)) And (2 ^ (jg Mod 8))) <> 0) _
+                    Or ((buf(ofs3_tempi + totM * jz + (jg \ 8)) And (2 ^ (jg Mod 8))) <> 0) Then
                     G(jg) = 1
                     Z(jz, jg) = 1
 

@@ -42,6 +42,17 @@ Public Class AnagTests
         t.btnRestore.PerformClick()
         Assert.Equal("0", Scalar("SELECT del AS v FROM impianti WHERE id=3"))
         Assert.Equal(3, list.grd.Rows.Count)
+
+        ' deleted for good, its id is not given again
+        list.btnNew.PerformClick()
+        Using New Answer(DialogResult.OK)
+            list.btnTrash.PerformClick()
+            t.lsw.Items("4").Selected = True
+            t.btnDel.PerformClick()
+        End Using
+        Assert.Equal("", Scalar("SELECT id AS v FROM impianti WHERE id=4"))
+        list.btnNew.PerformClick()
+        Assert.Equal("5", Scalar("SELECT MAX(id) AS v FROM impianti"))
     End Sub
 
     <Fact>

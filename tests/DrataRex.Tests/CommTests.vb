@@ -65,12 +65,14 @@ Public Class CommTests
         Dim f = Connect()
         WaitFor(Function() f.RTB.Text.Contains("Firmware version: 1.00"), False)
         Assert.Contains("Firmware version: 1.00", f.RTB.Text)
+        Dim zones = Pick(f, 1, "ZO")
         f.trw1.SelectedNode = f.trw1.Nodes(1)
         f.btnDownload.PerformClick()
         WaitFor(Function() f.RTB.Text.Contains("prg 768/768"))
         WaitFor(Function() f.trw2.Nodes.Count = 0)
         f.trw1.SelectedNode = f.trw1.Nodes(1)
         Assert.Equal("001 - Panel zone 1", f.trw2.Nodes(0).Text)
+        Assert.Equal("001 - Panel zone 1", zones.Items("ZO1").Text)
         Disconnect(f)
     End Sub
 
@@ -212,20 +214,22 @@ Public Class CommTests
         Dim fw As String = IO.Path.Combine(myCfg.DirData, "fw.bin")
         IO.File.WriteAllBytes(fw, Enumerable.Range(0, 1500).Select(Function(i) CByte(i Mod 251)).ToArray)
         Dim f = Connect()
-        Using New Answer(DialogResult.OK, Function(d)
-                                              Dim all As New List(Of Control) From {d}
-                                              For i As Integer = 0 To Integer.MaxValue
-                                                  If i >= all.Count Then Exit For
-                                                  all.AddRange(all(i).Controls.Cast(Of Control))
-                                              Next
-                                              all.OfType(Of ComboBox).First(Function(c) c.DropDownStyle <> ComboBoxStyle.DropDownList).Text = fw
-                                              all.OfType(Of Button).First(Function(b) b.Text.Replace("&", "") = "Open").PerformClick()
-                                              Return True
-                                          End Function)
+        Using New Answer(DialogResult.OK, Function(d) PickFile(d, fw))
             f.mnuUpdateFW.PerformClick()
         End Using
         WaitFor(Function() IO.File.Exists(panel.FilePath("fw")) AndAlso IO.File.ReadAllBytes(panel.FilePath("fw")).Length = 1500)
         Assert.Equal(IO.File.ReadAllBytes(fw), IO.File.ReadAllBytes(panel.FilePath("fw")))
+        Disconnect(f)
+    End Sub
+
+    <Fact>
+    Public Sub XmlSentToThePanelCarriesTheLink()
+        Dim f = Connect()
+        f.mnuSendXML.PerformClick()
+        WaitFor(Function() IO.File.Exists(panel.FilePath("xml")))
+        Dim xml As String = IO.File.ReadAllText(panel.FilePath("xml"))
+        Assert.Contains("<cfgnet ip=""127.0.0.1"" tcp1=""10001"" tcp2=""69"" />", xml)
+        Assert.Contains("descrizione=""Zone 4""", xml)
         Disconnect(f)
     End Sub
 

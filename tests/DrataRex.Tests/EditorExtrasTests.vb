@@ -117,6 +117,9 @@ Public Class EditorExtrasTests
 
     <Fact>
     Public Sub SavingBuildsTheNavigationFileOfGroupsAndZones()
+        Dim img() As Byte = Bytes()
+        img(35 + 24) = 5 ' zone 2 in groups 1 and 3
+        IO.File.WriteAllBytes(prg, img)
         Dim f = Open(0)
         f.mnuSave.PerformClick()
         f.Close()
@@ -125,6 +128,7 @@ Public Class EditorExtrasTests
         Assert.Equal("31", GetFieldValue("SELECT pnl FROM options", "pnl", mw))
         Assert.Equal("Group 1", GetFieldValue("SELECT txt FROM struct WHERE idp=0 AND id=3", "txt", mw))
         Assert.Equal("4", GetFieldValue("SELECT COUNT(*) AS n FROM struct WHERE idp=3 AND obj='ZO'", "n", mw))
+        Assert.Equal("Group 3", GetFieldValue("SELECT txt FROM struct WHERE idp=0 AND id=5", "txt", mw))
         Assert.Equal("8", GetFieldValue("SELECT COUNT(*) AS n FROM base WHERE obj='ZO'", "n", mw))
         EraseConnection(mw, False)
     End Sub

@@ -84,6 +84,15 @@ Public Class EditorTests
     End Sub
 
     <Fact>
+    Public Sub TextCellKeepsTheWordsOfTheCheckBoxes()
+        Dim f = Open(0)
+        Edit(f, 0) : Type(f, "OR")
+        Assert.Equal("OR", Cell(f, 0).Value)
+        f.Tag = "FORCECLOSING"
+        f.Close()
+    End Sub
+
+    <Fact>
     Public Sub ColourCellTakesTheDialogsColour()
         Dim f = Open(2)
         Using New Answer(DialogResult.OK, Function(d)
@@ -111,6 +120,7 @@ Public Class EditorTests
         End Using
         Assert.True(f.IsDisposed)
         Assert.Equal(1, Bytes()(3) And 1)
+        Assert.True(IO.File.Exists(IO.Path.ChangeExtension(prg, ".mw")))
     End Sub
 
 End Class

@@ -66,6 +66,29 @@ Friend Module Install
         Return GetFieldValue(sql, "v", cnMain)
     End Function
 
+    ''' <summary>
+    ''' In a file dialog the user types path into the name box and clicks Open.
+    ''' </summary>
+    Public Function PickFile(d As System.Windows.Forms.Form, path As String) As Boolean
+        Dim all As New List(Of System.Windows.Forms.Control) From {d}
+        For i As Integer = 0 To Integer.MaxValue
+            If i >= all.Count Then Exit For
+            all.AddRange(all(i).Controls.Cast(Of System.Windows.Forms.Control))
+        Next
+        all.OfType(Of System.Windows.Forms.ComboBox).First(Function(c) c.DropDownStyle <> System.Windows.Forms.ComboBoxStyle.DropDownList).Text = path
+        all.OfType(Of System.Windows.Forms.Button).First(Function(b) b.Text.Replace("&", "") = "Open").PerformClick()
+        Return True
+    End Function
+
+    ''' <summary>
+    ''' The text of a PDF file as poppler's pdftotext reads it.
+    ''' </summary>
+    Public Function PdfText(pdf As String) As String
+        Using p As Process = Process.Start(New ProcessStartInfo("pdftotext", "-layout """ & pdf & """ -") With {.UseShellExecute = False, .RedirectStandardOutput = True})
+            Return p.StandardOutput.ReadToEnd
+        End Using
+    End Function
+
 End Module
 
 

@@ -10,7 +10,10 @@ Public Class MemTests
     Public Sub New()
         mem = IO.Path.ChangeExtension(prg, ".mem")
         Dim b As New List(Of Byte) From {31}
-        For Each ev In {New Byte() {0, 15, 12, 10, 30, 5, 1, 0, 2}, New Byte() {0, 15, 12, 10, 31, 0, 99, 0, 1}}
+        Dim sia As New List(Of Byte) From {4, 0, 7, 10, 30, 15, 12}
+        sia.AddRange(Text.Encoding.ASCII.GetBytes("123456NBA12"))
+        sia.Add(0)
+        For Each ev In {New Byte() {0, 15, 12, 10, 30, 5, 1, 0, 2}, New Byte() {0, 15, 12, 10, 31, 0, 99, 0, 1}, sia.ToArray}
             b.Add(ev.Length)
             b.AddRange(ev)
         Next
@@ -34,6 +37,8 @@ Public Class MemTests
         Assert.Equal({"15/12", "10:30:05", "0001", "Zone alarm 2", "Zone 2", "Alarms"}.Skip(2), rows(0).SubItems.Cast(Of ListViewItem.ListViewSubItem).Skip(2).Select(Function(x) x.Text))
         Assert.Equal(Drawing.Color.FromArgb(255, 255, 102, 102), rows(0).BackColor)
         Assert.StartsWith("UNKNOWN [0,15,12,10,31,0,99,0,1]", rows(1).SubItems(3).Text)
+        ' zone 12 is beyond the model's 8 zones: no name of the image, whatever lies there
+        Assert.Equal("Zone 12", rows(2).SubItems(4).Text)
         Viewer.Close()
     End Sub
 
