@@ -163,7 +163,7 @@ Public Class cComm2
     ''' <summary>
     ''' Sends a file to the panel over TFTP (the firmware update uses it with "fw").
     ''' </summary>
-    Public Function TftpPut(ByVal name As String, ByVal data As Byte()) As Boolean
+    Private Function TftpPut(ByVal name As String, ByVal data As Byte()) As Boolean
         Using u As New UdpClient(New IPEndPoint(IPAddress.Any, 0))
             u.Client.ReceiveTimeout = 3000
             Dim server As New IPEndPoint(Dns.GetHostAddresses(host).First(Function(a) a.AddressFamily = AddressFamily.InterNetwork), TFTP_PORT)

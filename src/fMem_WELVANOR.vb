@@ -57,8 +57,8 @@ Public Class fMem_WELVANOR
             Dim obj As String = ""
             If prg IsNot Nothing AndAlso e.DataDB.Obj <> "" AndAlso e.Detail > 0 Then obj = Prg_GetObjTxt2(e.DataDB.Obj, e.Detail, prg, "obj")
             Dim it As ListViewItem = lsw.Items.Add(e.SenderDate)
-            it.SubItems.AddRange({e.SenderTime, e.Code, e.Text, obj, GetFieldValue("SELECT txt FROM eol_cat WHERE id=" & e.DataDB.Cat, "txt", cnMain)})
-            Dim c As Integer = Val(GetFieldValue("SELECT backcolor FROM eol_cat WHERE id=" & e.DataDB.Cat, "backcolor", cnMain))
+            Dim c As Integer
+            it.SubItems.AddRange({e.SenderTime, e.Code, e.Text, obj, GetEolCat(e.DataDB.Cat, c)})
             If c <> 0 Then it.BackColor = RgbColor(c)
         Loop
     End Sub

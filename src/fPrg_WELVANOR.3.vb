@@ -465,9 +465,7 @@ Partial Public Class fPrg_WELVANOR
                 a0 = Math.Min(a0, Prg_Address(res, ixp, 0))
                 a1 = Math.Max(a1, Prg_Address(res, ixp, 0) + Math.Max(CInt(res("nb")), 1))
             End While
-            Dim payload As New List(Of Byte) From {a1 - a0, a0 \ 256, a0 Mod 256, 255, 0, 0}
-            If cmdix = 42 Then payload.AddRange(myComm.Prg.GetRange(a0, a1 - a0))
-            myComm.SetCommand(cmdix, payload, GetTXT(If(cmdix = 42, 1236, 1237), cnMain))
+            SendCommandBytes(cmdix, a0, a1 - a0, 255, GetTXT(If(cmdix = 42, 1236, 1237), cnMain))
         End If
         res.Close() : cmd.Dispose()
     End Sub

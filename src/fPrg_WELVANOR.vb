@@ -122,19 +122,12 @@ Partial Public Class fPrg_WELVANOR
         myComm.Run(e.Argument)
     End Sub
 
-    Private Sub BGWConnect_RunWorkerCompleted(sender As Object, e As RunWorkerCompletedEventArgs) Handles BGWConnect.RunWorkerCompleted
-        ResetStato()
-        ClosePrgValAna(myPrgFile)
-        CmdMenuHandler()
-    End Sub
-
     Private Sub Comm_LogLine(text As String, isError As Boolean)
         If InvokeRequired Then
             BeginInvoke(Sub() Comm_LogLine(text, isError))
             Exit Sub
         End If
         RTB_WriteLog(text, If(isError, Color.MistyRose, RTB.BackColor), If(isError, Color.DarkRed, RTB.ForeColor))
-        myLogs.Write(text)
     End Sub
 
     Private Sub Comm_RunningChanged()
@@ -143,7 +136,12 @@ Partial Public Class fPrg_WELVANOR
             Exit Sub
         End If
         CmdMenuHandler()
-        If myComm.IsRunning Then AskForFwVersion() Else ResetStato()
+        If myComm.IsRunning Then
+            AskForFwVersion()
+        Else
+            ResetStato()
+            ClosePrgValAna(myPrgFile)
+        End If
     End Sub
 
     ''' <summary>
@@ -210,9 +208,9 @@ Partial Public Class fPrg_WELVANOR
                 ' A live event of the panel, in the log with its category's colour.
                 myEvents.Enqueue(data, myComm.Prg(0), myCpy)
                 Dim ev As cEvents.tEvent = myEvents.TryDequeue()
-                Dim c As Integer = Val(GetFieldValue("SELECT backcolor FROM eol_cat WHERE id=" & ev.DataDB.Cat.ToString, "backcolor", cnMain))
+                Dim c As Integer
+                GetEolCat(ev.DataDB.Cat, c)
                 RTB_WriteLog(ev.SenderDate & " " & ev.SenderTime & " " & ev.Text, If(c = 0, RTB.BackColor, RgbColor(c)), Color.Black)
-                myLogs.Write(ev.SenderDate & " " & ev.SenderTime & " " & ev.Text)
             Case 62
                 RefreshAnalogicValue()
         End Select
@@ -240,7 +238,6 @@ Partial Public Class fPrg_WELVANOR
         Loop
         rd.Close()
         cmd.Dispose()
-        Get_CfgPrg(myCfg.DirSys, myCfgPrg)
         mnuViewCdir1.Checked = myCfgPrg.cdir_p1 <> 0 : mnuViewCdir2.Checked = myCfgPrg.cdir_p2 <> 0
         mnuViewCdir3.Checked = myCfgPrg.cdir_p3 <> 0 : mnuViewCdir4.Checked = myCfgPrg.cdir_p4 <> 0
         ViewPanel(Nothing, Nothing)
@@ -283,8 +280,12 @@ Partial Public Class fPrg_WELVANOR
         lsw.Groups.Add(g)
         lsw.BeginUpdate()
         For ix As Integer = 1 To maxi
-            Dim name As String = Prg_GetObjTxt2(code, ix, myComm.Prg, "obj")
-            If mnuViewOnlyProgrammedItems.Checked AndAlso sb > 0 AndAlso Prg_GetObjTxt(ix, tbl, nb, sb, ofs, myComm.Prg) = "" Then Continue For
+            Dim name As String = ""
+            If sb > 0 Then name = Prg_GetObjTxt(ix, tbl, nb, sb, ofs, myComm.Prg)
+            If name = "" Then
+                If mnuViewOnlyProgrammedItems.Checked AndAlso sb > 0 Then Continue For
+                name = sender.Text & " " & ix.ToString
+            End If
             Dim it As ListViewItem = lsw.Items.Add(code & ix.ToString, Format(ix, "000") & " - " & name, 0)
             it.Group = g
             it.SubItems.Add(sNotConnected)
@@ -370,13 +371,21 @@ Partial Public Class fPrg_WELVANOR
         Dim rd As OleDbDataReader = CellRow(grd.CurrentCell)
         If rd.Read Then
             Dim ix As Integer = Val(GetParameter(grd.CurrentCell.Tag, cIX))
-            Dim a As Long = Prg_Address(rd, ix, 0), n As Integer = Math.Max(CInt(rd("nb")), 1)
             Dim mask As Integer = Prg_Mask(rd, ix, 0)
-            Dim payload As New List(Of Byte) From {n, a \ 256, a Mod 256, If(mask = 0, 255, mask), 0, 0}
-            If cmdix = 42 Then payload.AddRange(myComm.Prg.GetRange(a, n))
-            myComm.SetCommand(cmdix, payload, text)
+            SendCommandBytes(cmdix, Prg_Address(rd, ix, 0), Math.Max(CInt(rd("nb")), 1), If(mask = 0, 255, mask), text)
         End If
         rd.Close()
+    End Sub
+
+    ''' <summary>
+    ''' n bytes of the image at address a, under mask, go to (42) or come from (43) the panel: n,
+    ''' the address high and low, the mask, no stride, one block, then for 42 the bytes.
+    ''' </summary>
+    Private Sub SendCommandBytes(cmdix As Integer, a As Long, n As Integer, mask As Integer, text As String)
+        Dim payload As New List(Of Byte)
+        payload.Add(n) : payload.Add(a \ 256) : payload.Add(a Mod 256) : payload.Add(mask) : payload.Add(0) : payload.Add(0)
+        If cmdix = 42 Then payload.AddRange(myComm.Prg.GetRange(a, n))
+        myComm.SetCommand(cmdix, payload, text)
     End Sub
 
     ''' <summary>
@@ -413,7 +422,6 @@ Partial Public Class fPrg_WELVANOR
         vIT = New List(Of String)
         sNotConnected = GetTXT(7003, cnMain)
         myEvents = New cEvents(cnMain.ConnectionString)
-        myLogs = New cLogs(IO.Path.ChangeExtension(myPrgFile, ".log"))
         AddHandler myComm.LogLine, AddressOf Comm_LogLine
         AddHandler myComm.RunningChanged, AddressOf Comm_RunningChanged
         AddHandler myComm.TransferDone, AddressOf Comm_TransferDone
@@ -461,7 +469,7 @@ Partial Public Class fPrg_WELVANOR
 
     Private Sub fPrg_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
         If Tag <> "FORCECLOSING" AndAlso SomethingToSave Then
-            Dim myMsg As Integer = MsgBox(GetTXT(723, cnMain), MsgBoxStyle.AbortRetryIgnore Or MsgBoxStyle.OkCancel Or MsgBoxStyle.DefaultButton3, myCfg.SoftwareName)
+            Dim myMsg As Integer = MsgBox(GetTXT(723, cnMain), MsgBoxStyle.YesNoCancel Or MsgBoxStyle.DefaultButton3, myCfg.SoftwareName)
             If myMsg = vbYes Then
                 mnuSave.PerformClick()
             ElseIf myMsg = vbCancel Then
@@ -519,7 +527,7 @@ Partial Public Class fPrg_WELVANOR
         ClearNodes(trw2)
         trw2.Tag = ""
         Dim id As Long = Val(GetParameter(n1.Tag, cID))
-        Dim maxi As Integer = Val(GetFieldValue("SELECT maxi FROM struct WHERE id=" & id.ToString, "maxi", myCN))
+        Dim maxi As Integer = Val(GetFieldValue("SELECT maxi FROM struct WHERE id=?", "maxi", myCN, id))
         Dim menuId As String = IsMenuTree(n1, myCN)
         If menuId <> "" Then
             If cnMenu Is Nothing Then cnMenu = New OleDbConnection
@@ -608,7 +616,7 @@ Partial Public Class fPrg_WELVANOR
                 End Select
                 s = If(v = "0", pair(1), pair(0))
             Case cType_DropDown, cType_DropDownSpecial, cType_DropDownStato
-                s = GetFieldValue("SELECT txt FROM tbl WHERE idP=" & Val(rd("tbl")).ToString & " AND map=" & Val(v).ToString, "txt", cn)
+                s = GetFieldValue("SELECT txt FROM tbl WHERE idP=? AND map=?", "txt", cn, Val(rd("tbl")), Val(v))
                 If s = "" Then s = v
             Case cType_Object
                 Dim l As New List(Of String)
@@ -910,7 +918,7 @@ Partial Public Class fPrg_WELVANOR
         walk(trw1.Nodes)
         For Each n In nodes
             Dim id As Long = Val(GetParameter(n.Tag, cID))
-            Dim maxi As Integer = Val(GetFieldValue("SELECT maxi FROM struct WHERE id=" & id.ToString, "maxi", myCN))
+            Dim maxi As Integer = Val(GetFieldValue("SELECT maxi FROM struct WHERE id=?", "maxi", myCN, id))
             For ix As Integer = If(maxi > 0, 1, 0) To maxi
                 LoadData(id, ix, myCN, g, myComm.Prg)
                 If g.Rows.Count = 0 Then Continue For

@@ -111,16 +111,19 @@ Module mEnvironment
     End Function
 
     Public Function GetTXT(ByVal ID As Long, ByVal cn As OleDbConnection) As String
-        Return GetFieldValue("SELECT txt FROM txt WHERE id=" & ID.ToString, "txt", cn)
+        Return GetFieldValue("SELECT txt FROM txt WHERE id=?", "txt", cn, ID)
     End Function
 
     ''' <summary>
-    ''' Column sField of the first row of sSQL, or "" when there is no row, the value is null or
-    ''' the query fails.
+    ''' Column sField of the first row of sSQL, whose "?" take the values in turn, or "" when there
+    ''' is no row, the value is null or the query fails.
     ''' </summary>
-    Public Function GetFieldValue(ByVal sSQL As String, ByVal sField As String, ByVal cn As OleDbConnection) As String
+    Public Function GetFieldValue(ByVal sSQL As String, ByVal sField As String, ByVal cn As OleDbConnection, ByVal ParamArray values() As Object) As String
         Try
             Dim cmd As New OleDbCommand(sSQL, cn)
+            For Each v In values
+                cmd.Parameters.AddWithValue("@p", v)
+            Next
             Dim rd As OleDbDataReader = cmd.ExecuteReader
             GetFieldValue = ""
             If rd.Read AndAlso Not IsDBNull(rd(sField)) Then GetFieldValue = rd(sField).ToString
@@ -196,13 +199,30 @@ Module mEnvironment
         IO.File.WriteAllText(IO.Path.Combine(sDirExe, "_lgn"), DB_Crypto(op.UID & "|" & op.PWD))
     End Sub
 
+    ''' <summary>
+    ''' The text of event category cat (eol_cat); back takes its colour, 0 when it has none.
+    ''' </summary>
+    Public Function GetEolCat(ByVal cat As Integer, ByRef back As Integer) As String
+        Dim cmd As New OleDbCommand("SELECT txt, backcolor FROM eol_cat WHERE id=?", cnMain)
+        cmd.Parameters.AddWithValue("@id", cat)
+        Dim rd As OleDbDataReader = cmd.ExecuteReader
+        GetEolCat = ""
+        back = 0
+        If rd.Read Then
+            GetEolCat = rd("txt").ToString
+            back = Val(rd("backcolor").ToString)
+        End If
+        rd.Close()
+        cmd.Dispose()
+    End Function
+
     Public Function GetPnlNameAndPnlCodeFromPrg(ByVal sPrgFile As String, ByVal cn As OleDbConnection) As String
         Try
             Dim id As Integer
             Using f As IO.FileStream = IO.File.OpenRead(sPrgFile)
                 id = f.ReadByte
             End Using
-            Return GetFieldValue("SELECT txt FROM pnl WHERE id=" & id.ToString, "txt", cn)
+            Return GetFieldValue("SELECT txt FROM pnl WHERE id=?", "txt", cn, id)
         Catch
             Return ""
         End Try
@@ -212,7 +232,6 @@ Module mEnvironment
 
     Public Function Prg_GetObjTxt(ByVal ix As Integer, ByVal tbl As Integer, ByVal nb As Integer, ByVal sb As Long, ByVal offset As Integer, ByVal buf As List(Of Byte)) As String
         Dim p As Long = sb + CLng(offset) * (ix - 1)
-        If p < 0 OrElse p + nb > buf.Count Then Return ""
         Return Text.Encoding.GetEncoding(28591).GetString(buf.GetRange(p, nb).ToArray).Replace(Chr(0), " ").Trim
     End Function
 
@@ -220,18 +239,19 @@ Module mEnvironment
         Dim p As Long = sb + CLng(offset) * (ix - 1)
         Dim b() As Byte = Text.Encoding.GetEncoding(28591).GetBytes(Left(txt & Space(nb), nb))
         For i As Integer = 0 To nb - 1
-            If p + i < buf.Count Then buf(p + i) = b(i)
+            buf(p + i) = b(i)
         Next
     End Sub
 
     Public Function Prg_GetObjTxt2(ByVal obj As String, ByVal ix As Integer, ByVal buf As List(Of Byte), ByVal sField As String) As String
-        Dim cmd As New OleDbCommand("SELECT * FROM pnl_obj WHERE pnl=" & buf(0).ToString & " AND " & sField & "=?", cnMain)
+        Dim cmd As New OleDbCommand("SELECT * FROM pnl_obj WHERE pnl=? AND " & sField & "=?", cnMain)
+        cmd.Parameters.AddWithValue("@pnl", CInt(buf(0)))
         cmd.Parameters.AddWithValue("@obj", obj)
         Dim rd As OleDbDataReader = cmd.ExecuteReader
         Prg_GetObjTxt2 = ""
         If rd.Read AndAlso Val(rd("sb").ToString) > 0 AndAlso ix <= Val(rd("maxi").ToString) Then Prg_GetObjTxt2 = Prg_GetObjTxt(ix, Val(rd("tbl").ToString), Val(rd("nb").ToString), Val(rd("sb").ToString), Val(rd("offset").ToString), buf)
         rd.Close()
-        If Prg_GetObjTxt2 = "" Then Prg_GetObjTxt2 = GetFieldValue("SELECT txt FROM obj WHERE obj='" & obj.Replace("'", "''") & "'", "txt", cnMain) & " " & ix.ToString
+        If Prg_GetObjTxt2 = "" Then Prg_GetObjTxt2 = GetFieldValue("SELECT txt FROM obj WHERE obj=?", "txt", cnMain, obj) & " " & ix.ToString
     End Function
 
     ''' <summary>
@@ -274,7 +294,6 @@ Module mEnvironment
     Public Function Prg_GetValue(ByVal ix As Integer, ByVal ixP As Integer, ByVal rs As OleDbDataReader, ByVal cn As OleDbConnection, ByVal buf As List(Of Byte)) As String
         Dim p As Long = Prg_Address(rs, ix, ixP)
         Dim nb As Integer = Math.Max(CInt(rs("nb")), 1)
-        If p < 0 OrElse p + nb > buf.Count Then Return ""
         If Prg_IsText(rs) Then Return Prg_GetObjTxt(1, 0, nb, p, 0, buf)
         If rs("type") = cType_TextBox AndAlso rs("type2") = cTxt_RGB Then Return String.Join(",", buf.GetRange(p, 3))
         Dim m As Integer = Prg_Mask(rs, ix, ixP)
@@ -305,7 +324,6 @@ Module mEnvironment
         End If
         Dim p As Long = Prg_Address(rs, ix, ixP)
         Dim nb As Integer = Math.Max(CInt(rs("nb")), 1)
-        If p < 0 OrElse p + nb > buf.Count Then Exit Sub
         If Prg_IsText(rs) Then
             Prg_SetObjTxt(value, 1, 0, nb, p, 0, buf)
         ElseIf rs("type") = cType_TextBox AndAlso rs("type2") = cTxt_RGB Then

@@ -56,7 +56,7 @@ Module mOledb
     End Sub
 
     Private Function IsCoded(ByVal s As Object) As Boolean
-        Return TypeOf s Is String AndAlso CStr(s).Length >= 4 AndAlso IsNumeric(Left(CStr(s), 4)) AndAlso Left(CStr(s), 4).All(AddressOf Char.IsDigit)
+        Return TypeOf s Is String AndAlso CStr(s).Length >= 4 AndAlso IsNumeric(Left(CStr(s), 4))
     End Function
 
     Private Function Translate(ByVal s As String, ByVal cn As OleDbConnection) As String

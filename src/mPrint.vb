@@ -65,7 +65,6 @@ Module mPrint
         fBody = New XFont("Body", 7, XFontStyleEx.Regular)
         fTitle = New XFont("Body", 16, XFontStyleEx.Bold)
         fFooter = New XFont("Body", 8, XFontStyleEx.Regular)
-        If cfg.p.BodyT = 0 Then Get_CfgLayout(myCfg.DirSys, cfg, myCpy)
     End Sub
 
     Public Function PDF_NewDocument(ByVal s1 As String, ByVal s2 As String, ByVal s3 As String) As PdfDocument
@@ -118,8 +117,7 @@ Module mPrint
     End Sub
 
     ''' <summary>
-    ''' On every page: the header image across the top, and a footer with the link and the page
-    ''' number.
+    ''' On every page: the header image across the top, and a footer with the link.
     ''' </summary>
     Public Sub PDF_DrawHdrFtr(ByVal doc As PdfDocument, ByVal cfg As tCfgLayout, ByVal sDirImg As String)
         Dim f As String = System.IO.Path.Combine(sDirImg, If(cfg.imgHdr, ""))
@@ -136,13 +134,7 @@ Module mPrint
                 End If
                 Dim yF As Double = h - cfg.p.MarginB
                 gfx.DrawLine(XPens.Gray, cfg.p.MarginL, yF - 4, w - cfg.p.MarginR, yF - 4)
-                If cfg.link <> "" Then
-                    gfx.DrawString(cfg.link, fFooter, XBrushes.Blue, New XPoint(cfg.p.MarginL, yF), XStringFormats.TopLeft)
-                    Dim sz As XSize = gfx.MeasureString(cfg.link, fFooter)
-                    If cfg.link.Contains("://") Or cfg.link.StartsWith("www.") Then page.AddWebLink(New PdfRectangle(New XRect(cfg.p.MarginL, h - yF - sz.Height, sz.Width, sz.Height)), If(cfg.link.StartsWith("www."), "http://" & cfg.link, cfg.link))
-                End If
-                Dim pg As String = (i + 1).ToString & "/" & doc.PageCount.ToString
-                gfx.DrawString(pg, fFooter, XBrushes.Black, New XPoint(w - cfg.p.MarginR - gfx.MeasureString(pg, fFooter).Width, yF), XStringFormats.TopLeft)
+                If cfg.link <> "" Then gfx.DrawString(cfg.link, fFooter, XBrushes.Blue, New XPoint(cfg.p.MarginL, yF), XStringFormats.TopLeft)
             End Using
         Next
     End Sub

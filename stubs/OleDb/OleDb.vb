@@ -108,12 +108,6 @@ Namespace Global.System.Data.OleDb
         Public Sub Clear()
             Values.Clear()
         End Sub
-
-        Public ReadOnly Property Count As Integer
-            Get
-                Return Values.Count
-            End Get
-        End Property
     End Class
 
     Public Class OleDbCommand
@@ -124,10 +118,6 @@ Namespace Global.System.Data.OleDb
         Public ReadOnly Property Parameters As New OleDbParameterCollection
 
         Public Sub New()
-        End Sub
-
-        Public Sub New(sql As String)
-            CommandText = sql
         End Sub
 
         Public Sub New(sql As String, cn As OleDbConnection)
@@ -279,19 +269,9 @@ Namespace Global.System.Data.OleDb
             End Get
         End Property
 
-        Public ReadOnly Property FieldCount As Integer
-            Get
-                Return names.Count
-            End Get
-        End Property
-
         Public Function Read() As Boolean
             pos += 1
             Return pos < rows.Count
-        End Function
-
-        Public Function GetName(i As Integer) As String
-            Return names(i)
         End Function
 
         ' "table.column" picks the column of that table, as Jet names a column that two joined
@@ -324,14 +304,6 @@ Namespace Global.System.Data.OleDb
                 Return rows(pos)(i)
             End Get
         End Property
-
-        Public Function GetValue(i As Integer) As Object
-            Return rows(pos)(i)
-        End Function
-
-        Public Function IsDBNull(i As Integer) As Boolean
-            Return TypeOf rows(pos)(i) Is DBNull
-        End Function
 
         Public Sub Close()
         End Sub

@@ -8,7 +8,6 @@
 Public Class Panel
     Public Const CommandPort As Integer = 10001
     Public Const TftpPort As Integer = 69
-    Public Const FirmwareVersion As String = "1.00"
     Private Const BlockSize As Integer = 512
 
     Public ReadOnly Dir As String
@@ -36,6 +35,19 @@ Public Class Panel
 
     Public Function FilePath(name As String) As String
         Return Path.Combine(Dir, "panel." & name)
+    End Function
+
+    ''' <summary>
+    ''' The version of the firmware that the panel holds: the text at the head of panel.fw, up to
+    ''' its first byte that is not printable.
+    ''' </summary>
+    Public Function FirmwareVersion() As String
+        Dim b As Byte() = File.ReadAllBytes(FilePath("fw"))
+        Dim n As Integer = 0
+        Do While n < b.Length AndAlso b(n) >= 32 AndAlso b(n) < 127
+            n += 1
+        Loop
+        Return Text.Encoding.ASCII.GetString(b, 0, n)
     End Function
 
     Public Function Image() As Byte()
@@ -85,6 +97,8 @@ Public Class Panel
                 AddEvent(ev)
             Next
         End If
+        ' The panel leaves the factory with firmware 1.00.
+        If Not File.Exists(FilePath("fw")) Then File.WriteAllBytes(FilePath("fw"), Text.Encoding.ASCII.GetBytes("1.00" & Chr(0)))
         running = True
         tcp = New TcpListener(IPAddress.Loopback, CommandPort)
         tcp.Start()

@@ -212,13 +212,19 @@ Public Class CommTests
     <Fact>
     Public Sub FirmwareFileSentIsThePanelsFile()
         Dim fw As String = IO.Path.Combine(myCfg.DirData, "fw.bin")
-        IO.File.WriteAllBytes(fw, Enumerable.Range(0, 1500).Select(Function(i) CByte(i Mod 251)).ToArray)
+        Dim img() As Byte = Enumerable.Range(0, 1500).Select(Function(i) CByte(i Mod 251)).ToArray
+        Text.Encoding.ASCII.GetBytes("2.05").CopyTo(img, 0)
+        IO.File.WriteAllBytes(fw, img)
         Dim f = Connect()
         Using New Answer(DialogResult.OK, Function(d) PickFile(d, fw))
             f.mnuUpdateFW.PerformClick()
         End Using
         WaitFor(Function() IO.File.Exists(panel.FilePath("fw")) AndAlso IO.File.ReadAllBytes(panel.FilePath("fw")).Length = 1500)
         Assert.Equal(IO.File.ReadAllBytes(fw), IO.File.ReadAllBytes(panel.FilePath("fw")))
+        Disconnect(f)
+        ' connected again, the editor shows the version of the firmware sent
+        f = Connect()
+        WaitFor(Function() f.RTB.Text.Contains("Firmware version: 2.05"))
         Disconnect(f)
     End Sub
 

@@ -101,18 +101,25 @@ Public Class EditorExtrasTests
     End Sub
 
     <Fact>
-    Public Sub PdfOfTheProgrammingCarriesTheLayoutHeader()
+    Public Sub PdfOfTheProgrammingHoldsItsValuesUnderTheLayoutHeader()
         Using b As New Drawing.Bitmap(60, 20)
             b.Save(IO.Path.Combine(myCfg.DirImg, "hdr.png"), Drawing.Imaging.ImageFormat.Png)
         End Using
         Set_CfgLayout(myCfg.DirSys, New tCfgLayout With {.imgHdr = "hdr.png", .link = "https://example.org/"}, "")
         Get_CfgLayout(myCfg.DirSys, myCfglayout, myCpy)
         Dim f = Open(0)
-        Assert.Throws(Of System.ComponentModel.Win32Exception)(Sub() f.btnPrint.PerformClick())
+        Try
+            f.btnPrint.PerformClick()
+        Catch ex As System.ComponentModel.Win32Exception
+            ' Mono cannot hand the written PDF to a viewer
+        End Try
         f.Close()
-        Dim pdf As String = Text.Encoding.GetEncoding(28591).GetString(IO.File.ReadAllBytes(IO.Path.ChangeExtension(prg, ".pdf")))
-        Assert.Matches("/Subtype\s*/Image", pdf)
-        Assert.Contains("(https://example.org/)", pdf)
+        Dim pdf As String = IO.Path.ChangeExtension(prg, ".pdf")
+        Assert.Matches("/Subtype\s*/Image", Text.Encoding.GetEncoding(28591).GetString(IO.File.ReadAllBytes(pdf)))
+        Dim body As String = PdfText(pdf)
+        Assert.Contains("Installation name: Home", body)
+        Assert.Contains("Zones - 004", body)
+        Assert.Contains("https://example.org/", body)
     End Sub
 
     <Fact>

@@ -64,8 +64,7 @@ Public Class LayoutTests
         End Using
         Dim body As String = Text.Encoding.GetEncoding(28591).GetString(IO.File.ReadAllBytes(pdf))
         Assert.Equal(2, Text.RegularExpressions.Regex.Matches(body, "/Subtype\s*/Image").Count)
-        Assert.Contains("(https://example.org/)", body)
-        Assert.Matches("The installer\s*\n\s*Via Roma 1", PdfText(pdf))
+        Assert.Matches("The installer\s*\n\s*Via Roma 1[\s\S]*https://example.org/", PdfText(pdf))
     End Sub
 
 End Class
