@@ -122,7 +122,9 @@ Public Class cComm2
         Dim b(4095) As Byte
         Dim n As Integer = link.Read(b, 0, b.Length)
         If n = 0 Then Throw New IO.IOException("link closed")
-        inbuf.AddRange(b.Take(n))
+        For i As Integer = 0 To n - 1
+            inbuf.Add(b(i))
+        Next
         Do While inbuf.Count >= 4
             Dim len As Integer = inbuf(2) * 256 + inbuf(3)
             If inbuf.Count < 4 + len Then Exit Do
@@ -135,7 +137,8 @@ Public Class cComm2
     End Sub
 
     Private Sub SendFrame(ByVal cmd As Integer, ByVal data As List(Of Byte))
-        Dim f As New List(Of Byte) From {&HA5, cmd And 255, data.Count \ 256, data.Count Mod 256}
+        Dim f As New List(Of Byte)
+        f.Add(&HA5) : f.Add(cmd And 255) : f.Add(data.Count \ 256) : f.Add(data.Count Mod 256)
         f.AddRange(data)
         link.Write(f.ToArray, 0, f.Count)
     End Sub
@@ -166,7 +169,7 @@ Public Class cComm2
     Private Function TftpPut(ByVal name As String, ByVal data As Byte()) As Boolean
         Using u As New UdpClient(New IPEndPoint(IPAddress.Any, 0))
             u.Client.ReceiveTimeout = 3000
-            Dim server As New IPEndPoint(Dns.GetHostAddresses(host).First(Function(a) a.AddressFamily = AddressFamily.InterNetwork), TFTP_PORT)
+            Dim server As IPEndPoint = TftpServer()
             Dim req As Byte() = TftpRequest(TFTP_WRITE, name)
             Dim blk As Integer = 0
             Dim pkt As Byte() = req
@@ -175,8 +178,10 @@ Public Class cComm2
                 If Not TftpExchange(u, pkt, server, TFTP_ACK, blk) Then Return False
                 If blk > 0 AndAlso pkt.Length - 4 < cBlock Then Exit Do
                 blk += 1
-                Dim part As Byte() = data.Skip((blk - 1) * cBlock).Take(cBlock).ToArray
-                pkt = New Byte() {0, TFTP_DATA, blk \ 256, blk Mod 256}.Concat(part).ToArray
+                Dim n As Integer = Math.Min(cBlock, data.Length - (blk - 1) * cBlock)
+                pkt = New Byte(3 + n) {}
+                pkt(1) = TFTP_DATA : pkt(2) = blk \ 256 : pkt(3) = blk Mod 256
+                Array.Copy(data, (blk - 1) * cBlock, pkt, 4, n)
                 If blk Mod Math.Max(data.Length \ cBlock \ 10, 16) = 0 Then RaiseEvent LogLine(name & " " & Math.Min(blk * cBlock, data.Length) & "/" & data.Length, False)
             Loop
             RaiseEvent LogLine(name & " " & data.Length & "/" & data.Length, False)
@@ -198,7 +203,7 @@ Public Class cComm2
     Private Function TftpGet(ByVal name As String) As Byte()
         Using u As New UdpClient(New IPEndPoint(IPAddress.Any, 0))
             u.Client.ReceiveTimeout = 3000
-            Dim server As New IPEndPoint(Dns.GetHostAddresses(host).First(Function(a) a.AddressFamily = AddressFamily.InterNetwork), TFTP_PORT)
+            Dim server As IPEndPoint = TftpServer()
             Dim got As New List(Of Byte)
             Dim pkt As Byte() = TftpRequest(TFTP_READ, name)
             Dim blk As Integer = 1
@@ -222,8 +227,21 @@ Public Class cComm2
         End Using
     End Function
 
+    ''' <summary>
+    ''' The panel's TFTP server: the first IPv4 address of host.
+    ''' </summary>
+    Private Function TftpServer() As IPEndPoint
+        For Each a As IPAddress In Dns.GetHostAddresses(host)
+            If a.AddressFamily = AddressFamily.InterNetwork Then Return New IPEndPoint(a, TFTP_PORT)
+        Next
+        Return Nothing
+    End Function
+
     Private Shared Function TftpRequest(ByVal op As Integer, ByVal name As String) As Byte()
-        Return New Byte() {0, op}.Concat(Text.Encoding.ASCII.GetBytes(name & Chr(0) & "octet" & Chr(0))).ToArray
+        Dim b As New List(Of Byte)
+        b.Add(0) : b.Add(op)
+        b.AddRange(Text.Encoding.ASCII.GetBytes(name & Chr(0) & "octet" & Chr(0)))
+        Return b.ToArray
     End Function
 
     ''' <summary>
@@ -244,7 +262,8 @@ Public Class cComm2
                     End If
                     If a(1) = op AndAlso a(2) * 256 + a(3) = blk Then
                         server = from
-                        data = a.Skip(4).ToArray
+                        data = New Byte(a.Length - 5) {}
+                        Array.Copy(a, 4, data, 0, a.Length - 4)
                         Return True
                     End If
                 Loop

@@ -2,22 +2,6 @@
 ''' "0006 Info...": program name, release and website.
 ''' </summary>
 Public Class fAbout_WELVANOR
-    Inherits Form
-
-    Friend WithEvents lblT As New Label With {.Dock = DockStyle.Top, .Height = 40, .TextAlign = ContentAlignment.MiddleCenter}
-    Friend WithEvents lblV As New Label With {.Dock = DockStyle.Top, .Height = 24, .TextAlign = ContentAlignment.MiddleCenter, .Text = "3025 versione"}
-    Friend WithEvents lblWeb As New LinkLabel With {.AutoSize = True, .Top = 68}
-    Friend WithEvents btnOK As New Button With {.Text = "OK", .Dock = DockStyle.Bottom, .Height = 30}
-
-    Public Sub New()
-        FormBorderStyle = FormBorderStyle.FixedDialog
-        StartPosition = FormStartPosition.CenterScreen
-        MaximizeBox = False
-        MinimizeBox = False
-        ClientSize = New Size(320, 130)
-        Controls.AddRange({btnOK, lblWeb, lblV, lblT})
-        AcceptButton = btnOK
-    End Sub
 
     Private Sub fAbout_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         GetAllTXT(Me, Nothing, cnMain)

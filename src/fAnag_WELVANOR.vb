@@ -5,36 +5,10 @@ Imports System.Data.OleDb
 ''' trash as the trash setting says.
 ''' </summary>
 Public Class fAnag_WELVANOR
-    Inherits Form
 
     Public myCn As OleDbConnection
     Public mySql As String
     Public myType As Integer
-
-    Friend WithEvents mnu As New MenuStrip With {.Text = "mnuAnag"}
-    Friend WithEvents mnuFile As New ToolStripMenuItem("0012 File")
-    Friend WithEvents mnuNew As New ToolStripMenuItem("0023 Nuovo")
-    Friend WithEvents mnuOpen As New ToolStripMenuItem("1204 Apri")
-    Friend WithEvents mnuTrash As New ToolStripMenuItem("1904 Elimina (cestino)")
-    Friend WithEvents mnuDel As New ToolStripMenuItem("0026 Elimina")
-    Friend WithEvents tlb As New ToolStrip
-    Friend WithEvents btnNew As New ToolStripButton("0023 Nuovo", My.Resources.ax48_add)
-    Friend WithEvents btnOpen As New ToolStripButton("1204 Apri", My.Resources.ax48_edit)
-    Friend WithEvents btnTrash As New ToolStripButton("1904 Elimina (cestino)", My.Resources.ax48_trash)
-    Friend WithEvents btnDel As New ToolStripButton("0026 Elimina", My.Resources.ax48_delete)
-    Friend WithEvents grd As New cGRD With {.Dock = DockStyle.Fill, .AllowUserToAddRows = False, .AllowUserToDeleteRows = False,
-        .SelectionMode = DataGridViewSelectionMode.FullRowSelect, .MultiSelect = False, .RowHeadersVisible = False,
-        .AutoSizeColumnsMode = DataGridViewAutoSizeColumnsMode.AllCells}
-
-    Public Sub New()
-        Name = "fAnag_WELVANOR"
-        Size = New Size(640, 400)
-        mnuFile.DropDownItems.AddRange({mnuNew, mnuOpen, mnuTrash, mnuDel})
-        mnu.Items.Add(mnuFile)
-        tlb.Items.AddRange({btnNew, btnOpen, btnTrash, btnDel})
-        Controls.AddRange({grd, tlb, mnu})
-        MainMenuStrip = mnu
-    End Sub
 
     Public Sub Set_Trash()
         mnuTrash.Visible = myCfgGeneral.trash
@@ -52,7 +26,10 @@ Public Class fAnag_WELVANOR
         grd.DataSource = dt
         grd.AutoResizeColumns()
         For Each c As DataGridViewColumn In grd.Columns
-            c.Visible = Not {"id", "del", "lvl", "fav"}.Contains(c.Name.ToLower)
+            Select Case c.Name.ToLower
+                Case "id", "del", "lvl", "fav" : c.Visible = False
+                Case Else : c.Visible = True
+            End Select
             c.ReadOnly = (myType <> AnagType.obCust)
         Next
         For Each r As DataGridViewRow In grd.Rows

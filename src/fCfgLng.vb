@@ -2,20 +2,6 @@
 ''' First-run language choice: the languages of cfg\lang.txt whose texts file exists.
 ''' </summary>
 Public Class fCfgLng
-    Inherits Form
-
-    Friend WithEvents lst As New ListBox With {.Dock = DockStyle.Fill}
-    Friend WithEvents btnOK As New Button With {.Text = "OK", .Dock = DockStyle.Bottom, .Height = 32}
-
-    Public Sub New()
-        Text = "Language"
-        FormBorderStyle = FormBorderStyle.FixedDialog
-        StartPosition = FormStartPosition.CenterScreen
-        ClientSize = New Size(260, 200)
-        Controls.Add(lst)
-        Controls.Add(btnOK)
-        AcceptButton = btnOK
-    End Sub
 
     Private Sub fCfgLng_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         lst.Items.Clear()

@@ -136,8 +136,6 @@ Public Class fMain_WELVANOR
         mnuTrash.Visible = mnuTrash2.Checked
         cmnuOpenAnag.Items.Add("1331 Elenco impianti", Nothing, AddressOf OpenPanels)
         cmnuOpenAnag.Items.Add("7001 Elenco clienti", Nothing, AddressOf OpenCust)
-        ' The lists' menu is also the hidden toolbar button's: Mono paints it only from the item it opens under.
-        AddHandler ApriToolStripMenuItem.DropDownOpening, Sub() cmnuOpenAnag.OwnerItem = ApriToolStripMenuItem
         ' Mono raises no MdiChildActivate when a child closes: the removal of the child does it.
         For Each c As Control In Controls
             If TypeOf c Is MdiClient Then AddHandler c.ControlRemoved, AddressOf fMain_MdiChildActivate
@@ -147,6 +145,13 @@ Public Class fMain_WELVANOR
         GetAllTXT(Me, Nothing, cnMain)
         LoadLanguages()
         Me.Text = myCfg.SoftwareName
+    End Sub
+    ''' <summary>
+    ''' The lists' menu is also the hidden toolbar button's: Mono paints it only from the item it
+    ''' opens under.
+    ''' </summary>
+    Private Sub ApriToolStripMenuItem_DropDownOpening(sender As Object, e As EventArgs) Handles ApriToolStripMenuItem.DropDownOpening
+        cmnuOpenAnag.OwnerItem = ApriToolStripMenuItem
     End Sub
     Private Sub fMain_MdiChildActivate(sender As Object, e As EventArgs) Handles Me.MdiChildActivate
         Set_MainMenu_MDI(myCfgGeneral.mdi)

@@ -6,31 +6,9 @@ Imports System.IO
 ''' from the programming file when one is given.
 ''' </summary>
 Public Class fMem_WELVANOR
-    Inherits Form
 
     Public myPrgFile As String
     Public myMemFile As String
-
-    Friend WithEvents mnu As New MenuStrip
-    Friend WithEvents mnuFile As New ToolStripMenuItem("0012 File")
-    Friend WithEvents mnuClose As New ToolStripMenuItem("0040 Chiudi")
-    Friend WithEvents tlb As New ToolStrip
-    Friend WithEvents btnClose As New ToolStripButton("0040 Chiudi", My.Resources.ax16_close)
-    Friend WithEvents lsw As New ListView With {.Dock = DockStyle.Fill, .View = View.Details, .FullRowSelect = True}
-
-    Public Sub New()
-        Name = "fMem_WELVANOR"
-        Size = New Size(760, 420)
-        mnuFile.DropDownItems.Add(mnuClose)
-        mnu.Items.Add(mnuFile)
-        tlb.Items.Add(btnClose)
-        For Each c In {"7005 Data", "7006 Ora", "7007 Codice", "7008 Evento", "7009 Oggetto", "7010 Categoria"}
-            lsw.Columns.Add(c, 110)
-        Next
-        lsw.Columns(3).Width = 220
-        Controls.AddRange({lsw, tlb, mnu})
-        MainMenuStrip = mnu
-    End Sub
 
     Private Sub fMem_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         GetAllTXT(Me, Nothing, cnMain)
@@ -48,9 +26,10 @@ Public Class fMem_WELVANOR
         If File.Exists(myPrgFile) Then prg = New List(Of Byte)(File.ReadAllBytes(myPrgFile))
         Dim ev As New cEvents(cnMain.ConnectionString)
         lsw.Items.Clear()
+        Dim all As New List(Of Byte)(mem)
         Dim p As Integer = 1
         Do While p < mem.Length
-            Dim rec As New List(Of Byte)(mem.Skip(p + 1).Take(mem(p)))
+            Dim rec As List(Of Byte) = all.GetRange(p + 1, mem(p))
             p += 1 + mem(p)
             If rec.Count = 0 Then Continue Do
             Dim e As cEvents.tEvent = ev.GetEvent(rec, mem(0), myCpy, cnMain)

@@ -4,20 +4,8 @@ Imports System.Data.OleDb
 ''' The panel models (pnl): the chosen id goes back to the caller through txtCaller.
 ''' </summary>
 Public Class fPnlList_WELVANOR
-    Inherits Form
 
     Public txtCaller As TextBox
-    Friend WithEvents lsw As New ListView With {.Dock = DockStyle.Fill, .View = View.Details, .FullRowSelect = True, .MultiSelect = False}
-    Friend WithEvents btnOK As New Button With {.Text = "OK", .Dock = DockStyle.Bottom, .Height = 32}
-
-    Public Sub New()
-        Text = "1759 Nuova programmazione"
-        Size = New Size(420, 300)
-        lsw.Columns.Add("", 240)
-        lsw.Columns.Add("", 140)
-        Controls.AddRange({lsw, btnOK})
-        AcceptButton = btnOK
-    End Sub
 
     Private Sub fPnlList_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         GetAllTXT(Me, Nothing, cnMain)

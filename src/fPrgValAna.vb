@@ -3,17 +3,8 @@
 ''' the raw ADC value of the latest reading.
 ''' </summary>
 Public Class fPrgValAna
-    Inherits Form
 
     Public Caller As cComm2
-    Friend WithEvents lblA As New Label With {.Dock = DockStyle.Top, .Height = 48, .TextAlign = ContentAlignment.MiddleCenter}
-    Friend WithEvents lblAdc As New Label With {.Dock = DockStyle.Top, .Height = 28, .TextAlign = ContentAlignment.MiddleCenter}
-
-    Public Sub New()
-        FormBorderStyle = FormBorderStyle.FixedToolWindow
-        ClientSize = New Size(240, 80)
-        Controls.AddRange({lblAdc, lblA})
-    End Sub
 
     Private Sub fPrgValAna_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         SetFormLayout(Me, fMain_WELVANOR, myCfgDrawing, 0)

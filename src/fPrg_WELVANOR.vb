@@ -124,7 +124,7 @@ Partial Public Class fPrg_WELVANOR
 
     Private Sub Comm_LogLine(text As String, isError As Boolean)
         If InvokeRequired Then
-            BeginInvoke(Sub() Comm_LogLine(text, isError))
+            BeginInvoke(New cComm2.LogLineEventHandler(AddressOf Comm_LogLine), text, isError)
             Exit Sub
         End If
         RTB_WriteLog(text, If(isError, Color.MistyRose, RTB.BackColor), If(isError, Color.DarkRed, RTB.ForeColor))
@@ -149,7 +149,7 @@ Partial Public Class fPrg_WELVANOR
     ''' </summary>
     Private Sub Comm_TransferDone(cmd As Integer, ok As Boolean)
         If InvokeRequired Then
-            BeginInvoke(Sub() Comm_TransferDone(cmd, ok))
+            BeginInvoke(New cComm2.TransferDoneEventHandler(AddressOf Comm_TransferDone), cmd, ok)
             Exit Sub
         End If
         If Not ok Then Exit Sub
@@ -170,7 +170,7 @@ Partial Public Class fPrg_WELVANOR
     ''' </summary>
     Private Sub Comm_FrameReceived(cmd As Integer, data As List(Of Byte))
         If InvokeRequired Then
-            BeginInvoke(Sub() Comm_FrameReceived(cmd, data))
+            BeginInvoke(New cComm2.FrameReceivedEventHandler(AddressOf Comm_FrameReceived), cmd, data)
             Exit Sub
         End If
         Select Case cmd
@@ -228,7 +228,10 @@ Partial Public Class fPrg_WELVANOR
         Dim n As Integer = 0
         Do While rd.Read
             For k As Integer = 1 To 4
-                Dim m As New ToolStripMenuItem(rd("txt").ToString) With {.Name = "obj" & k & "|" & rd("obj").ToString, .Tag = rd("obj").ToString, .CheckOnClick = True}
+                Dim m As New ToolStripMenuItem(rd("txt").ToString)
+                m.Name = "obj" & k & "|" & rd("obj").ToString
+                m.Tag = rd("obj").ToString
+                m.CheckOnClick = True
                 AddHandler m.CheckedChanged, AddressOf ObjPicked
                 btns(k - 1).DropDownItems.Insert(n, m)
                 ReDim Preserve aMNU(If(aMNU Is Nothing, 0, aMNU.Length))
@@ -255,13 +258,13 @@ Partial Public Class fPrg_WELVANOR
         Dim tlb As ToolStrip = {tlb1, tlb2, tlb3, tlb4}(k - 1)
         Dim cmnu As ContextMenuStrip = {cmnuLsw1, cmnuLsw2, cmnuLsw3, cmnuLsw4}(k - 1)
         If lsw.Groups(code) IsNot Nothing Then
-            For Each it In lsw.Groups(code).Items.Cast(Of ListViewItem).ToList
-                lsw.Items.Remove(it)
+            For i As Integer = lsw.Items.Count - 1 To 0 Step -1
+                If lsw.Items(i).Group Is lsw.Groups(code) Then lsw.Items.RemoveAt(i)
             Next
             lsw.Groups.Remove(lsw.Groups(code))
             If tlb.Items.ContainsKey("btn" & k & "|" & code) Then tlb.Items(tlb.Items.IndexOfKey("btn" & k & "|" & code)).Dispose()
-            For Each it In cmnu.Items.Cast(Of ToolStripItem).Where(Function(x) x.Tag = code).ToList
-                it.Dispose()
+            For i As Integer = cmnu.Items.Count - 1 To 0 Step -1
+                If cmnu.Items(i).Tag = code Then cmnu.Items(i).Dispose()
             Next
         End If
         If Not sender.Checked Then Exit Sub
@@ -276,7 +279,8 @@ Partial Public Class fPrg_WELVANOR
             maxi = rd("maxi") : tbl = rd("tbl") : nb = rd("nb") : sb = rd("sb") : ofs = rd("offset")
         End If
         rd.Close()
-        Dim g As New ListViewGroup(code, CStr(sender.Text)) With {.Tag = maxi.ToString & "|"}
+        Dim g As New ListViewGroup(code, CStr(sender.Text))
+        g.Tag = maxi.ToString & "|"
         lsw.Groups.Add(g)
         lsw.BeginUpdate()
         For ix As Integer = 1 To maxi
@@ -293,16 +297,22 @@ Partial Public Class fPrg_WELVANOR
         Next
         lsw.EndUpdate()
 
-        Dim btn As New ToolStripDropDownButton(CStr(sender.Text)) With {.Name = "btn" & k & "|" & code}
+        Dim btn As New ToolStripDropDownButton(CStr(sender.Text))
+        btn.Name = "btn" & k & "|" & code
         cmd = New OleDbCommand("SELECT * FROM obj_cmd WHERE obj=? ORDER BY obj_ord", cnMain)
         cmd.Parameters.AddWithValue("@obj", code)
         rd = cmd.ExecuteReader
         Do While rd.Read
-            For Each m In {New ToolStripMenuItem(rd("txt").ToString) With {.Name = "cmd" & k & "|" & code & "|" & rd("id").ToString},
-                           New ToolStripMenuItem(rd("txt").ToString) With {.Name = "cmn" & k & "|" & code & "|" & rd("id").ToString, .Tag = code}}
-                AddHandler m.Click, AddressOf aCMD_Click
-                If m.Tag Is Nothing Then btn.DropDownItems.Add(m) Else cmnu.Items.Add(m)
-            Next
+            ' Each command stands on the list's toolbar button and in its context menu.
+            Dim m As New ToolStripMenuItem(rd("txt").ToString)
+            m.Name = "cmd" & k & "|" & code & "|" & rd("id").ToString
+            AddHandler m.Click, AddressOf aCMD_Click
+            btn.DropDownItems.Add(m)
+            m = New ToolStripMenuItem(rd("txt").ToString)
+            m.Name = "cmn" & k & "|" & code & "|" & rd("id").ToString
+            m.Tag = code
+            AddHandler m.Click, AddressOf aCMD_Click
+            cmnu.Items.Add(m)
         Loop
         rd.Close()
         cmd.Dispose()
@@ -310,8 +320,8 @@ Partial Public Class fPrg_WELVANOR
     End Sub
 
     Private Sub mnuViewOnlyProgrammedItems_Click(sender As Object, e As EventArgs) Handles mnuViewOnlyProgrammedItems.Click
-        For Each m In aMNU.Where(Function(x) x.Checked)
-            ObjPicked(m, e)
+        For Each m In aMNU
+            If m.Checked Then ObjPicked(m, e)
         Next
     End Sub
 
@@ -356,7 +366,8 @@ Partial Public Class fPrg_WELVANOR
             myComm.SetCommand(35, Nothing, mnuStopUpdateFW.Text)
             Exit Sub
         End If
-        Using ofd As New OpenFileDialog With {.Title = mnuUpdateFW.Text}
+        Using ofd As New OpenFileDialog
+            ofd.Title = mnuUpdateFW.Text
             If ofd.ShowDialog() = DialogResult.OK Then myComm.SetCommand(cComm2.cCmdFirmware, New List(Of Byte)(IO.File.ReadAllBytes(ofd.FileName)), mnuUpdateFW.Text)
         End Using
     End Sub
@@ -427,13 +438,27 @@ Partial Public Class fPrg_WELVANOR
         AddHandler myComm.TransferDone, AddressOf Comm_TransferDone
         AddHandler myComm.FrameReceived, AddressOf Comm_FrameReceived
 
-        grd = New mClasses.cGRD With {.Dock = DockStyle.Fill, .ContextMenuStrip = cmnuGRD, .ReadOnly = True, .AllowUserToAddRows = False,
-            .AllowUserToDeleteRows = False, .AllowUserToResizeRows = False, .RowHeadersVisible = False, .MultiSelect = False,
-            .SelectionMode = DataGridViewSelectionMode.CellSelect, .AutoSizeColumnsMode = DataGridViewAutoSizeColumnsMode.AllCells}
+        grd = New mClasses.cGRD
+        grd.Dock = DockStyle.Fill
+        grd.ContextMenuStrip = cmnuGRD
+        grd.ReadOnly = True
+        grd.AllowUserToAddRows = False
+        grd.AllowUserToDeleteRows = False
+        grd.AllowUserToResizeRows = False
+        grd.RowHeadersVisible = False
+        grd.MultiSelect = False
+        grd.SelectionMode = DataGridViewSelectionMode.CellSelect
+        grd.AutoSizeColumnsMode = DataGridViewAutoSizeColumnsMode.AllCells
         pGrd.Controls.Add(grd)
-        trw1 = New mClasses.cTRW With {.Dock = DockStyle.Fill, .HideSelection = False, .ContextMenuStrip = cmnuTRW1}
+        trw1 = New mClasses.cTRW
+        trw1.Dock = DockStyle.Fill
+        trw1.HideSelection = False
+        trw1.ContextMenuStrip = cmnuTRW1
         sp1.Panel1.Controls.Add(trw1)
-        trw2 = New mClasses.cTRW With {.Dock = DockStyle.Fill, .HideSelection = False, .ContextMenuStrip = cmnuTRW2}
+        trw2 = New mClasses.cTRW
+        trw2.Dock = DockStyle.Fill
+        trw2.HideSelection = False
+        trw2.ContextMenuStrip = cmnuTRW2
         sp1.Panel2.Controls.Add(trw2)
         lsw.Dock = DockStyle.Fill
         lsw.BringToFront()
@@ -605,7 +630,9 @@ Partial Public Class fPrg_WELVANOR
         Dim s As String = v
         Select Case t
             Case cType_TextBox
-                If {cTxt_Pwd, cTxt_NumPwd, cTxt_NumCodePwd}.Contains(t2) Then s = StrDup(v.Length, "*")
+                Select Case t2
+                    Case cTxt_Pwd, cTxt_NumPwd, cTxt_NumCodePwd : s = StrDup(v.Length, "*")
+                End Select
             Case cType_CheckBox
                 Dim pair() As String = {Chr(cAsc_Chk), cUNCHK}
                 Select Case t2
@@ -669,7 +696,9 @@ Partial Public Class fPrg_WELVANOR
                 Dim rd As OleDbDataReader = cmd.ExecuteReader
                 Do While rd.Read
                     Dim map As String = rd("map").ToString
-                    Dim it As New ToolStripMenuItem(rd("txt").ToString, Nothing, Sub() SaveCell(c, map)) With {.Checked = (map = v)}
+                    Dim it As New ToolStripMenuItem(rd("txt").ToString, Nothing, AddressOf cmnuDdw_Click)
+                    it.Tag = map
+                    it.Checked = (map = v)
                     cmnuDdw.Items.Add(it)
                 Loop
                 rd.Close()
@@ -695,6 +724,13 @@ Partial Public Class fPrg_WELVANOR
                 sp2.Panel2Collapsed = False
                 LoadingData = False
         End Select
+    End Sub
+
+    ''' <summary>
+    ''' A value picked in the list of a drop-down cell goes into the cell that is being edited.
+    ''' </summary>
+    Private Sub cmnuDdw_Click(sender As Object, e As EventArgs)
+        SaveCell(grd.Rows(EditCellRow).Cells(EditCellColumn), sender.Tag)
     End Sub
 
     ''' <summary>
@@ -738,7 +774,7 @@ Partial Public Class fPrg_WELVANOR
             Case cTxt_Num, cTxt_NumPwd
                 ok = IsNumeric(s) AndAlso (maxv <= minv OrElse (Val(s) >= minv And Val(s) <= maxv))
             Case cTxt_NumCode, cTxt_NumCodePwd
-                ok = s.All(AddressOf Char.IsDigit) AndAlso (maxv <= minv OrElse (s.Length >= minv And s.Length <= maxv))
+                ok = Not (s Like "*[!0-9]*") AndAlso (maxv <= minv OrElse (s.Length >= minv And s.Length <= maxv))
         End Select
         If Not ok Then
             MsgBox(GetTXT(7004, cnMain), MsgBoxStyle.Exclamation, myCfg.SoftwareName)
@@ -823,7 +859,10 @@ Partial Public Class fPrg_WELVANOR
     ''' </summary>
     Private Function GetColor(s As String) As Color
         Dim c() As String = s.Split(","c)
-        If c.Length <> 3 OrElse Not c.All(Function(x) IsNumeric(x)) Then Return Color.Black
+        If c.Length <> 3 Then Return Color.Black
+        For Each x In c
+            If Not IsNumeric(x) Then Return Color.Black
+        Next
         Return Color.FromArgb(Val(c(0)) And 255, Val(c(1)) And 255, Val(c(2)) And 255)
     End Function
 
@@ -908,21 +947,18 @@ Partial Public Class fPrg_WELVANOR
         Dim gfx As PdfSharp.Drawing.XGraphics = PdfSharp.Drawing.XGraphics.FromPdfPage(page)
         Dim y As Double = myCfglayout.p.BodyT
         PDF_DrawTitle(gfx, page, myCfglayout, y, GetTXT(1738, cnMain), myPrgFile, GetPnlNameAndPnlCodeFromPrg(myPrgFile, cnMain))
-        Dim g As New mClasses.cGRD With {.AllowUserToAddRows = False}
+        Dim g As New mClasses.cGRD
+        g.AllowUserToAddRows = False
         Dim nodes As New List(Of TreeNode)
-        Dim walk As Action(Of TreeNodeCollection) = Sub(c)
-                                                       For Each n As TreeNode In c
-                                                           nodes.Add(n) : walk(n.Nodes)
-                                                       Next
-                                                   End Sub
-        walk(trw1.Nodes)
+        AddNodes(trw1.Nodes, nodes)
         For Each n In nodes
             Dim id As Long = Val(GetParameter(n.Tag, cID))
             Dim maxi As Integer = Val(GetFieldValue("SELECT maxi FROM struct WHERE id=?", "maxi", myCN, id))
             For ix As Integer = If(maxi > 0, 1, 0) To maxi
                 LoadData(id, ix, myCN, g, myComm.Prg)
                 If g.Rows.Count = 0 Then Continue For
-                Dim lines As New List(Of String) From {n.FullPath & If(ix > 0, " - " & Format(ix, "000"), "")}
+                Dim lines As New List(Of String)
+                lines.Add(n.FullPath & If(ix > 0, " - " & Format(ix, "000"), ""))
                 For Each r As DataGridViewRow In g.Rows
                     lines.Add(r.Cells(0).Value & ": " & r.Cells(1).Value)
                 Next
@@ -944,6 +980,16 @@ Partial Public Class fPrg_WELVANOR
         doc.Save(fOut)
         doc.Close()
         Process.Start(fOut)
+    End Sub
+
+    ''' <summary>
+    ''' Every node of c and of its branches, in the order of the tree.
+    ''' </summary>
+    Private Sub AddNodes(c As TreeNodeCollection, nodes As List(Of TreeNode))
+        For Each n As TreeNode In c
+            nodes.Add(n)
+            AddNodes(n.Nodes, nodes)
+        Next
     End Sub
 
 End Class

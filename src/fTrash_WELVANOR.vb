@@ -6,32 +6,6 @@ Imports System.IO
 ''' customers marked deleted; each is restored or deleted for good.
 ''' </summary>
 Public Class fTrash_WELVANOR
-    Inherits Form
-
-    Friend WithEvents mnu As New MenuStrip
-    Friend WithEvents mnuFile As New ToolStripMenuItem("0012 File")
-    Friend WithEvents mnuRestore As New ToolStripMenuItem("7002 Ripristina")
-    Friend WithEvents mnuDel As New ToolStripMenuItem("0026 Elimina")
-    Friend WithEvents tlb As New ToolStrip
-    Friend WithEvents btnRestore As New ToolStripButton("7002 Ripristina", My.Resources.ax48_refresh)
-    Friend WithEvents btnDel As New ToolStripButton("0026 Elimina", My.Resources.ax48_trash_delete)
-    Friend WithEvents lsw As New ListView With {.Dock = DockStyle.Fill, .View = View.Details, .FullRowSelect = True}
-
-    Public Sub New()
-        Name = "fTrash_WELVANOR"
-        Text = "1848 Cestino"
-        Size = New Size(560, 360)
-        mnuFile.DropDownItems.AddRange({mnuRestore, mnuDel})
-        mnu.Items.Add(mnuFile)
-        tlb.Items.AddRange({btnRestore, btnDel})
-        lsw.Columns.Add("", 300)
-        lsw.Columns.Add("", 200)
-        lsw.Groups.Add(AnagType.obFile.ToString, "0034 Scheda impianto")
-        lsw.Groups.Add(AnagType.obPnl.ToString, "1331 Elenco impianti")
-        lsw.Groups.Add(AnagType.obCust.ToString, "7001 Elenco clienti")
-        Controls.AddRange({lsw, tlb, mnu})
-        MainMenuStrip = mnu
-    End Sub
 
     Private Sub fTrash_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         GetAllTXT(Me, Nothing, cnMain)
@@ -49,8 +23,8 @@ Public Class fTrash_WELVANOR
     ''' </summary>
     Public Sub LoadTblItems(t As Integer)
         Dim g As ListViewGroup = lsw.Groups(CType(t, AnagType).ToString)
-        For Each it In g.Items.Cast(Of ListViewItem).ToList
-            lsw.Items.Remove(it)
+        For i As Integer = lsw.Items.Count - 1 To 0 Step -1
+            If lsw.Items(i).Group Is g Then lsw.Items.RemoveAt(i)
         Next
         If t = AnagType.obFile Then
             For Each f In Directory.GetFiles(Path.Combine(myCfg.DirDataPanel, cDIR_PNL_TRASH))

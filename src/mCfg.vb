@@ -49,8 +49,9 @@ Module mCfg
     Public myCfgPrg As tCfgPrg
     Public myCfglayout As tCfgLayout
 
-    ' Each group of settings is a file of "key=value" lines in the system folder; "%", CR and LF
-    ' of a value are written as %25, %0D and %0A, so a value of several lines comes back whole.
+    ' Each group of settings is a file of "key=value" lines in the system folder (WriteCfg takes
+    ' them as key, value, key, value...); "%", CR and LF of a value are written as %25, %0D and
+    ' %0A, so a value of several lines comes back whole.
     Private Function ReadCfg(ByVal sDir As String, ByVal sName As String) As Dictionary(Of String, String)
         Dim d As New Dictionary(Of String, String)
         Dim f As String = IO.Path.Combine(sDir, sName & ".cfg")
@@ -63,10 +64,10 @@ Module mCfg
         Return d
     End Function
 
-    Private Sub WriteCfg(ByVal sDir As String, ByVal sName As String, ByVal d As Dictionary(Of String, String))
+    Private Sub WriteCfg(ByVal sDir As String, ByVal sName As String, ByVal ParamArray kv() As String)
         Dim lines As New List(Of String)
-        For Each kv In d
-            lines.Add(kv.Key & "=" & kv.Value.Replace("%", "%25").Replace(vbCr, "%0D").Replace(vbLf, "%0A"))
+        For i As Integer = 0 To kv.Length - 2 Step 2
+            lines.Add(kv(i) & "=" & If(kv(i + 1), "").Replace("%", "%25").Replace(vbCr, "%0D").Replace(vbLf, "%0A"))
         Next
         IO.File.WriteAllLines(IO.Path.Combine(sDir, sName & ".cfg"), lines, Text.Encoding.UTF8)
     End Sub
@@ -83,7 +84,7 @@ Module mCfg
     End Sub
 
     Public Sub Set_CfgGeneral(ByVal sDir As String, ByVal cfg As tCfgGeneral, ByVal s As String)
-        WriteCfg(sDir, "general", New Dictionary(Of String, String) From {{"icon_size", cfg.icon_size}, {"mdi", cfg.mdi}, {"trash", cfg.trash}})
+        WriteCfg(sDir, "general", "icon_size", cfg.icon_size, "mdi", cfg.mdi, "trash", cfg.trash)
     End Sub
 
     Public Function Get_CfgLanguage(ByVal sDir As String, ByVal s As String) As Integer
@@ -91,7 +92,7 @@ Module mCfg
     End Function
 
     Public Sub Set_CfgLanguage(ByVal sDir As String, ByVal lng As Integer, ByVal s As String)
-        WriteCfg(sDir, "language", New Dictionary(Of String, String) From {{"lng", lng}})
+        WriteCfg(sDir, "language", "lng", lng)
     End Sub
 
     ''' <summary>
@@ -108,7 +109,7 @@ Module mCfg
     End Sub
 
     Public Sub Set_CfgLayout(ByVal sDir As String, ByVal cfg As tCfgLayout, ByVal s As String)
-        WriteCfg(sDir, "layout", New Dictionary(Of String, String) From {{"imgHdr", If(cfg.imgHdr, "")}, {"imgLogo", If(cfg.imgLogo, "")}, {"signature", If(cfg.signature, "")}, {"link", If(cfg.link, "")}})
+        WriteCfg(sDir, "layout", "imgHdr", cfg.imgHdr, "imgLogo", cfg.imgLogo, "signature", cfg.signature, "link", cfg.link)
     End Sub
 
     Public Sub Get_CfgPrg(ByVal sDir As String, ByRef cfg As tCfgPrg)
@@ -121,7 +122,7 @@ Module mCfg
     End Sub
 
     Public Sub Set_CfgPrg(ByVal sDir As String, ByVal cfg As tCfgPrg)
-        WriteCfg(sDir, "prg", New Dictionary(Of String, String) From {{"cdir_p1", cfg.cdir_p1}, {"cdir_p2", cfg.cdir_p2}, {"cdir_p3", cfg.cdir_p3}, {"cdir_p4", cfg.cdir_p4}, {"adv", cfg.adv}})
+        WriteCfg(sDir, "prg", "cdir_p1", cfg.cdir_p1, "cdir_p2", cfg.cdir_p2, "cdir_p3", cfg.cdir_p3, "cdir_p4", cfg.cdir_p4, "adv", cfg.adv)
     End Sub
 
     ''' <summary>

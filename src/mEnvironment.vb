@@ -94,20 +94,18 @@ Module mEnvironment
     Public cnMain As OleDbConnection
     Public myOper As tOper
 
-    ' Object codes by the index that the events, the lists and the commands use.
-    Private ReadOnly aObj As New Dictionary(Of Integer, String) From {
-        {1, "ZO"}, {2, "GR"}, {3, "US"}, {5, "EX"}, {7, "RD"}, {9, "KB"}, {12, "PX"}, {15, "OU"},
-        {16, "PN"}, {17, "TM"}, {24, "SR"}, {50, "MS"}, {52, "VC"}, {53, "VM"}, {55, "TN"}, {61, "VF"}}
+    ' Object codes (aObjCode) by the index (aObjIx) that the events, the lists and the commands use.
+    Private ReadOnly aObjIx() As Integer = {1, 2, 3, 5, 7, 9, 12, 15, 16, 17, 24, 50, 52, 53, 55, 61}
+    Private ReadOnly aObjCode() As String = {"ZO", "GR", "US", "EX", "RD", "KB", "PX", "OU", "PN", "TM", "SR", "MS", "VC", "VM", "TN", "VF"}
 
     Public Function GetObj(ByVal ix As Integer) As String
-        Return If(aObj.ContainsKey(ix), aObj(ix), "?" & ix.ToString)
+        Dim i As Integer = Array.IndexOf(aObjIx, ix)
+        Return If(i < 0, "?" & ix.ToString, aObjCode(i))
     End Function
 
     Public Function GetObjID(ByVal obj As String) As Integer
-        For Each kv In aObj
-            If kv.Value = obj Then Return kv.Key
-        Next
-        Return 0
+        Dim i As Integer = Array.IndexOf(aObjCode, obj)
+        Return If(i < 0, 0, aObjIx(i))
     End Function
 
     Public Function GetTXT(ByVal ID As Long, ByVal cn As OleDbConnection) As String
@@ -284,7 +282,11 @@ Module mEnvironment
     End Function
 
     Private Function Prg_IsText(ByVal rs As OleDbDataReader) As Boolean
-        Return rs("type") = cType_TextBox AndAlso Not {cTxt_Num, cTxt_NumPwd, cTxt_RGB}.Contains(rs("type2"))
+        If rs("type") <> cType_TextBox Then Return False
+        Select Case rs("type2")
+            Case cTxt_Num, cTxt_NumPwd, cTxt_RGB : Return False
+        End Select
+        Return True
     End Function
 
     ''' <summary>

@@ -122,7 +122,8 @@ Module mOledb
     End Sub
 
     Private Function TextHolders(ByVal ctl As Object) As List(Of Object)
-        Dim l As New List(Of Object) From {ctl}
+        Dim l As New List(Of Object)
+        l.Add(ctl)
         If TypeOf ctl Is ToolStripDropDownItem Then
             For Each d In CType(ctl, ToolStripDropDownItem).DropDownItems
                 l.AddRange(TextHolders(d))

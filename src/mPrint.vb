@@ -17,17 +17,19 @@ Module mPrint
         Implements IFontResolver
 
         Private Shared Function FindFont(bold As Boolean) As String
-            Dim dirs As New List(Of String) From {Environment.GetFolderPath(Environment.SpecialFolder.Fonts), "/usr/share/fonts", "/usr/local/share/fonts"}
+            Dim dirs() As String = {Environment.GetFolderPath(Environment.SpecialFolder.Fonts), "/usr/share/fonts", "/usr/local/share/fonts"}
             Dim files As New List(Of String)
             For Each d In dirs
                 If d <> "" AndAlso System.IO.Directory.Exists(d) Then files.AddRange(System.IO.Directory.GetFiles(d, "*.ttf", System.IO.SearchOption.AllDirectories))
             Next
             Dim names As String() = If(bold, {"DejaVuSans-Bold.ttf", "arialbd.ttf", "LiberationSans-Bold.ttf"}, {"DejaVuSans.ttf", "arial.ttf", "LiberationSans-Regular.ttf"})
             For Each n In names
-                Dim f = files.FirstOrDefault(Function(x) String.Equals(System.IO.Path.GetFileName(x), n, StringComparison.OrdinalIgnoreCase))
-                If f IsNot Nothing Then Return f
+                For Each f In files
+                    If String.Equals(System.IO.Path.GetFileName(f), n, StringComparison.OrdinalIgnoreCase) Then Return f
+                Next
             Next
-            Return files.FirstOrDefault
+            If files.Count = 0 Then Return Nothing
+            Return files(0)
         End Function
 
         Public Function ResolveTypeface(familyName As String, bold As Boolean, italic As Boolean) As FontResolverInfo Implements IFontResolver.ResolveTypeface

@@ -126,36 +126,31 @@ Namespace Global.System.Data.OleDb
         End Sub
 
         Public Function ExecuteReader() As OleDbDataReader
-            Return Run(Function(c) New OleDbDataReader(c.ExecuteReader))
+            Return Run(0)
         End Function
 
         Public Function ExecuteNonQuery() As Integer
-            Return Run(Function(c) c.ExecuteNonQuery)
+            Return Run(1)
         End Function
 
         Public Function ExecuteScalar() As Object
-            Return Run(Function(c) c.ExecuteScalar)
+            Return Run(2)
         End Function
 
         Public Sub Dispose() Implements IDisposable.Dispose
         End Sub
 
+        Private ReadOnly attached As New List(Of String)
+        Private bound As Integer
+
         ' Translates the Jet statement, attaches the databases that it names by path, runs the
-        ' SQLite statements in turn and detaches them again. The last statement gives the result.
-        Private Function Run(Of T)(exec As Func(Of SqliteCommand, T)) As T
+        ' SQLite statements in turn and detaches them again. The last statement gives the result:
+        ' mode 0 a reader, 1 the rows changed, 2 the first value.
+        Private Function Run(mode As Integer) As Object
             Dim db As SqliteConnection = Connection.Db
-            Dim attached As New List(Of String)
-            Dim sql As String = Regex.Replace(CommandText, "\[([^\]]+\.mdb)\]\.", Function(m)
-                                                                                    Dim alias_ As String = "jet" & attached.Count
-                                                                                    Using a As New SqliteCommand("ATTACH DATABASE @f AS " & alias_, db)
-                                                                                        a.Parameters.AddWithValue("@f", m.Groups(1).Value)
-                                                                                        a.ExecuteNonQuery()
-                                                                                    End Using
-                                                                                    attached.Add(alias_)
-                                                                                    Return alias_ & "."
-                                                                                End Function, RegexOptions.IgnoreCase)
+            Dim sql As String = Regex.Replace(CommandText, "\[([^\]]+\.mdb)\]\.", New MatchEvaluator(AddressOf Attach), RegexOptions.IgnoreCase)
             Try
-                Dim result As T = Nothing
+                Dim result As Object = Nothing
                 For Each s In Translate(sql, db)
                     Using c As New SqliteCommand(BindParameters(s.Item1), db)
                         If s.Item2 Then
@@ -163,7 +158,11 @@ Namespace Global.System.Data.OleDb
                                 c.Parameters.AddWithValue("@jetp" & i, If(Parameters.Values(i), DBNull.Value))
                             Next
                         End If
-                        result = exec(c)
+                        Select Case mode
+                            Case 0 : result = New OleDbDataReader(c.ExecuteReader)
+                            Case 1 : result = c.ExecuteNonQuery
+                            Case Else : result = c.ExecuteScalar
+                        End Select
                     End Using
                 Next
                 Return result
@@ -173,13 +172,31 @@ Namespace Global.System.Data.OleDb
                         d.ExecuteNonQuery()
                     End Using
                 Next
+                attached.Clear()
             End Try
         End Function
 
+        ' "[path].table": the database at path is attached as jetN, and the table is read there.
+        Private Function Attach(m As Match) As String
+            Dim alias_ As String = "jet" & attached.Count
+            Using a As New SqliteCommand("ATTACH DATABASE @f AS " & alias_, Connection.Db)
+                a.Parameters.AddWithValue("@f", m.Groups(1).Value)
+                a.ExecuteNonQuery()
+            End Using
+            attached.Add(alias_)
+            Return alias_ & "."
+        End Function
+
         ' Jet binds parameters by position: every "?" or "@name" outside quotes takes the next one.
-        Private Shared Function BindParameters(sql As String) As String
-            Dim n As Integer = 0
-            Return Regex.Replace(sql, "'(?:[^']|'')*'|\?|@\w+", Function(m) If(m.Value.StartsWith("'"), m.Value, "@jetp" & Threading.Interlocked.Increment(n) - 1))
+        Private Function BindParameters(sql As String) As String
+            bound = 0
+            Return Regex.Replace(sql, "'(?:[^']|'')*'|\?|@\w+", New MatchEvaluator(AddressOf BindParameter))
+        End Function
+
+        Private Function BindParameter(m As Match) As String
+            If m.Value.StartsWith("'") Then Return m.Value
+            bound += 1
+            Return "@jetp" & (bound - 1).ToString
         End Function
 
         ' Returns the SQLite statements for one Jet statement, each with a flag that says whether

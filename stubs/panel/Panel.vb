@@ -68,7 +68,8 @@ Public Class Panel
     ''' </summary>
     Public Sub AddEvent(ev As Byte())
         SyncLock lockImage
-            Dim m As New List(Of Byte)(If(File.Exists(FilePath("mem")), File.ReadAllBytes(FilePath("mem")), Image().Take(1)))
+            Dim m As New List(Of Byte)
+            If File.Exists(FilePath("mem")) Then m.AddRange(File.ReadAllBytes(FilePath("mem"))) Else m.Add(Image()(0))
             m.Add(ev.Length)
             m.AddRange(ev)
             File.WriteAllBytes(FilePath("mem"), m.ToArray)
@@ -91,9 +92,11 @@ Public Class Panel
         If Not File.Exists(FilePath("mem")) AndAlso File.Exists(FilePath("prg")) Then
             ' A first memory of events of each protocol and category, and one the catalogue lacks.
             Dim t As Date = Now
+            Dim sia As New List(Of Byte)(New Byte() {4, 0, 7, t.Hour, t.Minute, t.Day, t.Month})
+            sia.AddRange(Text.Encoding.ASCII.GetBytes("123456NBA12"))
+            sia.Add(0)
             For Each ev In {NativeEvent(1, 2), NativeEvent(2, 2), NativeEvent(12, 1), NativeEvent(99, 1),
-                            New Byte() {1, 0, 1, t.Hour, t.Minute, t.Day, t.Month, 1, 2, 3, 4, 0, 0, 1, 1, 3, 0, 48, 53},
-                            New Byte() {4, 0, 7, t.Hour, t.Minute, t.Day, t.Month}.Concat(Text.Encoding.ASCII.GetBytes("123456NBA12")).Concat({0}).ToArray}
+                            New Byte() {1, 0, 1, t.Hour, t.Minute, t.Day, t.Month, 1, 2, 3, 4, 0, 0, 1, 1, 3, 0, 48, 53}, sia.ToArray}
                 AddEvent(ev)
             Next
         End If
@@ -103,9 +106,15 @@ Public Class Panel
         tcp = New TcpListener(IPAddress.Loopback, CommandPort)
         tcp.Start()
         udp = New UdpClient(New IPEndPoint(IPAddress.Loopback, TftpPort))
-        Call New Thread(AddressOf AcceptLoop) With {.IsBackground = True}.Start()
-        Call New Thread(AddressOf TftpLoop) With {.IsBackground = True}.Start()
-        Call New Thread(AddressOf AnalogLoop) With {.IsBackground = True}.Start()
+        StartThread(AddressOf AcceptLoop, Nothing)
+        StartThread(AddressOf TftpLoop, Nothing)
+        StartThread(AddressOf AnalogLoop, Nothing)
+    End Sub
+
+    Private Shared Sub StartThread(work As ParameterizedThreadStart, arg As Object)
+        Dim t As New Thread(work)
+        t.IsBackground = True
+        t.Start(arg)
     End Sub
 
     ''' <summary>
@@ -123,7 +132,7 @@ Public Class Panel
 
     Private Sub Push(cmd As Integer, data As Byte())
         SyncLock clients
-            For Each c In clients.ToList
+            For Each c In clients.ToArray
                 Try
                     Send(c, cmd, data)
                 Catch ex As IOException
@@ -141,7 +150,9 @@ Public Class Panel
         For Each kv In States
             d.AddRange(Text.Encoding.ASCII.GetBytes(kv.Key))
             d.Add(kv.Value.Length)
-            d.AddRange(kv.Value.Select(Function(x) CByte(x)))
+            For Each x In kv.Value
+                d.Add(x)
+            Next
         Next
         Push(60, d.ToArray)
     End Sub
@@ -168,12 +179,12 @@ Public Class Panel
             Catch
                 Exit Do
             End Try
-            Call New Thread(Sub() Serve(c)) With {.IsBackground = True}.Start()
+            StartThread(AddressOf Serve, c)
         Loop
     End Sub
 
-    Private Sub Serve(c As TcpClient)
-        Using c
+    Private Sub Serve(client As Object)
+        Using c As TcpClient = client
             Dim s As NetworkStream = c.GetStream()
             SyncLock clients
                 clients.Add(s)
@@ -214,7 +225,8 @@ Public Class Panel
     End Function
 
     Private Shared Sub Send(s As Stream, cmd As Integer, data As Byte())
-        Dim f As New List(Of Byte) From {&HA5, cmd, data.Length \ 256, data.Length Mod 256}
+        Dim f As New List(Of Byte)
+        f.Add(&HA5) : f.Add(cmd) : f.Add(data.Length \ 256) : f.Add(data.Length Mod 256)
         f.AddRange(data)
         SyncLock s
             s.Write(f.ToArray, 0, f.Count)
@@ -287,7 +299,8 @@ Public Class Panel
                 Dim n As Integer = d(0), addr As Integer = d(1) * 256 + d(2), mask As Integer = d(3), stride As Integer = d(4)
                 Dim blocks As Integer = Math.Max(CInt(d(5)), 1)
                 Dim img As Byte() = Image()
-                Dim reply As New List(Of Byte)(d.Take(6))
+                Dim reply As New List(Of Byte)(d)
+                reply.RemoveRange(6, d.Length - 6)
                 For g As Integer = 0 To blocks - 1
                     For p As Integer = 0 To n - 1
                         Dim a As Integer = addr + g * stride + p
@@ -317,11 +330,15 @@ Public Class Panel
             Dim name As String = Text.Encoding.ASCII.GetString(p, 2, Array.IndexOf(p, CByte(0), 2) - 2)
             Dim isRead As Boolean = p(1) = 1
             Dim peer As IPEndPoint = from
-            Call New Thread(Sub() Transfer(isRead, name, peer)) With {.IsBackground = True}.Start()
+            StartThread(AddressOf Transfer, New Object() {isRead, name, peer})
         Loop
     End Sub
 
-    Private Sub Transfer(isRead As Boolean, name As String, peer As IPEndPoint)
+    ''' <summary>
+    ''' One transfer of a request: a {isRead, name, peer} of TftpLoop.
+    ''' </summary>
+    Private Sub Transfer(request As Object)
+        Dim isRead As Boolean = request(0), name As String = request(1), peer As IPEndPoint = request(2)
         Using u As New UdpClient(New IPEndPoint(IPAddress.Loopback, 0))
             u.Client.ReceiveTimeout = 3000
             Console.WriteLine(If(isRead, "read ", "write ") & name)
@@ -331,9 +348,10 @@ Public Class Panel
                     Dim blk As Integer = 1
                     Do
                         Dim len As Integer = Math.Min(BlockSize, data.Length - (blk - 1) * BlockSize)
-                        Dim pkt As New List(Of Byte) From {0, 3, blk \ 256, blk Mod 256}
-                        pkt.AddRange(data.Skip((blk - 1) * BlockSize).Take(len))
-                        If Not SendAndAck(u, pkt.ToArray, peer, blk) Then Exit Sub
+                        Dim pkt(3 + len) As Byte
+                        pkt(1) = 3 : pkt(2) = blk \ 256 : pkt(3) = blk Mod 256
+                        Array.Copy(data, (blk - 1) * BlockSize, pkt, 4, len)
+                        If Not SendAndAck(u, pkt, peer, blk) Then Exit Sub
                         If len < BlockSize Then Exit Do
                         blk += 1
                     Loop
@@ -347,7 +365,12 @@ Public Class Panel
                         If p(1) = 5 Then Exit Sub
                         If p(1) <> 3 Then Continue Do
                         Dim n As Integer = p(2) * 256 + p(3)
-                        If n = blk + 1 Then got.AddRange(p.Skip(4)) : blk = n
+                        If n = blk + 1 Then
+                            For i As Integer = 4 To p.Length - 1
+                                got.Add(p(i))
+                            Next
+                            blk = n
+                        End If
                         u.Send({0, 4, p(2), p(3)}, 4, peer)
                         If n = blk AndAlso p.Length - 4 < BlockSize Then Exit Do
                     Loop
