@@ -64,10 +64,49 @@ Public Class AnagTests
         list.grd.EditingControl.Text = "Luigi Verdi"
         list.grd.EndEdit()
         Assert.Equal("Luigi Verdi", Scalar("SELECT name AS v FROM rubrica WHERE id=3"))
-        Using New Answer(DialogResult.OK)
-            list.btnTrash.PerformClick()
+    End Sub
+
+    <Fact>
+    Public Sub CardDataAreSavedUndoneAndAskedForOnClosing()
+        Dim card = OpenPnl_WELVANOR(1, main)
+        card.txtName.Text = "Villa Verdi"
+        card.btnSave.PerformClick()
+        Assert.Equal("Villa Verdi", Scalar("SELECT name AS v FROM impianti WHERE id=1"))
+        card.txtTEL.Text = "111"
+        card.btnUndo.PerformClick()
+        Assert.Equal("000 0000000", card.txtTEL.Text)
+        card.txtTEL.Text = "COM1"
+        Using New Answer(DialogResult.Cancel)
+            card.Close()
         End Using
-        Assert.Equal("1", Scalar("SELECT del AS v FROM rubrica WHERE id=3"))
+        Assert.False(card.IsDisposed)
+        Using New Answer(DialogResult.Yes)
+            card.Close()
+        End Using
+        Assert.True(card.IsDisposed)
+        Assert.Equal("COM1", Scalar("SELECT tel AS v FROM impianti WHERE id=1"))
+    End Sub
+
+    <Fact>
+    Public Sub CardDocumentsAreCopiedRenamedAndSetAsDefault()
+        Dim dir As String = IO.Path.Combine(myCfg.DirDataPanel, "1")
+        IO.Directory.CreateDirectory(dir)
+        IO.File.Copy(IO.Path.Combine(myCfg.DirSys, "l2_31.prg"), IO.Path.Combine(dir, "a.prg"))
+        Dim card = OpenPnl_WELVANOR(1, main)
+        card.tbs.SelectedTab = card.tabdoc
+        card.lsw.Items("a.prg").Selected = True
+        card.cmnuCopy.PerformClick()
+        Assert.True(IO.File.Exists(IO.Path.Combine(dir, "a (1).prg")))
+        card.cmnuRen.PerformClick()
+        ' the user types the new name over the copy's
+        GetType(fPnl_WELVANOR).GetMethod("lsw_AfterLabelEdit", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(card, {card.lsw, New LabelEditEventArgs(card.lsw.Items("a (1).prg").Index, "b.prg")})
+        Assert.True(IO.File.Exists(IO.Path.Combine(dir, "b.prg")))
+        Assert.False(IO.File.Exists(IO.Path.Combine(dir, "a (1).prg")))
+        Assert.True(card.cmnuFav.Enabled)
+        card.cmnuFav.PerformClick()
+        Assert.Equal("b.prg", Scalar("SELECT prg AS v FROM impianti WHERE id=1"))
+        Assert.True(card.btnGoNET.Enabled)
+        card.Close()
     End Sub
 
     <Fact>

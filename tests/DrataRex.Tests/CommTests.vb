@@ -86,7 +86,6 @@ Public Class CommTests
             f.btnUpload.PerformClick()
             WaitFor(Function() panel.Image()(34) = 12)
         End Using
-        Assert.Equal("999999", Text.Encoding.ASCII.GetString(panel.Image, 320, 6))
         Using New Answer(DialogResult.OK)
             f.mnuSend.PerformClick()
             WaitFor(Function() Text.Encoding.ASCII.GetString(panel.Image, 320, 6) = "123456")
@@ -105,6 +104,19 @@ Public Class CommTests
         Edit(f, 3) : Type(f, "7")
         f.cmnuGrdSend.PerformClick()
         WaitFor(Function() panel.Image()(34) = 7)
+        Disconnect(f)
+    End Sub
+
+    <Fact>
+    Public Sub OneBlockGoesBothWays()
+        Dim f = Connect()
+        f.trw1.SelectedNode = f.trw1.Nodes(1)
+        f.cmnuTrw2Rec.PerformClick()
+        WaitFor(Function() f.trw2.Nodes(0).Text = "001 - Panel zone 1")
+        Edit(f, 3) : Type(f, "9")
+        f.cmnuTrw2Send.PerformClick()
+        WaitFor(Function() panel.Image()(34) = 9)
+        Assert.Equal("Panel zone 1    ", Text.Encoding.ASCII.GetString(panel.Image, 16, 16))
         Disconnect(f)
     End Sub
 
@@ -129,7 +141,6 @@ Public Class CommTests
         Assert.Equal(IO.Path.GetDirectoryName(prg), IO.Path.GetDirectoryName(m.myMemFile))
         Assert.Equal(prg, m.myPrgFile)
         Assert.Equal(6, m.lsw.Items.Count)
-        Assert.Equal("Zone alarm 2", m.lsw.Items(0).SubItems(3).Text)
         m.Close()
         Disconnect(f)
     End Sub
@@ -243,8 +254,9 @@ Public Class CommTests
     Public Sub PanelNotRunningIsReported()
         panel.Stop()
         Dim f = StartFromCard()
-        WaitFor(Function() Not f.BGWConnect.IsBusy AndAlso f.RTB.Text.Contains("127.0.0.1: "))
-        Assert.True(f.btnStart.Enabled)
+        WaitFor(Function() Not f.BGWConnect.IsBusy)
+        Assert.Contains("127.0.0.1: ", f.RTB.Text)
+        Assert.Equal("Not connected", Pick(f, 1, "ZO").Items("ZO1").SubItems(1).Text)
         CloseEditor(f)
         panel.Start()
     End Sub

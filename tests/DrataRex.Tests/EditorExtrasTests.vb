@@ -18,6 +18,18 @@ Public Class EditorExtrasTests
     End Sub
 
     <Fact>
+    Public Sub ResetGivesTheCopiedRowsTheTemplatesValues()
+        Dim f = Open(1)
+        Edit(f, 0) : Type(f, "Ingresso")
+        Edit(f, 3) : Type(f, "45")
+        f.cmnuTrw2Reset.PerformClick()
+        Assert.Equal({"Ingresso", "0"}, {Cell(f, 0).Value, Cell(f, 3).Value})
+        f.mnuSave.PerformClick()
+        f.Close()
+        Assert.Equal(0, Bytes()(34))
+    End Sub
+
+    <Fact>
     Public Sub AdvancedViewShowsMoreParameters()
         Dim f = Open(0)
         Assert.Equal(5, f.grd.Rows.Count)

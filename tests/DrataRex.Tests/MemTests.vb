@@ -34,7 +34,7 @@ Public Class MemTests
     Public Sub EventsShowCatalogueTextColourAndObjectName()
         OpenFile(myCpy, mem, main, "", prg)
         Dim rows = Viewer().lsw.Items
-        Assert.Equal({"15/12", "10:30:05", "0001", "Zone alarm 2", "Zone 2", "Alarms"}.Skip(2), rows(0).SubItems.Cast(Of ListViewItem.ListViewSubItem).Skip(2).Select(Function(x) x.Text))
+        Assert.Equal({"15/12", "10:30:05", "0001", "Zone alarm 2", "Zone 2", "Alarms"}, rows(0).SubItems.Cast(Of ListViewItem.ListViewSubItem).Select(Function(x) x.Text))
         Assert.Equal(Drawing.Color.FromArgb(255, 255, 102, 102), rows(0).BackColor)
         Assert.StartsWith("UNKNOWN [0,15,12,10,31,0,99,0,1]", rows(1).SubItems(3).Text)
         ' zone 12 is beyond the model's 8 zones: no name of the image, whatever lies there
