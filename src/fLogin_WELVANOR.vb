@@ -86,7 +86,7 @@ Public Class fLogin_WELVANOR
     End Sub
 
     Private Sub lblTaltavio_LinkClicked(ByVal sender As Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles lblTaltavio.LinkClicked
-        System.Diagnostics.Process.Start(sender.Text)
+        Process.Start(sender.Text)
     End Sub
 
     Private Sub Timer1_Tick(ByVal sender As Object, ByVal e As System.EventArgs) Handles Timer1.Tick

@@ -208,7 +208,7 @@ Public Class fMain_WELVANOR
         frm.WindowState = FormWindowState.Normal
     End Sub
     Private Sub OpenAxelweb(sender As Object, e As EventArgs) Handles mnuWeb.Click
-        System.Diagnostics.Process.Start(My.Resources.WELVANOR_WEBSITE)
+        Process.Start(My.Resources.WELVANOR_WEBSITE)
     End Sub
     Private Sub OpenCfgLayout(sender As Object, e As EventArgs) Handles mnuCfgLayout.Click
         Dim dialog As New fCfgLayout()
@@ -318,7 +318,7 @@ Public Class fMain_WELVANOR
             ' With no matching language line, F1 does nothing.
             If Len(sFile) = 0 Then Exit Sub
             If IO.File.Exists(sFile) = True Then
-                System.Diagnostics.Process.Start(sFile)
+                Process.Start(sFile)
             Else
                 MsgBox(GetTXT(2044, cnMain), MsgBoxStyle.Information, myCfg.SoftwareName)
             End If

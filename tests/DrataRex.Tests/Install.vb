@@ -84,7 +84,7 @@ Friend Module Install
     ''' The text of a PDF file as poppler's pdftotext reads it.
     ''' </summary>
     Public Function PdfText(pdf As String) As String
-        Using p As Process = Process.Start(New ProcessStartInfo("pdftotext", "-layout """ & pdf & """ -") With {.UseShellExecute = False, .RedirectStandardOutput = True})
+        Using p As System.Diagnostics.Process = System.Diagnostics.Process.Start(New ProcessStartInfo("pdftotext", "-layout """ & pdf & """ -") With {.UseShellExecute = False, .RedirectStandardOutput = True})
             Return p.StandardOutput.ReadToEnd
         End Using
     End Function

@@ -54,4 +54,32 @@ Public Class StartTests
         main.Dispose()
     End Sub
 
+    <Fact>
+    Public Sub HelpHandsTheManualToTheDesktopsOpener()
+        Dim manual As String = IO.Path.Combine(myCfg.DirSys, "manuals", "manual.pdf")
+        IO.Directory.CreateDirectory(IO.Path.GetDirectoryName(manual))
+        IO.File.WriteAllText(manual, "%PDF-1.4")
+        ' xdg-open hands a file that no program is set for to $BROWSER: here a script that records it
+        Dim opened As String = IO.Path.Combine(myCfg.DirSys, "opened.txt")
+        Dim browser As String = IO.Path.Combine(myCfg.DirSys, "browser.sh")
+        IO.File.WriteAllText(browser, "#!/bin/sh" & vbLf & "echo ""$1"" > """ & opened & """" & vbLf)
+        System.Diagnostics.Process.Start("chmod", "+x """ & browser & """").WaitForExit()
+        Environment.SetEnvironmentVariable("BROWSER", browser)
+        Get_CfgGeneral(myCfg.DirSys, myCfgGeneral, "")
+        Dim main = DrataRex.My.MyProject.Forms.fMain_WELVANOR
+        main.Show()
+        Using box As New Answer(Windows.Forms.DialogResult.OK)
+            main.mnuHelp.PerformClick()
+            Dim t0 As Date = Now
+            Do Until IO.File.Exists(opened) OrElse Now > t0.AddSeconds(10)
+                Windows.Forms.Application.DoEvents()
+                Threading.Thread.Sleep(50)
+            Loop
+            Assert.Empty(box.Seen)
+        End Using
+        Assert.Equal(manual, IO.File.ReadAllText(opened).Trim)
+        Assert.True(main.Visible)
+        main.Dispose()
+    End Sub
+
 End Class
