@@ -26,15 +26,6 @@ Public Class CommTests
         main.Dispose()
     End Sub
 
-    Private Shared Sub WaitFor(cond As Func(Of Boolean), Optional check As Boolean = True)
-        Dim t0 As Date = Now
-        Do Until cond() Or Now > t0.AddSeconds(If(check, 10, 1))
-            Application.DoEvents()
-            Threading.Thread.Sleep(20)
-        Loop
-        If check Then Assert.True(cond())
-    End Sub
-
     ''' <summary>
     ''' The card's network button opens the default programming and connects.
     ''' </summary>

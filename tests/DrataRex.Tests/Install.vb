@@ -81,6 +81,18 @@ Friend Module Install
     End Function
 
     ''' <summary>
+    ''' Lets the forms run until cond holds (at most 10 s), then asserts it; unchecked, waits 1 s at most.
+    ''' </summary>
+    Public Sub WaitFor(cond As Func(Of Boolean), Optional check As Boolean = True)
+        Dim t0 As Date = Now
+        Do Until cond() Or Now > t0.AddSeconds(If(check, 10, 1))
+            System.Windows.Forms.Application.DoEvents()
+            Threading.Thread.Sleep(20)
+        Loop
+        If check Then Assert.True(cond())
+    End Sub
+
+    ''' <summary>
     ''' The text of a PDF file as poppler's pdftotext reads it.
     ''' </summary>
     Public Function PdfText(pdf As String) As String

@@ -70,11 +70,7 @@ Public Class StartTests
         main.Show()
         Using box As New Answer(Windows.Forms.DialogResult.OK)
             main.mnuHelp.PerformClick()
-            Dim t0 As Date = Now
-            Do Until IO.File.Exists(opened) OrElse Now > t0.AddSeconds(10)
-                Windows.Forms.Application.DoEvents()
-                Threading.Thread.Sleep(50)
-            Loop
+            WaitFor(Function() IO.File.Exists(opened))
             Assert.Empty(box.Seen)
         End Using
         Assert.Equal(manual, IO.File.ReadAllText(opened).Trim)
