@@ -174,14 +174,14 @@ Public Class cEvents
 
         GetEvent = ResetEvent()
         If b.Count = 0 Then
-            GetEvent.DataDB.Cat = GetEvent.DataDB.Cat Or 1024L
+            GetEvent.DataDB.Cat = 1024L
             Return GetEvent
         End If
         GetEvent.Protocol = b(0)
         ' Each minimum is one past the highest index that its layout reads, so GetRange and
         ' indexing stay in bounds.
         If b.Count < GetEventMinLength(b, pnl) Then
-            GetEvent.DataDB.Cat = GetEvent.DataDB.Cat Or 1024L
+            GetEvent.DataDB.Cat = 1024L
             Return GetEvent
         End If
 
@@ -391,18 +391,18 @@ Public Class cEvents
                 ' "#123#45" gives Code "123" and Detail 45.
                 GetEvent.Text = System.Text.Encoding.ASCII.GetString(b.GetRange(15, b.Count - 16).ToArray).Trim
                 If GetEvent.Text.StartsWith("#") = False Then
-                    GetEvent.DataDB.Cat = GetEvent.DataDB.Cat Or 1024L
+                    GetEvent.DataDB.Cat = 1024L
                     Return GetEvent
                 End If
 
                 lv2 = GetEvent.Text.IndexOf("#", 1)
                 If lv2 < 0 Then
-                    GetEvent.DataDB.Cat = GetEvent.DataDB.Cat Or 1024L
+                    GetEvent.DataDB.Cat = 1024L
                     Return GetEvent
                 End If
 
                 GetEvent.Code = GetEvent.Text.Remove(lv2).Remove(0, 1)
-                GetEvent.Detail = GetEvent.Text.Remove(0, lv2 + 1)
+                GetEvent.Detail = CInt(Val(GetEvent.Text.Remove(0, lv2 + 1)))
 
             Case 7
                 ' Runs of spaces are collapsed so that the first 6 characters are the sender code.
@@ -586,6 +586,7 @@ Public Class cEvents
         ' e.g. byte 0x05 at sd gives "1|3". The Info appended to Text above was already cleared,
         ' so Info now holds only this list.
         If GetEvent.Protocol = eProtocol.AxiaMem Or GetEvent.Protocol = eProtocol.DirMem Then
+            txt = ""
             For i = sd To b.Count - 1
                 If b(i) <> 0 Then
                     For bit = 0 To 7
@@ -644,6 +645,8 @@ Public Class cEvents
             cn = New OleDbConnection(sConnectionString)
             cn.Open()
         Catch
+            ' A database that cannot be opened is not kept: events are then parsed without it.
+            cn = Nothing
         End Try
     End Sub
 End Class

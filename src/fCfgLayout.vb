@@ -12,8 +12,13 @@ Public Class fCfgLayout
     Private Function WritePDF_Preview() As String
         Dim fOut As String = Path.Combine(mEnvironment.myCfg.DirSys, "preview.pdf")
 
-        ' Any earlier preview is removed before a new one is written.
-        If File.Exists(fOut) Then File.Delete(fOut)
+        ' Any earlier preview is removed before a new one is written; one still open in a viewer
+        ' stays, and the new one takes a free name beside it.
+        Try
+            If File.Exists(fOut) Then File.Delete(fOut)
+        Catch ex As IOException
+            fOut = mProcedure.GetFirstFileName(mEnvironment.myCfg.DirSys, "preview.pdf")
+        End Try
         mPrint.PDF_SetLayout(mCfg.myCfglayout, mEnvironment.myCfg.DirImg)
 
         Dim myDoc As PdfDocument = mPrint.PDF_NewDocument("", "", "")

@@ -139,12 +139,14 @@ Public Class fLogin_WELVANOR
         e.Graphics.DrawLine(myPen, 0, 0, pnlPIC.Width - 1, 0)
         e.Graphics.DrawLine(myPen, 0, 0, 0, Me.Height - 1)
         e.Graphics.DrawLine(myPen, pnlPIC.Width - 1, 0, pnlPIC.Width - 1, Me.Height - 1)
+        myPen.Dispose()
     End Sub
 
 
     Private Sub fLogin_WELVANOR_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles Me.Paint
         Dim myPen As New Pen(Drawing.Color.DarkGray, 1)
         e.Graphics.DrawRectangle(myPen, 0, 0, pnlPIC.Width - 1, Me.Height - 1)
+        myPen.Dispose()
     End Sub
 
 

@@ -50,7 +50,8 @@ Public Class fPnl_WELVANOR
 
     Private Function LSW_Export() As String
         FBD.Description = GetTXT(1262, cnMain)
-        FBD.ShowDialog()
+        ' A cancelled dialog stops before any file is copied, whatever path it kept from before.
+        If FBD.ShowDialog() <> DialogResult.OK Then Return ""
         Dim pth As String = FBD.SelectedPath
         ' An empty SelectedPath stops before any file is copied.
         If pth.Length = 0 Then Return pth
@@ -324,8 +325,8 @@ part_1:
 
     ' // Salva i campi della form
     Private Sub SaveFields()
-        ' A row with this id must already exist, because Rows(0) is read without a check. The id
-        ' is a Long, so it is inserted as a bare number.
+        ' Id 0 has no row, and then nothing is written. The id is a Long, so it is inserted as a
+        ' bare number.
         Dim sqlSTR As String = "SELECT * FROM impianti WHERE id=" & myID
         Dim sqlCMD As OleDbDataAdapter = New OleDbDataAdapter(sqlSTR, cnMain)
         ' The command builder makes the UPDATE from this SELECT, so the impianti table needs a
@@ -333,6 +334,10 @@ part_1:
         Dim sqlUPD As OleDbCommandBuilder = New OleDbCommandBuilder(sqlCMD)
         Dim TBL As DataTable = New DataTable
         sqlCMD.Fill(TBL)
+        If TBL.Rows.Count = 0 Then
+            TBL.Dispose() : sqlUPD.Dispose() : sqlCMD.Dispose()
+            Return
+        End If
 
         For Each ctl In tabdata.Controls
             If ctl.GetType().Name.ToLower = "textbox" Then
@@ -681,6 +686,7 @@ part_1:
         Process.Start(myDir)
     End Sub
     Private Sub PrgFavNew(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnNewFav.Click, mnuNewFav.Click
+        txtAUX.Tag = "FAV"
         OpenPnlList()
     End Sub
     Private Sub PrgFavChange(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmb.SelectedIndexChanged

@@ -116,7 +116,8 @@ Public Class fPrgTxt
                         If (IO.File.Exists(sFullPSW)) Then IO.File.Delete(sFullPSW)
                     Catch ex As Exception
                         ' A file that cannot be deleted, e.g. one open elsewhere, makes this type
-                        ' be skipped without notice.
+                        ' be skipped, and the user is told so.
+                        MsgBox(ex.Message, MsgBoxStyle.Exclamation, myCfg.SoftwareName)
                         devCanWrite = False
                     End Try
 
@@ -150,9 +151,10 @@ Public Class fPrgTxt
 
                 If lsw.Items(r).Checked = True Then
 
-                    ' Every checked object type reads the same chosen file from its first line, so
-                    ' checking two types loads the same lines into both.
+                    ' One checked type reads the chosen file from its first line; with more, each
+                    ' reads its own file as the export names it, beside the chosen one.
                     sFullPSW = txtFolder.Text
+                    If sFullPSW <> "" And lsw.CheckedItems.Count > 1 Then sFullPSW = IO.Path.Combine(IO.Path.GetDirectoryName(sFullPSW), lsw.Items(r).Text & ".txt")
 
                     If IO.File.Exists(sFullPSW) Then
                         exported = True

@@ -28,7 +28,8 @@ Partial Public Class fPrg_WELVANOR
             Dim brush As New SolidBrush(e.CellStyle.BackColor)
             ' The current cell is filled with the highlight colour here because Handled=True skips
             ' the default selection drawing.
-            If Me.grd.CurrentCell.RowIndex = e.RowIndex And Me.grd.CurrentCell.ColumnIndex = e.ColumnIndex Then
+            If Not IsNothing(Me.grd.CurrentCell) AndAlso Me.grd.CurrentCell.RowIndex = e.RowIndex AndAlso Me.grd.CurrentCell.ColumnIndex = e.ColumnIndex Then
+                brush.Dispose()
                 brush = New SolidBrush(SystemColors.Highlight)
             End If
             e.Graphics.FillRectangle(brush, rec)
@@ -275,7 +276,7 @@ Partial Public Class fPrg_WELVANOR
         ' incolla del blocco selezionato
         If IsNothing(Me.trw2.SelectedNode) Then Exit Sub
         ' Pasting a block onto itself is skipped.
-        If sNodeTagToCopy = trw2.SelectedNode.Tag Then Exit Sub
+        If sNodeTagToCopy = If(trw2.Tag <> "", trw2.SelectedNode.Name, trw2.SelectedNode.Tag) Then Exit Sub
 
         If trw2.Tag <> "" Then
             TRW_CopyNode(sNodeTagToCopy, trw2.SelectedNode, myComm.Prg, myCN, cnMenu)

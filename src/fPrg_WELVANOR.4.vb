@@ -111,7 +111,7 @@ Partial Public Class fPrg_WELVANOR
 					For Each s In lsw.SelectedItems
 						If s.imageindex = 0 Then Continue For
 						p = Val(Mid(s.name, gr.Length + 1)) - 1
-						Value(0) = Value(0) Or 2 ^ (p Mod 8)
+						Value(p \ 8) = Value(p \ 8) Or 2 ^ (p Mod 8)
 					Next
 				Case Else
 					'PRESET BUFFER
@@ -339,6 +339,7 @@ Partial Public Class fPrg_WELVANOR
 				File.WriteAllBytes(s, myComm.Memory.ToArray)
 				OpenFile(myCpy, s, fMain_WELVANOR, Me.Text, myPrgFile)
 			Catch ex As Exception
+				MsgBox(ex.Message, MsgBoxStyle.Critical, myCfg.SoftwareName)
 			End Try
 		End If
 	End Sub
@@ -397,7 +398,7 @@ Partial Public Class fPrg_WELVANOR
 		RTB.SelectionStart = RTB.TextLength
 		'APPENDE TESTO
 		RTB.AppendText(s)
-		If Not IsNothing(bc) And Not IsNothing(fc) Then
+		If Not bc.IsEmpty And Not fc.IsEmpty Then
 			' EVIDENZIA TESTO
 			RTB.SelectionStart = RTB.TextLength - sLog.Length - 1
 			RTB.SelectionLength = sLog.Length

@@ -68,7 +68,10 @@ Module mMain
 
             rec.Read()
 
-            If rec(0) <> 0 Then Exit Sub
+            If rec(0) <> 0 Then
+                rec.Close() : cmd.Dispose() : EraseConnection(cnSys, False)
+                Exit Sub
+            End If
 
         End If
         rec.Close()
@@ -936,7 +939,10 @@ Module mMain
         ' fail.
         sysmwfile = GetFieldValue("SELECT tblcalc2 FROM struct WHERE idH='[cdir " & obj & " txt]'", "tblcalc2", cn)
 
-        If sysmwfile.Length = 0 Then Return ""
+        If sysmwfile.Length = 0 Then
+            If closeconn Then EraseConnection(cn, False)
+            Return ""
+        End If
 
         cmd = New OleDbCommand("SELECT * FROM tblcalc WHERE idP=" & sysmwfile & " ORDER BY id", cn)
         rec = cmd.ExecuteReader

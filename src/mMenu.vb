@@ -397,7 +397,7 @@ Module mMenu
     TRW_CopyNode = Nothing
 
     ' Calcolo l'ix della colonna
-    Dim ixC As Integer = GetNextField("id", "menu WHERE idp<>0", cnM)
+    Dim ixC As Integer = GetNextField("id", "menu", cnM)
     If ixC = 0 Then Exit Function
 
     ' Leggo l'offset per gli elementi

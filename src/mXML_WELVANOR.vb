@@ -144,7 +144,7 @@ Module mXML_WELVANOR
 
                     If goAhead Then
                         txt = myXMLGetTag(buf, rs, cn, n)
-                        Attributes = cXmlID & "=" & Chr(34) & n.ToString & Chr(34) & " " & cXmlTXT & "=" & Chr(34) & Prg_GetObjTxt(n, rs("tblr"), rs("nbr"), rs("sbr"), rs("offsetr"), buf) & Chr(34)
+                        Attributes = cXmlID & "=" & Chr(34) & n.ToString & Chr(34) & " " & cXmlTXT & "=" & Chr(34) & System.Security.SecurityElement.Escape(Prg_GetObjTxt(n, rs("tblr"), rs("nbr"), rs("sbr"), rs("offsetr"), buf)) & Chr(34)
                         Attributes = Attributes & " " & myXMLGetAttributes(n, ixP, rs(cXmlID), buf, cn).Trim
                         ' This is where the NOTVISIBLE marker from myXMLGetAttributes drops the
                         ' instance.
@@ -179,7 +179,10 @@ Module mXML_WELVANOR
 
                     Attributes = myXMLGetAttributes(ixP, 0, rs(cXmlID), buf, cn).Trim
 
-                    If myXMLHasChildren(rs(cXmlID), cn) Then
+                    ' The NOTVISIBLE marker drops the element here too.
+                    If InStr(Attributes, "NOTVISIBLE", vbTextCompare) > 0 Then
+                        t = ""
+                    ElseIf myXMLHasChildren(rs(cXmlID), cn) Then
                         t = StrDup(indent * SC, " ") & "<" & txt & " " & Attributes & ">" & vbNewLine
                         t = t & myXMLGetTags(ixP, rs(cXmlID), buf, cn, indent + 1)
                         t = t & StrDup(indent * SC, " ") & "</" & txt & ">" & vbNewLine

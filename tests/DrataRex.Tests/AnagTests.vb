@@ -85,6 +85,15 @@ Public Class AnagTests
         End Using
         Assert.True(card.IsDisposed)
         Assert.Equal("COM1", Scalar("SELECT tel AS v FROM impianti WHERE id=1"))
+
+        ' a card with no row of its own (id 0) takes its edits without saving them anywhere
+        Dim blank = OpenPnl_WELVANOR(0, main)
+        blank.optByWeb.Checked = True
+        blank.txtName.Text = "Nowhere"
+        Using New Answer(DialogResult.Yes)
+            blank.Close()
+        End Using
+        Assert.True(blank.IsDisposed)
     End Sub
 
     <Fact>
@@ -106,6 +115,20 @@ Public Class AnagTests
         card.cmnuFav.PerformClick()
         Assert.Equal("b.prg", Scalar("SELECT prg AS v FROM impianti WHERE id=1"))
         Assert.True(card.btnGoNET.Enabled)
+
+        ' exported once, then the folder dialog is cancelled: nothing more is copied
+        Dim out As String = IO.Path.Combine(myCfg.DirData, "out")
+        IO.Directory.CreateDirectory(out)
+        card.lsw.Items("b.prg").Selected = True
+        card.FBD.SelectedPath = out
+        Using New Answer(DialogResult.OK)
+            card.cmnuExport.PerformClick()
+        End Using
+        Assert.True(IO.File.Exists(IO.Path.Combine(out, "b.prg")))
+        Using New Answer(DialogResult.Cancel)
+            card.cmnuExport.PerformClick()
+        End Using
+        Assert.False(IO.File.Exists(IO.Path.Combine(out, "b (1).prg")))
         card.Close()
     End Sub
 
@@ -121,6 +144,7 @@ Public Class AnagTests
         End Using
         Dim made As String = IO.Path.Combine(myCfg.DirDataPanel, "1", "DR 8 control panel Default.prg")
         Assert.Equal(IO.File.ReadAllBytes(IO.Path.Combine(myCfg.DirSys, "l2_31.prg")), IO.File.ReadAllBytes(made))
+        Assert.Equal("DR 8 control panel Default.prg", Scalar("SELECT prg AS v FROM impianti WHERE id=1"))
 
         card.tbs.SelectedTab = card.tabdoc
         card.lsw.Items(0).Selected = True

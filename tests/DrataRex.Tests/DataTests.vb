@@ -47,6 +47,17 @@ Public Class CatalogueTests
 
         Dim unknown = ev.GetEvent(New List(Of Byte) From {0, 15, 12, 10, 30, 5, 99, 0, 1}, 31, myCpy, cnMain)
         Assert.Equal("UNKNOWN [0,15,12,10,30,5,99,0,1]", unknown.Text)
+
+        ' an SMS with nothing after its code's second '#'
+        Dim sms As New List(Of Byte) From {6, 0, 1, 10, 30, 15, 12, &H21, &H43, &H65, &H87, 0, 0, 0, 0}
+        sms.AddRange(Text.Encoding.ASCII.GetBytes("#BA#"))
+        sms.Add(0)
+        Assert.Equal("Burglary alarm", ev.GetEvent(sms, 31, myCpy, cnMain).Text)
+
+        ' a database that cannot be opened leaves the events their codes
+        Dim lost As New cEvents("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & IO.Path.Combine(myCfg.DirSys, "none.mdb"))
+        lost.Enqueue(New List(Of Byte) From {0, 15, 12, 10, 30, 5, 1, 0, 3}, 31, myCpy)
+        Assert.Equal("[0001,3] ", lost.TryDequeue.Text)
     End Sub
 
     <Fact>

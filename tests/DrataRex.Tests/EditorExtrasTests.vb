@@ -61,6 +61,24 @@ Public Class EditorExtrasTests
         Assert.Equal({10, 3, 2}, rec(10))
         Assert.Equal({1, 2}, Bytes.Skip(640 + 8 * 9 + 4).Take(2).Select(Function(x) CInt(x)))
         Assert.Equal({0, 0, 0}, rec(5))
+
+        ' with only the four folders left, a folder copied under another takes the next id
+        f = Open(4)
+        For Each root As TreeNode In f.trw2.Nodes
+            Do While root.Nodes.Count > 0
+                f.trw2.SelectedNode = root.Nodes(0)
+                f.cmnuTrw2Del.PerformClick()
+            Loop
+        Next
+        f.trw2.SelectedNode = f.trw2.Nodes("2")
+        f.cmnuTrw2Copy.PerformClick()
+        f.trw2.SelectedNode = f.trw2.Nodes("3")
+        f.cmnuTrw2Paste.PerformClick()
+        Assert.Equal("5", f.trw2.SelectedNode.Name)
+        Assert.Equal(4, f.trw2.Nodes.Count)
+        f.mnuSave.PerformClick()
+        f.Close()
+        Assert.Equal({5, 3, 1}, rec(5))
     End Sub
 
     <Fact>
@@ -73,17 +91,21 @@ Public Class EditorExtrasTests
         Dim names As String = IO.Path.Combine(dir, "Zone.txt")
         Assert.Equal("Zone 1", IO.File.ReadAllLines(names)(0))
         IO.File.WriteAllLines(names, {"Front door", "Garage"})
+        IO.File.WriteAllLines(IO.Path.Combine(dir, "Group.txt"), {"Ground floor"})
         Using New Answer(DialogResult.OK, Function(d) TextsDialog(d, names))
             f.mnuTxtImport.PerformClick()
         End Using
         f.trw1.SelectedNode = f.trw1.Nodes(1)
         Assert.Equal({"001 - Front door", "002 - Garage", "003 - Zone 3"}, f.trw2.Nodes.Cast(Of TreeNode).Take(3).Select(Function(n) n.Text))
+        ' each type read its own file
+        f.trw1.SelectedNode = f.trw1.Nodes(2)
+        Assert.Equal({"001 - Ground floor", "002 - Group 2"}, f.trw2.Nodes.Cast(Of TreeNode).Take(2).Select(Function(n) n.Text))
         f.mnuSave.PerformClick()
         f.Close()
     End Sub
 
     ''' <summary>
-    ''' In the texts dialog the user picks the zones (and the file to import) and confirms.
+    ''' In the texts dialog the user picks the zones and groups (and the file to import) and confirms.
     ''' </summary>
     Private Function TextsDialog(d As Form, file As String) As Boolean
         If TypeOf d IsNot fPrgTxt Then Return False
@@ -91,6 +113,7 @@ Public Class EditorExtrasTests
         t.BeginInvoke(Sub()
                           If file <> "" Then t.txtFolder.Text = file
                           t.lsw.Items("ZO").Checked = True
+                          t.lsw.Items("GR").Checked = True
                           Try
                               t.btnOK.PerformClick()
                           Catch ex As System.ComponentModel.Win32Exception
@@ -103,12 +126,16 @@ Public Class EditorExtrasTests
 
     <Fact>
     Public Sub XmlHoldsTheProgrammedZonesAndGroups()
+        Dim img() As Byte = Bytes()
+        Text.Encoding.ASCII.GetBytes("Zone 3 & <""3"">").CopyTo(img, 16 + 2 * 24)
+        IO.File.WriteAllBytes(prg, img)
         Dim f = Open(0)
         f.mnuFileXMLExport.PerformClick()
         f.Close()
         Dim xml As String = IO.File.ReadAllText(IO.Path.ChangeExtension(prg, ".xml"))
         Assert.Contains("<zona id=""4"" descrizione=""Zone 4"" tipo=""1"" ritardo=""0"" gruppi=""1"" />", xml)
         Assert.DoesNotContain("<zona id=""5""", xml)
+        Assert.Contains("descrizione=""Zone 3 &amp; &lt;&quot;3&quot;&gt;""", xml)
         Assert.Contains("<gruppo id=""2"" descrizione=""Group 2"" colore=""0,128,0"" />", xml)
     End Sub
 

@@ -102,6 +102,9 @@ Public Class EditorTests
             Edit(f, 1)
         End Using
         Assert.Equal("10,20,30", Cell(f, 1).Value)
+        ' painted with no current cell
+        f.grd.CurrentCell = Nothing
+        f.grd.DrawToBitmap(New Drawing.Bitmap(f.grd.Width, f.grd.Height), f.grd.ClientRectangle)
         f.mnuSave.PerformClick()
         f.Close()
         Assert.Equal({10, 20, 30}, Bytes.Skip(224).Take(3).Select(Function(x) CInt(x)))
