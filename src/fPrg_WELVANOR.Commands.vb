@@ -358,7 +358,7 @@ Partial Public Class fPrg_WELVANOR
 			If trw2.Nodes.Count = 0 Then
 				sp1.Panel2Collapsed = True
 				sp2.Panel2Collapsed = True
-				Dim id As String = GetParameter(trw1.SelectedNode.Tag, "id:")
+				Dim id As String = GetParameter(trw1.SelectedNode.Tag, cID)
 				LoadData(id, 0, myCN, grd, myComm.Prg)
 			Else
 				sp2.Panel2Collapsed = True
@@ -378,8 +378,8 @@ Partial Public Class fPrg_WELVANOR
 					End If
 				Else
 					'SELEZIONATO ELEMENTO PADRE
-					id = GetParameter(trw2.SelectedNode.Tag, "id:")
-					ix = GetParameter(trw2.SelectedNode.Tag, "ix:")
+					id = GetParameter(trw2.SelectedNode.Tag, cID)
+					ix = GetParameter(trw2.SelectedNode.Tag, cIX)
 				End If
 
 				LoadData(Val(id), Val(ix), myCN, grd, myComm.Prg)

@@ -20,7 +20,6 @@ Partial Public Class fPrg_WELVANOR
     ''' </summary>
     Private EditCellRow As Integer = -1, EditCellColumn As Integer = -1
     Private n1 As New TreeNode, n2 As New TreeNode
-    Private cntr As Integer = 0
     Private SomethingToSave As Boolean = False
 
     Private aColors As New List(Of tColor)

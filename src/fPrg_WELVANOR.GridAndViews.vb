@@ -11,14 +11,14 @@ Partial Public Class fPrg_WELVANOR
     ''' </summary>
     Private Sub grd_CellPainting(sender As Object, e As DataGridViewCellPaintingEventArgs)
         If e.RowIndex < 0 Or e.ColumnIndex < 0 Then Exit Sub
-        Dim s As String, p As String
+        Dim s As String
         With Me.grd.Rows(e.RowIndex).Cells(e.ColumnIndex)
             'control stringe 
-            s = GetParameter(.Tag, "type:")
-            If Val(s) <> 1 Then Exit Sub
-            s = GetParameter(.Tag, "tbl:")
+            s = GetParameter(.Tag, cSTRUCT_TYPE)
+            If Val(s) <> cType_TextBox Then Exit Sub
+            s = GetParameter(.Tag, cSTRUCT_TBL)
             If Val(s) <> 14 Then Exit Sub
-            s = GetParameter(.Tag, "value:")
+            s = GetParameter(.Tag, cVALUE)
             If s = "" Then Exit Sub
             'calcolo colore
             Dim myCol As Color = GetColor(s)
@@ -283,9 +283,9 @@ Partial Public Class fPrg_WELVANOR
         Else
             ' The ix in the tag is 1-based, so it is made 0-based before it is used in the offset
             ' formulas.
-            Dim id1 As Integer = GetParameter(sNodeTagToCopy, "ix:") - 1
-            Dim id2 As Integer = GetParameter(trw2.SelectedNode.Tag, "ix:") - 1
-            Dim s = GetParameter(sNodeTagToCopy, "id:")
+            Dim id1 As Integer = GetParameter(sNodeTagToCopy, cIX) - 1
+            Dim id2 As Integer = GetParameter(trw2.SelectedNode.Tag, cIX) - 1
+            Dim s = GetParameter(sNodeTagToCopy, cID)
             'copiatura struct delle condizioni
             Dim cmd As New OleDbCommand("SELECT * from structd WHERE copia<>0 And idp=?", myCN)
             cmd.Parameters.AddWithValue("@idp", Val(s))
@@ -299,18 +299,18 @@ Partial Public Class fPrg_WELVANOR
                         ' same formula.
                         i1 = res("sb") + id1 * res("offset") : i2 = res("sb") + id2 * res("offset")
                         Select Case res("offset2")
-                            Case 1
-                                ' Case 1 adds one byte for every 8 indexes (index 10 adds 1). Case
-                                ' 2 adds the index modulo 8 (index 10 adds 2).
+                            Case cOffset_Div8
+                                ' cOffset_Div8 adds one byte for every 8 indexes (index 10 adds 1).
+                                ' cOffset_Mod8 adds the index modulo 8 (index 10 adds 2).
                                 i1 = i1 + (id1 \ 8)
                                 i2 = i2 + (id2 \ 8)
-                            Case 2
+                            Case cOffset_Mod8
                                 i1 = i1 + (id1 Mod 8)
                                 i2 = i2 + (id2 Mod 8)
                         End Select
                         For i As Object = 1 To res("nb")
                             ' copia del bit
-                            If res("mb") = -1 Then
+                            If res("mb") = cMB_IxMask Then
                                 Dim wbit As Integer = 0
                                 If myComm.Prg(i1 + i - 1) And (2 ^ (id1 Mod 8)) Then wbit = 1
                                 myComm.Prg(i2 + i - 1) = (myComm.Prg(i2 + i - 1) And Not (2 ^ (id2 Mod 8))) Or (wbit * (2 ^ (id2 Mod 8)))
@@ -327,16 +327,16 @@ Partial Public Class fPrg_WELVANOR
                             i1 = res("sb") + id1 * res("offset") + j * res("offsetrip")
                             i2 = res("sb") + id2 * res("offset") + j * res("offsetrip")
                             Select Case res("offset2")
-                                Case 1
+                                Case cOffset_Div8
                                     i1 = i1 + (id1 \ 8)
                                     i2 = i2 + (id2 \ 8)
-                                Case 2
+                                Case cOffset_Mod8
                                     i1 = i1 + (id1 Mod 8)
                                     i2 = i2 + (id2 Mod 8)
                             End Select
                             For i As Object = 1 To res("nb")
                                 ' copia del bit
-                                If res("mb") = -1 Then
+                                If res("mb") = cMB_IxMask Then
                                     Dim wbit As Integer = 0
                                     If myComm.Prg(i1 + i - 1) And (2 ^ (id1 Mod 8)) Then wbit = 1
                                     myComm.Prg(i2 + i - 1) = (myComm.Prg(i2 + i - 1) And Not (2 ^ (id2 Mod 8))) Or (wbit * (2 ^ (id2 Mod 8)))
@@ -350,8 +350,8 @@ Partial Public Class fPrg_WELVANOR
             End If
             res.Close() : cmd.Dispose()
             ' visualizza i dati copiati
-            s = GetParameter(n2.Tag, "id:")
-            id2 = GetParameter(n2.Tag, "ix:")
+            s = GetParameter(n2.Tag, cID)
+            id2 = GetParameter(n2.Tag, cIX)
             LoadData(Val(s), id2, myCN, Me.grd, myComm.Prg)
             RefreshNode2(n2, myCN, myComm.Prg)
         End If
@@ -382,8 +382,8 @@ Partial Public Class fPrg_WELVANOR
         If LoadingData Then Exit Sub
         Me.Cursor = Cursors.WaitCursor
         ' aggiornamento dati da visualizzare nella lista
-        Dim idt As String = GetParameter(Me.grd.Rows(Me.grd.CurrentCell.RowIndex).Cells(Me.grd.CurrentCell.ColumnIndex).Tag, "tbl:")
-        Dim vlu As String = GetParameter(Me.grd.Rows(Me.grd.CurrentCell.RowIndex).Cells(Me.grd.CurrentCell.ColumnIndex).Tag, "value:")
+        Dim idt As String = GetParameter(Me.grd.Rows(Me.grd.CurrentCell.RowIndex).Cells(Me.grd.CurrentCell.ColumnIndex).Tag, cSTRUCT_TBL)
+        Dim vlu As String = GetParameter(Me.grd.Rows(Me.grd.CurrentCell.RowIndex).Cells(Me.grd.CurrentCell.ColumnIndex).Tag, cVALUE)
         Dim cmd As New OleDbCommand("SELECT * FROM tbl WHERE idP=? And map=?", myCN)
         cmd.Parameters.AddWithValue("@idP", Val(idt))
         cmd.Parameters.AddWithValue("@map", Val(vlu))
@@ -401,9 +401,9 @@ Partial Public Class fPrg_WELVANOR
             ' from the current grid cell's tag.
             Dim ix As Integer = 0
             If trw2.Nodes.Count > 0 Then
-                ix = Val(GetParameter(trw2.SelectedNode.Tag, "ix:"))
+                ix = Val(GetParameter(trw2.SelectedNode.Tag, cIX))
             Else
-                ix = Val(GetParameter(Me.grd.Rows(Me.grd.CurrentCell.RowIndex).Cells(Me.grd.CurrentCell.ColumnIndex).Tag, "ix:"))
+                ix = Val(GetParameter(Me.grd.Rows(Me.grd.CurrentCell.RowIndex).Cells(Me.grd.CurrentCell.ColumnIndex).Tag, cIX))
             End If
             ' The item position becomes 1-based, and the value written is "-" for unchecked or
             ' Chr(164) for checked.
@@ -435,7 +435,7 @@ Partial Public Class fPrg_WELVANOR
     Private Function GetNumRipBlock(trw As TreeView) As Integer
         Dim n As Integer = 0
         If IsNothing(trw.SelectedNode) Then Return n
-        Dim idp As Long = GetParameter(trw.SelectedNode.Tag, "id:")
+        Dim idp As Long = GetParameter(trw.SelectedNode.Tag, cID)
         Dim cmd As New OleDbCommand("SELECT count(id) FROM structd WHERE rip<>0 And idp=" & idp.ToString(), myCN)
         Dim res As OleDbDataReader = cmd.ExecuteReader()
         If res.HasRows Then
@@ -452,8 +452,8 @@ Partial Public Class fPrg_WELVANOR
         IO.File.WriteAllBytes(myPrgFile, myComm.Prg.ToArray())
         Dim num As Integer = GetNumRipBlock(trw)
         If num = 0 Then Exit Sub
-        Dim idp As Long = GetParameter(trw.SelectedNode.Tag, "id:")
-        Dim ixp As Long = GetParameter(trw.SelectedNode.Tag, "ix:")
+        Dim idp As Long = GetParameter(trw.SelectedNode.Tag, cID)
+        Dim ixp As Long = GetParameter(trw.SelectedNode.Tag, cIX)
         Dim i As Integer
         ' dati successivi blocco di comando, se presenti 
         Dim cmd As New OleDbCommand("SELECT * FROM structd WHERE rip<>0 And idp=" & idp.ToString() & " ORDER BY id", myCN)

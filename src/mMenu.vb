@@ -20,7 +20,7 @@ Module mMenu
     Dim ris As OleDbDataReader
 
     ' A null node leaves pnlAnagId at 0, so the lookup runs over top-level rows.
-    If nP IsNot Nothing Then pnlAnagId = Val(GetParameter(nP.Tag, "id:"))
+    If nP IsNot Nothing Then pnlAnagId = Val(GetParameter(nP.Tag, cID))
 
     cmd = New OleDbCommand("SELECT * FROM struct WHERE del=0 AND idp=" & pnlAnagId.ToString & " AND idh='MENU'", cn)
     ris = cmd.ExecuteReader
