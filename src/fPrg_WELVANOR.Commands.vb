@@ -14,19 +14,19 @@ Partial Public Class fPrg_WELVANOR
 		' ignored.
 		Dim p As Integer = InStr(sender.name, "|", CompareMethod.Text)
 		If p <= 0 Then Return
-		Dim num As String = Mid(sender.name, p + Len("|"))
-		Dim p2 As Integer = InStr(num, "|", CompareMethod.Text)
+		Dim namePart As String = Mid(sender.name, p + Len("|"))
+		Dim p2 As Integer = InStr(namePart, "|", CompareMethod.Text)
 		If p2 <= 0 Then Return
-		Dim gr As String = Strings.Left(num, p2 - 1)
+		Dim gr As String = Strings.Left(namePart, p2 - 1)
 		Dim objID As Integer = GetObjID(gr)
-		Dim objN As Integer = Val(Mid(num, p2 + Len("|")))
+		Dim objN As Integer = Val(Mid(namePart, p2 + Len("|")))
 
 		'ASSOCIA PANNELLO CORRETTO
-		num = Strings.Left(sender.name, p - 1)
+		namePart = Strings.Left(sender.name, p - 1)
 		Dim lsw As ListView
 		' The last character of the prefix picks list 2, 3 or 4. Any other value falls back to
 		' lsw1.
-		Select Case Val(Strings.Right(num, 1))
+		Select Case Val(Strings.Right(namePart, 1))
 			Case 2 : lsw = lsw2
 			Case 3 : lsw = lsw3
 			Case 4 : lsw = lsw4
@@ -384,7 +384,7 @@ Partial Public Class fPrg_WELVANOR
 
 				LoadData(Val(id), Val(ix), myCN, grd, myComm.Prg)
 
-				TRW2_SetMenu1()
+				TRW2_SetMenu()
 			End If
 			grd.CurrentCell = grd.Rows(rx).Cells(cx)
 		End If

@@ -19,7 +19,7 @@ Partial Public Class fPrg_WELVANOR
     ''' A value of -1 in both means no cell is being edited.
     ''' </summary>
     Private EditCellRow As Integer = -1, EditCellColumn As Integer = -1
-    Private n1 As New TreeNode, n2 As New TreeNode
+    Private nodeTrw1 As New TreeNode, nodeTrw2 As New TreeNode
     Private SomethingToSave As Boolean = False
 
     Private aColors As New List(Of tColor)

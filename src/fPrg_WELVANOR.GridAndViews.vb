@@ -249,10 +249,10 @@ Partial Public Class fPrg_WELVANOR
         IO.File.WriteAllBytes(myPrgFile, myComm.Prg.ToArray())
         SomethingToSave = False
     End Sub
-    Private Sub ToolStripButton3_Click(sender As Object, e As EventArgs) Handles btnMonitorClear.Click
+    Private Sub btnMonitorClear_Click(sender As Object, e As EventArgs) Handles btnMonitorClear.Click
         RTB.Text = ""
     End Sub
-    Private Sub ToolStripButton2_Click(sender As Object, e As EventArgs) Handles btnMonitorClose.Click
+    Private Sub btnMonitorClose_Click(sender As Object, e As EventArgs) Handles btnMonitorClose.Click
         Me.mnuLog.Checked = False
         Me.spLog.Panel2Collapsed = True
     End Sub
@@ -350,10 +350,10 @@ Partial Public Class fPrg_WELVANOR
             End If
             res.Close() : cmd.Dispose()
             ' visualizza i dati copiati
-            s = GetParameter(n2.Tag, cID)
-            id2 = GetParameter(n2.Tag, cIX)
+            s = GetParameter(nodeTrw2.Tag, cID)
+            id2 = GetParameter(nodeTrw2.Tag, cIX)
             LoadData(Val(s), id2, myCN, Me.grd, myComm.Prg)
-            RefreshNode2(n2, myCN, myComm.Prg)
+            RefreshNode2(nodeTrw2, myCN, myComm.Prg)
         End If
     End Sub
 

@@ -546,14 +546,14 @@ Partial Public Class fPrg_WELVANOR
     ''' </summary>
     Private Sub trw1_AfterSelect(sender As Object, e As TreeViewEventArgs) Handles trw1.AfterSelect
         If e.Node Is Nothing OrElse e.Node.TreeView Is Nothing OrElse LoadingTree Then Exit Sub
-        n1 = e.Node
+        nodeTrw1 = e.Node
         txtAUX.Visible = False
         sp2.Panel2Collapsed = True
         ClearNodes(trw2)
         trw2.Tag = ""
-        Dim id As Long = Val(GetParameter(n1.Tag, cID))
+        Dim id As Long = Val(GetParameter(nodeTrw1.Tag, cID))
         Dim maxi As Integer = Val(GetFieldValue("SELECT maxi FROM struct WHERE id=?", "maxi", myCN, id))
-        Dim menuId As String = IsMenuTree(n1, myCN)
+        Dim menuId As String = IsMenuTree(nodeTrw1, myCN)
         If menuId <> "" Then
             If cnMenu Is Nothing Then cnMenu = New OleDbConnection
             If cnMenu.State <> ConnectionState.Open Then OpenConnection(Menu_CreateDB(Val(IO.Path.GetFileName(IO.Path.GetDirectoryName(myPrgFile))), myCfg), cnMenu)
@@ -567,7 +567,7 @@ Partial Public Class fPrg_WELVANOR
             RefreshNode2(n, myCN, myComm.Prg)
         Next
         sp1.Panel2Collapsed = (trw2.Nodes.Count = 0)
-        lblPath.Text = n1.FullPath
+        lblPath.Text = nodeTrw1.FullPath
         If trw2.Nodes.Count > 0 Then
             trw2.SelectedNode = trw2.Nodes(0)
         Else
@@ -578,17 +578,17 @@ Partial Public Class fPrg_WELVANOR
 
     Private Sub trw2_AfterSelect(sender As Object, e As TreeViewEventArgs) Handles trw2.AfterSelect
         If e.Node Is Nothing OrElse e.Node.TreeView Is Nothing OrElse LoadingTree Then Exit Sub
-        n2 = e.Node
+        nodeTrw2 = e.Node
         txtAUX.Visible = False
         sp2.Panel2Collapsed = True
-        lblPath.Text = n1.FullPath & " \ " & n2.Text
+        lblPath.Text = nodeTrw1.FullPath & " \ " & nodeTrw2.Text
         If trw2.Tag <> "" Then
             ' A keypad menu record: the fixed folders 1-4 have no parameters.
-            LoadData(Val(trw2.Tag), If(Val(n2.Name) < 5, -1, Val(n2.Name)), myCN, grd, myComm.Prg)
+            LoadData(Val(trw2.Tag), If(Val(nodeTrw2.Name) < 5, -1, Val(nodeTrw2.Name)), myCN, grd, myComm.Prg)
         Else
-            LoadData(Val(GetParameter(n2.Tag, cID)), Val(GetParameter(n2.Tag, cIX)), myCN, grd, myComm.Prg)
+            LoadData(Val(GetParameter(nodeTrw2.Tag, cID)), Val(GetParameter(nodeTrw2.Tag, cIX)), myCN, grd, myComm.Prg)
         End If
-        TRW2_SetMenu1()
+        TRW2_SetMenu()
     End Sub
 
     Private Sub trw_NodeMouseClick(sender As Object, e As TreeNodeMouseClickEventArgs) Handles trw1.NodeMouseClick, trw2.NodeMouseClick
@@ -824,7 +824,7 @@ Partial Public Class fPrg_WELVANOR
         cmd.Dispose()
     End Sub
 
-    Private Sub TRW2_SetMenu1()
+    Private Sub TRW2_SetMenu()
         Dim menuMode As Boolean = trw2.Tag <> ""
         cmnuTrw2New.Visible = menuMode
         cmnuTrw2Del.Visible = menuMode
