@@ -46,7 +46,7 @@ Public Class fMain_WELVANOR
         LoadLanguages()
         Cursor.Current = Cursors.Default
         ' The installations list is reopened because every other window was closed above.
-        OpenAnag(cnMain, GetSQL(33, 0), 33, Me)
+        OpenAnag(cnMain, GetSQL(eTblType.Impianto, 0), AnagType.obPnl, Me)
         ' The snapshot forms are disposed only after the new language is loaded.
         For cntFrm = 0 To iFrm
             If Not objFrm(cntFrm).Name.ToString.ToLower = Me.Name.ToLower Then
@@ -159,7 +159,7 @@ Public Class fMain_WELVANOR
     End Sub
     Private Sub fMain_Shown(sender As Object, e As EventArgs) Handles Me.Shown
 
-        OpenAnag(cnMain, GetSQL(33, 0), 33, Me)
+        OpenAnag(cnMain, GetSQL(eTblType.Impianto, 0), AnagType.obPnl, Me)
 
         Select Case myCfg.SoftwareVersionID
             Case 103
@@ -200,11 +200,11 @@ Public Class fMain_WELVANOR
         Me.LayoutMdi(MdiLayout.TileHorizontal)
     End Sub
     Private Sub OpenPanels(sender As Object, e As EventArgs)
-        Dim frm As fAnag_WELVANOR = OpenAnag(cnMain, GetSQL(33, 0), 33, Me)
+        Dim frm As fAnag_WELVANOR = OpenAnag(cnMain, GetSQL(eTblType.Impianto, 0), AnagType.obPnl, Me)
         frm.WindowState = FormWindowState.Normal
     End Sub
     Private Sub OpenCust(sender As Object, e As EventArgs)
-        Dim frm As fAnag_WELVANOR = OpenAnag(cnMain, GetSQL(32, 0), 32, Me)
+        Dim frm As fAnag_WELVANOR = OpenAnag(cnMain, GetSQL(eTblType.Rubrica, 0), AnagType.obCust, Me)
         frm.WindowState = FormWindowState.Normal
     End Sub
     Private Sub OpenAxelweb(sender As Object, e As EventArgs) Handles mnuWeb.Click
@@ -256,15 +256,15 @@ Public Class fMain_WELVANOR
         mnuTrash.Visible = mnuTrash2.Checked
         Set_Trash()
     End Sub
-    Private Sub ToolStripMenuItem3_Click(sender As Object, e As EventArgs) Handles mnuOper.Click
+    Private Sub mnuOper_Click(sender As Object, e As EventArgs) Handles mnuOper.Click
         If myCpy.StartsWith("AX") Then
             Dim fPnl As fAnag_WELVANOR
-            ' Level 2 lists every operator with query 30. Other levels use query 31 filtered by
-            ' their own ID, and both open as list type 30.
-            If myOper.LVL = 2 Then
-                fPnl = OpenAnag(cnMain, GetSQL(30, 0), 30, Me)
+            ' ADMIN lists every operator with AccessTable. Other levels use RubricaByID filtered
+            ' by their own ID, and both open as list type obOper.
+            If myOper.LVL = eLivelli.ADMIN Then
+                fPnl = OpenAnag(cnMain, GetSQL(eTblType.AccessTable, 0), AnagType.obOper, Me)
             Else
-                fPnl = OpenAnag(cnMain, GetSQL(31, myOper.ID), 30, Me)
+                fPnl = OpenAnag(cnMain, GetSQL(eTblType.RubricaByID, myOper.ID), AnagType.obOper, Me)
             End If
             fPnl.WindowState = FormWindowState.Normal
         Else
@@ -326,7 +326,7 @@ Public Class fMain_WELVANOR
 
     End Sub
     Private Sub ApriToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles ApriToolStripMenuItem.Click
-        Dim frm As fAnag_WELVANOR = OpenAnag(cnMain, GetSQL(33, 0), 33, Me)
+        Dim frm As fAnag_WELVANOR = OpenAnag(cnMain, GetSQL(eTblType.Impianto, 0), AnagType.obPnl, Me)
         frm.WindowState = FormWindowState.Normal
     End Sub
 End Class
