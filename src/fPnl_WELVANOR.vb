@@ -90,14 +90,14 @@ Public Class fPnl_WELVANOR
                     bRemove = False
                 End Try
             End If
-            If Not bRemove Then GoTo part2
+            If Not bRemove Then GoTo NextFile
             ' Clearing the default name disables the connect buttons and marks the record dirty,
             ' but it is not saved here.
             If kk.name = txtPrg.Text Then txtPrg.Text = ""
             kk.remove()
             myPos = cmb.FindStringExact(kk.name)
             If myPos > -1 Then cmb.Items.RemoveAt(myPos)
-part2:
+NextFile:
         Next
     End Sub
 
@@ -127,12 +127,12 @@ part2:
                     bRemove = False
                 End Try
             End If
-            If Not bRemove Then GoTo part2
+            If Not bRemove Then GoTo NextFile
             If kk.name = txtPrg.Text Then txtPrg.Text = ""
             kk.remove()
             myPos = cmb.FindStringExact(kk.name)
             If myPos > -1 Then cmb.Items.RemoveAt(myPos)
-part2:
+NextFile:
         Next
 
         ' // Se c'è la finestra del cestino aperta sistema gli elementi
@@ -190,13 +190,13 @@ part2:
         End If
 
         ' // Sistemiamo il combo
-        If cmb.Items.Count = 0 Then GoTo part_1
+        If cmb.Items.Count = 0 Then GoTo ComboDone
         Dim i As Integer = cmb.FindStringExact(sFavName)
         ' SelectedIndexChanged fires only when the index really changes. It then calls
         ' PrgFavChange, which runs this method again with the same name.
         If i > -1 Then cmb.SelectedIndex = i
 
-part_1:
+ComboDone:
         ' // Salviamo la var favourite
         SaveFields()
     End Sub
@@ -473,11 +473,11 @@ part_1:
         End If
 
         ' // Sistemiamo il combo
-        If cmb.Items.Count = 0 Then GoTo part_1
+        If cmb.Items.Count = 0 Then GoTo ComboDone
         Dim i As Integer = cmb.FindStringExact(txtPrg.Text)
         If i > -1 Then cmb.SelectedIndex = i
 
-part_1:
+ComboDone:
 
         ' // Impostazioni grafiche
         tbs.SelectedTab = tbs.TabPages("tabdata")

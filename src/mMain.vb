@@ -995,16 +995,16 @@ Module mMain
         cmd.ExecuteNonQuery()
 
         ' maxi - 1 gives the highest zero-based index. For example, maxi 32 gives zones 0 to 31.
-        Dim tmrz As Integer = GetFieldValue("SELECT maxi FROM pnl_obj WHERE obj='ZO' AND pnl=" & buf(0).ToString, "maxi", cnS) - 1
-        Dim tmrg As Integer = GetFieldValue("SELECT maxi FROM pnl_obj WHERE obj='GR' AND pnl=" & buf(0).ToString, "maxi", cnS) - 1
+        Dim lastZone As Integer = GetFieldValue("SELECT maxi FROM pnl_obj WHERE obj='ZO' AND pnl=" & buf(0).ToString, "maxi", cnS) - 1
+        Dim lastGroup As Integer = GetFieldValue("SELECT maxi FROM pnl_obj WHERE obj='GR' AND pnl=" & buf(0).ToString, "maxi", cnS) - 1
 
-        Dim tblzg(tmrz, tmrg) As Integer
-        Dim G(tmrg) As Byte
-        Dim sG(tmrg) As String
-        Dim Z(tmrz, tmrg) As Byte
+        Dim tblzg(lastZone, lastGroup) As Integer
+        Dim G(lastGroup) As Byte
+        Dim sG(lastGroup) As String
+        Dim Z(lastZone, lastGroup) As Byte
 
-        For jz As Integer = 0 To tmrz
-            For jg As Integer = 0 To tmrg
+        For jz As Integer = 0 To lastZone
+            For jg As Integer = 0 To lastGroup
 
                 ' The byte for a zone and group lies at offset + totM * zone + group \ 8, and the
                 ' group's bit within it is 2 ^ (group Mod 8). For example, with totM = 4, zone 2
@@ -1087,9 +1087,9 @@ Module mMain
         id0 = GetFieldValue("SELECT max(id) AS totale FROM struct", "totale", cmnew)
         id0 += 1
 
-        For jz As Integer = 0 To tmrz
+        For jz As Integer = 0 To lastZone
 
-            For jg As Integer = 0 To tmrg
+            For jg As Integer = 0 To lastGroup
 
                 If Z(jz, jg) = 1 Then
 
@@ -1190,9 +1190,9 @@ Module mMain
 
         While recP.Read
 
-            Dim tmrx As Integer = recP("maxi")
+            Dim instances As Integer = recP("maxi")
             ' A maxi of 0 still yields one instance.
-            If tmrx = 0 Then tmrx = 1
+            If instances = 0 Then instances = 1
 
             flds = ""
             flds2 = ""
@@ -1214,7 +1214,7 @@ Module mMain
 
             Dim desc As String = ""
 
-            For jx As Integer = 1 To tmrx
+            For jx As Integer = 1 To instances
 
                 ' When sb is 0, the programming holds no name, so the generic object text is used,
                 ' numbered only when there are several. Otherwise the name comes from buf, and the
@@ -1222,11 +1222,11 @@ Module mMain
                 ' index 7 becomes "007 - name".
                 If recP("sb") = 0 Then
                     objpath = GetFieldValue("SELECT txt FROM obj WHERE obj='" & recP("obj.obj") & "'", "txt", cnMain)
-                    If tmrx > 1 Then objpath &= " " & jx.ToString
+                    If instances > 1 Then objpath &= " " & jx.ToString
                     desc = objpath
                 Else
                     objpath = Prg_GetObjTxt(jx, recP("tbl"), recP("nb"), recP("sb"), recP("offset"), buf)
-                    desc = Right(StrDup(tmrx.ToString.Length, "0") & jx.ToString, tmrx.ToString.Length) & " - " & objpath
+                    desc = Right(StrDup(instances.ToString.Length, "0") & jx.ToString, instances.ToString.Length) & " - " & objpath
                 End If
 
                 cmd.CommandText = "INSERT INTO base (obj, objix, txtprg, txt " & flds & ") VALUES ('" & recP("obj.obj") & "'," & CStr(jx) & ",'" & Replace(desc, "'", "''") & "','" & Replace(objpath, "'", "''") & "'" & flds2 & ")"
