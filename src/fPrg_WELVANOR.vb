@@ -1,6 +1,5 @@
 Imports System.ComponentModel
 Imports System.Data.OleDb
-Imports System.Data.Odbc
 
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()>
 Partial Public Class fPrg_WELVANOR
